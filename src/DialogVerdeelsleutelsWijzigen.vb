@@ -1,0 +1,155 @@
+Public Class DialogVerdeelsleutelsWijzigen
+
+    Dim IndexLengte As Short
+    Dim appartement As String
+    Dim AppIndexChanged As Boolean = False
+    Dim Breukdelen As Integer = 0
+    Dim Code As String
+    Dim Omschrijving As String
+    Dim AppIndex As String
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        ' The full update runs only after the apartment list has been loaded. Otherwise only the
+        ' description is saved.
+        If AppIndexChanged = True Then
+            get_appindex_string()
+            update_bestand_alles()
+            check_result()
+            If querie_ok = False Then
+                querie_ok = True
+                bu_ok = True
+                Breukdelen = 0
+                AppIndexChanged = False
+                Me.Close()
+            End If
+        Else
+            update_bestand_omschrijving()
+            check_result()
+            If querie_ok = False Then
+                querie_ok = True
+                bu_ok = True
+                Breukdelen = 0
+                AppIndexChanged = False
+                Me.Close()
+            End If
+        End If
+        Breukdelen = 0
+        AppIndexChanged = False
+        MsgBox("De wijzigingen zijn opgeslagen.")
+        Me.Close()
+    End Sub
+    Private Sub get_appindex_string()
+        Dim numberItemsSelected As Integer = ListBoxAppIndex.SelectedItems.Count
+        Dim index As String = ""
+        ' Reset here so that a repeated save does not add onto an earlier total.
+        Breukdelen = 0
+        appartement = ""
+        For j As Integer = 0 To numberItemsSelected - 1
+            If numberItemsSelected = 1 Then
+                ' Items show Registernaam, but only the first IndexLengte characters are kept.
+                ' Those must equal the Indexnummer both in the stored list and in the share lookup
+                ' below.
+                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ":"
+                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+            ElseIf j = numberItemsSelected - 1 Then
+                ' The last index ends with ":" and earlier ones with ";". For example, A01 and A02
+                ' give "A01;A02:".
+                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ":"
+
+                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+            Else
+                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ";"
+                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+            End If
+            ' This adds up the Breukdeel of each selected apartment. For example, shares 12 and 15
+            ' give Breukdelen 27.
+            For i As Integer = 0 To dtVvEAppartementen.Rows.Count - 1
+                If dtVvEAppartementen.Rows(i).Item(0) = index Then
+                    Breukdelen = Breukdelen + dtVvEAppartementen.Rows(i).Item(1)
+                End If
+            Next
+        Next
+    End Sub
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        AppIndexChanged = False
+        Breukdelen = 0
+        Me.Close()
+    End Sub
+
+    Private Sub DialogVerdeelsleutelsWijzigen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Label3.Text = "Druk op de knop 'App. Wijzigen' om andere appartement indexen te selecteren indien nodig."
+        ListBoxAppIndex.Visible = False
+        TextBoxOmschrijving.Text = FormVerdeelsleutels.TextBoxOmschrijving.Text
+    End Sub
+
+    Private Sub update_bestand_omschrijving()
+
+        calling_routine = "DialogVerdeelsleutelsWijzigen-update_bestand_omschrijving"
+        backup_boekjaar()
+        backup_vve()
+        ' Both backups must succeed before the update runs. bu_ok is set back so the next attempt
+        ' starts clear.
+        If bu_ok = False Then
+            MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
+            bu_ok = True
+            Exit Sub
+        End If
+        ' Only Omschrijving is set here, so the stored Breukdelen and AppIndex stay unchanged.
+        sqlcmdtext = "UPDATE VvEVerdeelsleutels SET Omschrijving = @1 WHERE Code = @0"
+        Omschrijving = TextBoxOmschrijving.Text
+        Code = FormVerdeelsleutels.TextBoxCode.Text
+        insert_update_vveverdeelsleutels(Code, Omschrijving, Breukdelen, AppIndex)
+    End Sub
+
+    Private Sub update_bestand_alles()
+
+        calling_routine = "DialogVerdeelsleutelsWijzigen-update_bestand_omschrijving"
+        backup_boekjaar()
+        backup_vve()
+        If bu_ok = False Then
+            MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
+            bu_ok = True
+            Exit Sub
+        End If
+        sqlcmdtext = "UPDATE VvEVerdeelsleutels SET Omschrijving = @1, Breukdelen = @2, AppIndex = @3 WHERE Code = @0"
+        Dim waarde(0 To 3) As Object
+        Omschrijving = TextBoxOmschrijving.Text
+        AppIndex = appartement
+        Code = FormVerdeelsleutels.TextBoxCode.Text
+        insert_update_vveverdeelsleutels(Code, Omschrijving, Breukdelen, AppIndex)
+    End Sub
+
+    Private Sub get_appindex()
+
+        calling_routine = "DialogVerdeelsleutelsWijzigen-get_appindex"
+        sqlcmdtext = "SELECT Indexnummer, Breukdeel, Registernaam FROM VvEAppartementen ORDER BY Indexnummer"
+        DBtabel = "VvEAppartementen"
+        select_vve_record()
+    End Sub
+
+    Private Sub ButtonAppIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAppIndex.Click
+
+        Label3.Text = "Selecteer alle van toepassing zijnde app. indexen voor deze verdeelsleutel."
+        ListBoxAppIndex.Visible = True
+        get_appindex()
+        If querie_ok = False Then
+            MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
+            querie_ok = True
+            Exit Sub
+        End If
+        ListBoxAppIndex.Items.Clear()
+        For i As Integer = 0 To dtVvEAppartementen.Rows.Count - 1
+            ListBoxAppIndex.Items.Add(dtVvEAppartementen.Rows(i).Item(2))
+        Next
+        ' IndexLengte comes from the first Indexnummer, so every index is assumed to have that
+        ' length. At least one apartment row is required.
+        IndexLengte = dtVvEAppartementen.Rows(0).Item(0).ToString.Length
+        ' MultiSimple lets each click toggle an item, so several indexes can be chosen.
+        ListBoxAppIndex.SelectionMode = SelectionMode.MultiSimple
+        ' Set only after the list has loaded, so a failed fetch keeps the description-only save.
+        AppIndexChanged = True
+    End Sub
+End Class
