@@ -64,8 +64,8 @@ Namespace System.Data.SqlServerCe
             For i = 0 To parts.Length - 1 Step 2
                 Dim p = parts(i)
                 If i = 0 Then p = Regex.Replace(p, "^\s*DELETE\s+(?!FROM\b)", "DELETE FROM ", RegexOptions.IgnoreCase)
-                p = Regex.Replace(p, "(?<![@\w.])(0\d+)(?![\w.])", "'$1'")
                 p = Regex.Replace(p, "(?<![@\w.])(\d+)([A-Za-z])", "$1 $2")
+                p = Regex.Replace(p, "(?<![@\w.])(0\d+)(?![\w.])", "'$1'")
                 parts(i) = p
             Next
             Return String.Join("'", parts)
