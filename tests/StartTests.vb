@@ -68,3 +68,34 @@ Public Class StartTests
         Assert.Equal("", New IniFile(path & ".missing").ReadValue("beheer", "multiple"))
     End Sub
 End Class
+
+Public Class MenuTests
+    Public Sub New()
+        FreshData()
+    End Sub
+
+    <Fact>
+    Public Sub The_menu_opens_each_screen()
+        Vve("INSERT INTO Boekjaren VALUES ('2025','01-01-2025','12','Lopend (actief)')")
+        IO.File.Copy(Application.StartupPath & "/AppData/DataNieuw/Boekjaar.sdf", Application.StartupPath & "/AppData/Data/2025.sdf")
+        Dim opened As New List(Of String)
+        Handler = Sub(f)
+                      opened.Add(f.Text)
+                      f.Close()
+                  End Sub
+        Run(Sub()
+                Program.FormMain.Show()
+                Program.FormMain.ComboBoxBoekjaar.SelectedItem = "2025"
+                For Each menu As ToolStripMenuItem In Program.FormMain.MenuStrip1.Items
+                    For Each item As ToolStripItem In menu.DropDownItems
+                        If menu.Text <> "Beheer" Then item.PerformClick()
+                    Next
+                Next
+            End Sub)
+        Assert.Equal({"Dit programma draait onder een tijdelijke licentie met een geldigheid van 30 dagen."}, Messages.ToArray())
+        Assert.Equal({"Administratief  - VvE-Gegevens - Algemeen", "Administratief - VvE Gegevens - Appartementen",
+                      "Administratief  - VvE-Gegevens - Bankrekeningen", "Administratief - VvE-Gegevens - Verdeelsleutels",
+                      "Administratief  - Contracten en verzekeringen", "Administratief - Eigendomsoverdracht",
+                      "Technisch  - Onderhoud", "Technisch - Reparaties"}, opened.ToArray())
+    End Sub
+End Class
