@@ -31,9 +31,16 @@ Partial Class FormMain
         Me.VerdeelsleutelsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContractenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EigendomsoverdrachtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RelatiesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FinancieelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BoekingenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BegrotingToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OverzichtenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InstellingenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TechnischToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OnderhoudToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReparatiesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CorrespondentieToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BeheerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BackupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HerstelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -47,7 +54,7 @@ Partial Class FormMain
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AdministratiefToolStripMenuItem, Me.TechnischToolStripMenuItem, Me.BeheerToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AdministratiefToolStripMenuItem, Me.FinancieelToolStripMenuItem, Me.TechnischToolStripMenuItem, Me.CorrespondentieToolStripMenuItem, Me.BeheerToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(484, 24)
@@ -55,7 +62,7 @@ Partial Class FormMain
         '
         'AdministratiefToolStripMenuItem
         '
-        Me.AdministratiefToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VvEGegevensToolStripMenuItem, Me.AppartementenToolStripMenuItem, Me.BankrekeningenToolStripMenuItem, Me.VerdeelsleutelsToolStripMenuItem, Me.ContractenToolStripMenuItem, Me.EigendomsoverdrachtToolStripMenuItem})
+        Me.AdministratiefToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VvEGegevensToolStripMenuItem, Me.AppartementenToolStripMenuItem, Me.BankrekeningenToolStripMenuItem, Me.VerdeelsleutelsToolStripMenuItem, Me.ContractenToolStripMenuItem, Me.EigendomsoverdrachtToolStripMenuItem, Me.RelatiesToolStripMenuItem})
         Me.AdministratiefToolStripMenuItem.Name = "AdministratiefToolStripMenuItem"
         Me.AdministratiefToolStripMenuItem.Text = "Administratief"
         '
@@ -89,6 +96,37 @@ Partial Class FormMain
         Me.EigendomsoverdrachtToolStripMenuItem.Name = "EigendomsoverdrachtToolStripMenuItem"
         Me.EigendomsoverdrachtToolStripMenuItem.Text = "Eigendomsoverdracht"
         '
+        'RelatiesToolStripMenuItem
+        '
+        Me.RelatiesToolStripMenuItem.Name = "RelatiesToolStripMenuItem"
+        Me.RelatiesToolStripMenuItem.Text = "Relaties"
+        '
+        'FinancieelToolStripMenuItem
+        '
+        Me.FinancieelToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BoekingenToolStripMenuItem, Me.BegrotingToolStripMenuItem, Me.OverzichtenToolStripMenuItem, Me.InstellingenToolStripMenuItem})
+        Me.FinancieelToolStripMenuItem.Name = "FinancieelToolStripMenuItem"
+        Me.FinancieelToolStripMenuItem.Text = "Financieel"
+        '
+        'BoekingenToolStripMenuItem
+        '
+        Me.BoekingenToolStripMenuItem.Name = "BoekingenToolStripMenuItem"
+        Me.BoekingenToolStripMenuItem.Text = "Boekingen"
+        '
+        'BegrotingToolStripMenuItem
+        '
+        Me.BegrotingToolStripMenuItem.Name = "BegrotingToolStripMenuItem"
+        Me.BegrotingToolStripMenuItem.Text = "Begroting"
+        '
+        'OverzichtenToolStripMenuItem
+        '
+        Me.OverzichtenToolStripMenuItem.Name = "OverzichtenToolStripMenuItem"
+        Me.OverzichtenToolStripMenuItem.Text = "Overzichten"
+        '
+        'InstellingenToolStripMenuItem
+        '
+        Me.InstellingenToolStripMenuItem.Name = "InstellingenToolStripMenuItem"
+        Me.InstellingenToolStripMenuItem.Text = "Instellingen"
+        '
         'TechnischToolStripMenuItem
         '
         Me.TechnischToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OnderhoudToolStripMenuItem, Me.ReparatiesToolStripMenuItem})
@@ -104,6 +142,11 @@ Partial Class FormMain
         '
         Me.ReparatiesToolStripMenuItem.Name = "ReparatiesToolStripMenuItem"
         Me.ReparatiesToolStripMenuItem.Text = "Reparaties"
+        '
+        'CorrespondentieToolStripMenuItem
+        '
+        Me.CorrespondentieToolStripMenuItem.Name = "CorrespondentieToolStripMenuItem"
+        Me.CorrespondentieToolStripMenuItem.Text = "Correspondentie"
         '
         'BeheerToolStripMenuItem
         '
@@ -179,6 +222,13 @@ Partial Class FormMain
     Friend WithEvents VerdeelsleutelsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ContractenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EigendomsoverdrachtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RelatiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FinancieelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BoekingenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BegrotingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OverzichtenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InstellingenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CorrespondentieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TechnischToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OnderhoudToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ReparatiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

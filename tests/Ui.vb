@@ -84,6 +84,9 @@ Public Module Ui
         Next
         Sql(app & "Data/VVE.sdf", IO.File.ReadAllText(app & "VVE.sql"))
         Sql(app & "DataNieuw/Boekjaar.sdf", IO.File.ReadAllText(app & "Boekjaar.sql"))
+        For Each f In IO.Directory.GetFiles(IO.Path.GetTempPath(), "Word-*.txt")
+            IO.File.Delete(f)
+        Next
         Messages.Clear()
         Answers.Clear()
         Handler = Nothing
@@ -124,6 +127,17 @@ Public Module Ui
             Return WindowsApplication1.My.MyProject.Forms
         End Get
     End Property
+
+    ''' <summary>
+    ''' The texts of the documents the Word stand-in wrote since FreshData, oldest first.
+    ''' </summary>
+    Public Function WordTexts() As String()
+        Return IO.Directory.GetFiles(IO.Path.GetTempPath(), "Word-*.txt").OrderBy(Function(f) IO.File.GetLastWriteTimeUtc(f)).ThenBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToArray()
+    End Function
+
+    Public Function Year(ByVal jaar As String, ByVal text As String) As DataTable
+        Return Sql(Application.StartupPath & "/AppData/Data/" & jaar & ".sdf", text)
+    End Function
 
     Public Function Vve(ByVal text As String) As DataTable
         Return Sql(Application.StartupPath & "/AppData/Data/VVE.sdf", text)
