@@ -231,4 +231,55 @@ Public Class DialogGrootboekrekeningen
         ' stops.
         BGready = True
     End Sub
+
+    ''' <summary>
+    ''' De grootboekkaart van de gekozen rekening in Word: VVEnaam, boekjaar en rekening, één regel
+    ''' per boeking (RefBoekstuk, Datum, Omschrijving, Debet, Credit) en de totalen met het saldo.
+    ''' Draait op BackgroundWorker1 en raakt geen control aan.
+    ''' </summary>
+    Private Sub maak_rapport()
+        Try
+            Dim appWord As Word.Application
+            Dim docWord As Word.Document
+            Dim rekening As String = ""
+            Dim totaalDebet As Decimal = 0
+            Dim totaalCredit As Decimal = 0
+
+            ' R_nummer is een local van getGBKaarten: de rekening komt uit de kaarten zelf (kolom 5)
+            ' en haar naam uit dtGBRekeningen.
+            If nGBK > 0 Then
+                For Each rij As DataRow In dtGBRekeningen.Rows
+                    If rij(0).ToString = dtGBKaarten.Rows(0)(5).ToString Then rekening = rij(1).ToString
+                Next
+            End If
+
+            'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
+            appWord = CreateObject("Word.Application")
+            docWord = appWord.Documents.Add
+            docWord.Activate()
+            'STANDAARD FONT INSTELLEN en uitlijning links.
+            appWord.Selection.Font.Name = "Verdana"
+            appWord.Selection.Font.Size = 9
+            appWord.Selection.ParagraphFormat.Alignment = 0
+
+            appWord.Selection.TypeText(VVEnaam & vbCrLf)
+            appWord.Selection.TypeText("Grootboekkaart " & boekjaar & vbCrLf)
+            appWord.Selection.TypeText(rekening & vbCrLf & vbCrLf)
+            appWord.Selection.TypeText("Boekstuk" & vbTab & "Datum" & vbTab & "Omschrijving" & vbTab & "Debet" & vbTab & "Credit" & vbCrLf)
+            For Each rij As DataRowView In dtGBKaarten.DefaultView
+                appWord.Selection.TypeText(rij(0) & vbTab & rij(1) & vbTab & rij(2) & vbTab & Format(CDec(rij(3)), "0.00") & vbTab & Format(CDec(rij(4)), "0.00") & vbCrLf)
+                totaalDebet = totaalDebet + CDec(rij(3))
+                totaalCredit = totaalCredit + CDec(rij(4))
+            Next
+            appWord.Selection.TypeText(vbCrLf & "Totaal" & vbTab & vbTab & vbTab & Format(totaalDebet, "0.00") & vbTab & Format(totaalCredit, "0.00") & vbCrLf)
+            appWord.Selection.TypeText("Saldo" & vbTab & vbTab & vbTab & Format(totaalDebet - totaalCredit, "0.00") & vbCrLf)
+
+            'maak WORD zichtbaar
+            appWord.Visible = True
+        Catch ex As Exception
+            MsgBox("Fout: maak_rapport - " & Err.Number)
+            MsgBox(ex.Message)
+        Finally
+        End Try
+    End Sub
 End Class

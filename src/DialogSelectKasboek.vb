@@ -36,6 +36,8 @@ Public Class DialogSelectKasboek
     End Sub
 
     Private Sub DialogSelectKasboek_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The choice starts empty on each load, so OK without a selection reads as none chosen.
+        GBRkas = ""
         get_kasboeken()
     End Sub
 

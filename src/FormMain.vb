@@ -80,6 +80,10 @@ Public Class FormMain
         If boekjaar_gekozen() Then FormEigendomsoverdracht.ShowDialog()
     End Sub
 
+    Private Sub OverzichtenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OverzichtenToolStripMenuItem.Click
+        If boekjaar_gekozen() Then FormOverzichten.ShowDialog()
+    End Sub
+
     Private Sub OnderhoudToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnderhoudToolStripMenuItem.Click
         FormOnderhoud.ShowDialog()
     End Sub

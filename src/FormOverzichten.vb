@@ -425,4 +425,162 @@ Public Class FormOverzichten
     Private Sub ButtonCrediteuren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCrediteuren.Click
 
     End Sub
+
+    ''' <summary>
+    ''' De jaarrekening in Word, uit wat get_rekeningen en get_vveinfo hebben geladen: de balans
+    ''' (debet 11, 13, 21 naast credit 0 en 14) en de exploitatierekening (kosten 40 t/m 45 met 9010
+    ''' naast opbrengsten 80), één regel per rekening met haar saldo. Saldo = Debet - Credit, dus
+    ''' creditsaldi worden positief getoond. Draait op BackgroundWorker1 en raakt geen control aan.
+    ''' </summary>
+    Private Sub maak_rapport()
+        Try
+            Dim appWord As Word.Application
+            Dim docWord As Word.Document
+            Dim totaalDebet As Decimal
+            Dim totaalCredit As Decimal
+
+            'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
+            appWord = CreateObject("Word.Application")
+            docWord = appWord.Documents.Add
+            docWord.Activate()
+            'STANDAARD FONT INSTELLEN en uitlijning links.
+            appWord.Selection.Font.Name = "Verdana"
+            appWord.Selection.Font.Size = 9
+            appWord.Selection.ParagraphFormat.Alignment = 0
+
+            'BALANS
+            tRowB = Math.Max(DebetRowsB, CreditRowsB)
+            appWord.Selection.TypeText(VVEnaam & vbCrLf)
+            appWord.Selection.TypeText("Jaarrekening " & boekjaar & " - Balans" & vbCrLf & vbCrLf)
+            naast_elkaar(appWord, rekeningen(dtGroep4, dtGroep2, dtGroep3), rekeningen(dtGroep5, dtGroep7), tRowB, totaalDebet, totaalCredit)
+            appWord.Selection.InsertBreak(Word.WdBreakType.wdPageBreak)
+
+            'EXPLOITATIEREKENING
+            tRowE = Math.Max(DebetRowsE, CreditRowsE)
+            appWord.Selection.TypeText(VVEnaam & vbCrLf)
+            appWord.Selection.TypeText("Jaarrekening " & boekjaar & " - Exploitatierekening" & vbCrLf & vbCrLf)
+            naast_elkaar(appWord, rekeningen(dtGroep11, dtGroep10, dtGroep13, dtGroep12, dtGroep9, dtGroep14, dtGroep15), rekeningen(dtGroep16), tRowE, totaalDebet, totaalCredit)
+            ' Opbrengsten min kosten; 9010 is de tegenpost van het resultaat en telt daarin niet mee.
+            ExplRes = totaalCredit - (totaalDebet - saldo9010)
+            appWord.Selection.TypeText(vbCrLf & "Exploitatieresultaat" & vbTab & Format(ExplRes, "0.00") & vbCrLf)
+
+            'maak WORD zichtbaar
+            appWord.Visible = True
+        Catch ex As Exception
+            MsgBox("Fout: maak_rapport - " & Err.Number)
+            MsgBox(ex.Message)
+        Finally
+        End Try
+    End Sub
+
+    ' De rijen (Rekeningnummer, Saldo, Omschrijving) van de groepen van één kant, in deze volgorde.
+    Private Function rekeningen(ByVal ParamArray groepen() As DataTable) As List(Of DataRow)
+        rekeningen = New List(Of DataRow)
+        For Each groep As DataTable In groepen
+            For Each rij As DataRow In groep.Rows
+                rekeningen.Add(rij)
+            Next
+        Next
+    End Function
+
+    ' Debet en credit naast elkaar (Omschrijving, saldo) op aantal regels, met de totalen eronder.
+    Private Sub naast_elkaar(ByVal appWord As Word.Application, ByVal debet As List(Of DataRow), ByVal credit As List(Of DataRow), ByVal aantal As Integer, ByRef totaalDebet As Decimal, ByRef totaalCredit As Decimal)
+        Dim regel As String
+        totaalDebet = 0
+        totaalCredit = 0
+        appWord.Selection.TypeText("Debet" & vbTab & vbTab & "Credit" & vbCrLf)
+        For r As Integer = 0 To aantal - 1
+            regel = vbTab & vbTab
+            If r < debet.Count Then
+                regel = debet(r)(2) & vbTab & Format(CDec(debet(r)(1)), "0.00") & vbTab
+                totaalDebet = totaalDebet + CDec(debet(r)(1))
+            End If
+            If r < credit.Count Then
+                regel = regel & credit(r)(2) & vbTab & Format(-CDec(credit(r)(1)), "0.00")
+                totaalCredit = totaalCredit - CDec(credit(r)(1))
+            End If
+            appWord.Selection.TypeText(regel & vbCrLf)
+        Next
+        appWord.Selection.TypeText("Totaal" & vbTab & Format(totaalDebet, "0.00") & vbTab & "Totaal" & vbTab & Format(totaalCredit, "0.00") & vbCrLf)
+    End Sub
+
+    Private Sub dagboek_bank()
+        maak_dagboek("dagboek_bank", "Dagboek " & bankrekening, dtBank, {0, 1, 2, 3, 4, 5, 6, 7, 8}, {5, 6})
+    End Sub
+
+    Private Sub dagboek_kasboek()
+        ' Het gekozen kasboek is een local van ButtonKas_Click: de naam komt uit de GBRekeningen die
+        ' DialogSelectKasboek laadde, bij de GBR van de boekingen.
+        Dim kasboek As String = ""
+        For Each rij As DataRow In dtGBRekeningen.Rows
+            If dtKasboek.Rows.Count > 0 AndAlso rij(0).ToString = dtKasboek.Rows(0)(7).ToString Then kasboek = rij(1).ToString
+        Next
+        maak_dagboek("dagboek_kasboek", "Kasboek " & kasboek, dtKasboek, {0, 1, 2, 3, 4, 5, 6}, {4, 5})
+    End Sub
+
+    Private Sub dagboek_inkoopfacturen()
+        maak_dagboek("dagboek_inkoopfacturen", "Inkoopfacturen", dtInkoopfacturen, {0, 1, 2, 3, 4, 5, 6, 7, 8}, {6})
+    End Sub
+
+    Private Sub dagboek_memoriaal()
+        maak_dagboek("dagboek_memoriaal", "Memoriaal", dtMemoriaal, {0, 1, 2, 3, 4, 5, 6}, {3})
+    End Sub
+
+    Private Sub dagboek_verkoopfacturen()
+        maak_dagboek("dagboek_verkoopfacturen", "Servicekosten", dtVerkoopfacturen, {0, 1, 2, 3, 4, 6, 7}, {4})
+    End Sub
+
+    ''' <summary>
+    ''' Een dagboek in Word: VVEnaam, titel en boekjaar, een regel met de kolomnamen, één regel per
+    ''' rij van tabel met de kolommen (tab ertussen; de kolommen in bedragen als bedrag) en een regel
+    ''' met de totalen van de bedragen. Draait op BackgroundWorker1 en raakt geen control aan.
+    ''' </summary>
+    Private Sub maak_dagboek(ByVal routine As String, ByVal titel As String, ByVal tabel As DataTable, ByVal kolommen() As Integer, ByVal bedragen() As Integer)
+        Try
+            Dim appWord As Word.Application
+            Dim docWord As Word.Document
+            Dim totalen(tabel.Columns.Count - 1) As Decimal
+            Dim regel As String
+
+            appWord = CreateObject("Word.Application")
+            docWord = appWord.Documents.Add
+            docWord.Activate()
+            appWord.Selection.Font.Name = "Verdana"
+            appWord.Selection.Font.Size = 9
+            appWord.Selection.ParagraphFormat.Alignment = 0
+
+            appWord.Selection.TypeText(VVEnaam & vbCrLf)
+            appWord.Selection.TypeText(titel & " - " & boekjaar & vbCrLf & vbCrLf)
+            regel = ""
+            For Each k As Integer In kolommen
+                regel = regel & tabel.Columns(k).ColumnName & vbTab
+            Next
+            appWord.Selection.TypeText(regel & vbCrLf)
+            For Each rij As DataRow In tabel.Rows
+                regel = ""
+                For Each k As Integer In kolommen
+                    If Array.IndexOf(bedragen, k) >= 0 Then
+                        regel = regel & Format(CDec(rij(k)), "0.00") & vbTab
+                        totalen(k) = totalen(k) + CDec(rij(k))
+                    Else
+                        regel = regel & rij(k).ToString & vbTab
+                    End If
+                Next
+                appWord.Selection.TypeText(regel & vbCrLf)
+            Next
+            regel = "Totaal"
+            For Each k As Integer In kolommen
+                If Array.IndexOf(bedragen, k) >= 0 Then regel = regel & Format(totalen(k), "0.00")
+                regel = regel & vbTab
+            Next
+            appWord.Selection.TypeText(vbCrLf & regel & vbCrLf)
+
+            'maak WORD zichtbaar
+            appWord.Visible = True
+        Catch ex As Exception
+            MsgBox("Fout: " & routine & " - " & Err.Number)
+            MsgBox(ex.Message)
+        Finally
+        End Try
+    End Sub
 End Class
