@@ -512,9 +512,11 @@ Public Class FormOverzichten
         ' Het gekozen kasboek is een local van ButtonKas_Click: de naam komt uit de GBRekeningen die
         ' DialogSelectKasboek laadde, bij de GBR van de boekingen.
         Dim kasboek As String = ""
-        For Each rij As DataRow In dtGBRekeningen.Rows
-            If dtKasboek.Rows.Count > 0 AndAlso rij(0).ToString = dtKasboek.Rows(0)(7).ToString Then kasboek = rij(1).ToString
-        Next
+        If dtKasboek.Rows.Count > 0 Then
+            For Each rij As DataRow In dtGBRekeningen.Rows
+                If rij(0).ToString = dtKasboek.Rows(0)(7).ToString Then kasboek = rij(1).ToString
+            Next
+        End If
         maak_dagboek("dagboek_kasboek", "Kasboek " & kasboek, dtKasboek, {0, 1, 2, 3, 4, 5, 6}, {4, 5})
     End Sub
 
