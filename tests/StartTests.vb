@@ -96,6 +96,7 @@ Public Class MenuTests
         Assert.Equal({"Administratief  - VvE-Gegevens - Algemeen", "Administratief - VvE Gegevens - Appartementen",
                       "Administratief  - VvE-Gegevens - Bankrekeningen", "Administratief - VvE-Gegevens - Verdeelsleutels",
                       "Administratief  - Contracten en verzekeringen", "Administratief - Eigendomsoverdracht",
+                      "Financieel - Overzichten",
                       "Technisch  - Onderhoud", "Technisch - Reparaties"}, opened.ToArray())
     End Sub
 End Class
