@@ -149,7 +149,7 @@ Public Class FormOnderhoud
             Next
 
             'Bestandsnaam instellen.
-            path = "C:\onderhoud.txt"
+            path = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "onderhoud.txt")
             'Bestand vullen en wegschrijven naar directory.
             System.IO.File.WriteAllText(path, output.ToString())
             'Wordpad openen met onderhoud.txt.

@@ -124,7 +124,7 @@ Public Class FormReparaties
                 sb.Append(Environment.NewLine)
             Next
 
-            bestand = "C:\reparaties.txt"
+            bestand = Path.Combine(Path.GetTempPath(), "reparaties.txt")
             ' The same file is written on every export, so the previous report is replaced.
             File.WriteAllText(bestand, sb.ToString)
             System.Diagnostics.Process.Start("wordpad.exe", bestand)
