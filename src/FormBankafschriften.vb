@@ -357,12 +357,13 @@ Public Class FormBankafschriften
     ''' factuurgevonden and sets Referentie to "IF: " plus the invoice key (column 0).
     ''' factuurgevonden is not reset here; callers clear it after a successful save or booking. An
     ''' invoice with an empty number matches on amount alone, because every string contains the
-    ''' empty string.
+    ''' empty string. It returns False when the user stops after no invoice was found.
     ''' </summary>
-    Private Sub zoek_factuur()
+    Private Function zoek_factuur() As Boolean
         Dim n As Integer
         Dim rowsGBK As Integer
 
+        zoek_factuur = True
         Referentie = ""
 
         If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
@@ -371,7 +372,7 @@ Public Class FormBankafschriften
             select_boekjaar_record()
             If querie_ok = False Then
                 querie_ok = True
-                Exit Sub
+                Exit Function
             End If
             For n = 0 To dtInkoopfacturen.Rows.Count - 1
                 Factuurnummer = dtInkoopfacturen.Rows(n).Item(2).ToString
@@ -384,12 +385,13 @@ Public Class FormBankafschriften
             If factuurgevonden = False Then
                 If MessageBox.Show("Voor deze betaling is GEEN bijbehorende inkoopfactuur gevonden of het bedrag van de factuur komt niet overeen met de ingevoerde afschrift gegevens Doorgaan?", "Opslaan/Stoppen", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                     MsgBox("Bewerking is afgebroken.")
-                    Exit Sub
+                    zoek_factuur = False
+                    Exit Function
                 End If
             End If
         Else
         End If
-    End Sub
+    End Function
 
     Private Sub opslaan()
         calling_routine = "FormBankafschriften-Opslaan"
@@ -428,12 +430,12 @@ Public Class FormBankafschriften
         If TextBoxBij.Text = "" Then
             TextBoxBij.Text = 0
         End If
-        If TextBoxAf.Text = 0 And TextBoxBij.Text = 0 Then
-            MsgBox("Er is geen bedrag ingevuld!")
-            Exit Sub
-        End If
         If IsNumeric(TextBoxBij.Text) = False Or IsNumeric(TextBoxAf.Text) = False Then
             MsgBox("Er is geen correct bedrag ingevuld!")
+            Exit Sub
+        End If
+        If TextBoxAf.Text = 0 And TextBoxBij.Text = 0 Then
+            MsgBox("Er is geen bedrag ingevuld!")
             Exit Sub
         End If
         If TextBoxAf.Text <> 0 And TextBoxBij.Text <> 0 Then
@@ -450,7 +452,7 @@ Public Class FormBankafschriften
         End If
         Referentie = ""
         If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
-            zoek_factuur()
+            If zoek_factuur() = False Then Exit Sub
             updatestatus = False
         End If
         ' Boekstuk is not among the inserted columns.
@@ -506,7 +508,8 @@ Public Class FormBankafschriften
     ''' an 'Ingelezen' row becomes 'Opgeslagen' once edited or booked. It is called from
     ''' ButtonWijzigen (wijzigengedrukt True) and at the start of ButtonBoeken. Validation failures
     ''' set wijzigenfout, which ButtonBoeken checks. On success from ButtonBoeken nothing is
-    ''' reloaded, so CurrentRow stays on the row that update_GBR and update_GBK read.
+    ''' reloaded, so CurrentRow stays on the row that update_GBR and update_GBK read; its cells take
+    ''' the stored values.
     ''' </summary>
     Private Sub wijzigen()
         'Procedure taak:  Wijzigingen van de gegevens opslaan
@@ -537,13 +540,13 @@ Public Class FormBankafschriften
         If TextBoxBij.Text = "" Then
             TextBoxBij.Text = 0
         End If
-        If TextBoxAf.Text = 0 And TextBoxBij.Text = 0 Then
-            MsgBox("Er is geen bedrag ingevuld!")
+        If IsNumeric(TextBoxBij.Text) = False Or IsNumeric(TextBoxAf.Text) = False Then
+            MsgBox("Er is geen correct bedrag ingevuld!")
             wijzigenfout = True
             Exit Sub
         End If
-        If IsNumeric(TextBoxBij.Text) = False Or IsNumeric(TextBoxAf.Text) = False Then
-            MsgBox("Er is geen correct bedrag ingevuld!")
+        If TextBoxAf.Text = 0 And TextBoxBij.Text = 0 Then
+            MsgBox("Er is geen bedrag ingevuld!")
             wijzigenfout = True
             Exit Sub
         End If
@@ -623,6 +626,12 @@ Public Class FormBankafschriften
                     MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " + calling_routine)
                     querie_ok = True
                 End If
+            Else
+                ' From ButtonBoeken: the row the posting reads gets the values just stored.
+                DataGridViewAfschr.CurrentRow.Cells(1).Value = Datum
+                DataGridViewAfschr.CurrentRow.Cells(4).Value = Omschrijving
+                DataGridViewAfschr.CurrentRow.Cells(5).Value = Af
+                DataGridViewAfschr.CurrentRow.Cells(6).Value = Bij
             End If
         End If
     End Sub

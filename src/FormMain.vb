@@ -80,6 +80,10 @@ Public Class FormMain
         If boekjaar_gekozen() Then FormEigendomsoverdracht.ShowDialog()
     End Sub
 
+    Private Sub BoekingenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoekingenToolStripMenuItem.Click
+        If boekjaar_gekozen() Then FormBoekingen.ShowDialog()
+    End Sub
+
     Private Sub OnderhoudToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnderhoudToolStripMenuItem.Click
         FormOnderhoud.ShowDialog()
     End Sub
