@@ -117,6 +117,10 @@ Public Class BoekingenTests
                  ClickRow(b.DataGridViewAfschr, 0)
                  Assert.False(b.ButtonBoeken.Enabled)
                  b.ButtonAnnuleren.PerformClick()
+                 b.ComboBoxFilter.SelectedItem = "Verwerkt"
+                 Assert.Equal(0, CType(b.DataGridViewAfschr.DataSource, DataTable).Rows.Count)
+                 b.ComboBoxFilter.SelectedItem = "Opgeslagen"
+                 Assert.Equal(1, CType(b.DataGridViewAfschr.DataSource, DataTable).Rows.Count)
              End Sub)
         Assert.Equal({"Het bankafschrift is geannuleerd en heeft nu de status 'Opgeslagen'."}, Messages.ToArray())
         Assert.Equal("Opgeslagen|IF: 1", String.Join("|", Year("2025", "SELECT Status, Referentie FROM Bankafschriften").Rows(0).ItemArray))
@@ -165,6 +169,7 @@ Public Class BoekingenTests
                      rijen.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r(0), r(1), r(2), CDec(r(3)), CDec(r(4)), r(5), r(6), r(7))).ToArray())
         Assert.Contains("NL55INGB0000000001", IO.File.ReadAllText(Application.StartupPath & "/AppData/Data/tegenrekeningen.ini"))
         Assert.Empty(IO.Directory.GetFiles(folder))
+        Assert.Equal(1000D, CDec(Vve("SELECT Saldo FROM VvEBankrekeningen").Rows(0)(0)))
     End Sub
 
     <Fact>
