@@ -32,6 +32,7 @@ Partial Public Class FormCorrespondentie
             '11. Uitnodiging vergadering + Volmacht.
             DatumVragen = MaskedTextBox3.Text
             NaamLocatie = ComboBox1.Text
+            get_vergadering()
             ' Every relation whose column 52 equals the chosen location is checked and the last
             ' match wins. With no match, AdresLocatie and PCWLocatie keep whatever value the
             ' previous call left in these shared fields.

@@ -88,6 +88,10 @@ Public Class FormMain
         FormReparaties.ShowDialog()
     End Sub
 
+    Private Sub CorrespondentieToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CorrespondentieToolStripMenuItem.Click
+        If boekjaar_gekozen() Then FormCorrespondentie.ShowDialog()
+    End Sub
+
     Private Sub BackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupToolStripMenuItem.Click
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         connVVE.Close()
