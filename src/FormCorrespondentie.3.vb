@@ -143,9 +143,10 @@ Partial Public Class FormCorrespondentie
         Try
             ' ophalen gegevens
             Verkoper = ComboBox1.Text
-            ' The table is re-queried only when it holds more than one transfer. Quotes are
-            ' doubled so that names containing an apostrophe stay inside the SQL string literals.
-            If dtEigendomsoverdracht.Rows.Count > 1 Then
+            ' The table is re-queried for the chosen seller whenever it holds a transfer: after a
+            ' letter it holds only the previous seller's. Quotes are doubled so that names
+            ' containing an apostrophe stay inside the SQL string literals.
+            If dtEigendomsoverdracht.Rows.Count > 0 Then
                 sqlcmdtext = "SELECT * FROM Eigendomsoverdracht " & _
                              "WHERE Status ='" & Replace(StatusOverdracht, "'", "''") & "'" & _
                              "AND Verkoper ='" & Replace(Verkoper, "'", "''") & "'"

@@ -11,10 +11,10 @@ Partial Public Class FormCorrespondentie
         Dim servicekostenTotaal As Decimal
         Try
             Koper = ComboBox1.Text
-            If dtEigendomsoverdracht.Rows.Count > 1 Then
+            If dtEigendomsoverdracht.Rows.Count > 0 Then
                 ' Quotes are doubled so an apostrophe in a status or buyer name cannot end the SQL
-                ' string literal. The query is only rebuilt when more than one transfer row is
-                ' loaded.
+                ' string literal. The query is rebuilt for the chosen buyer whenever a transfer
+                ' row is loaded: after a letter only the previous buyer's row is left.
                 sqlcmdtext = "SELECT * FROM Eigendomsoverdracht WHERE Status ='" & Replace(StatusOverdracht, "'", "''") & "'AND Koper ='" & Replace(Koper, "'", "''") & "'"
                 get_eigendomsoverdracht()
             End If

@@ -197,10 +197,15 @@ Public Class CorrespondentieTests
 
     <Fact>
     Public Sub Brief8_gives_the_notary_the_entered_transfer_of_the_seller()
-        Dim t = Assert.Single(Brief("Informatie aan notaris i.v.m. eigendomsoverdracht.", Sub(c)
-                                                                                                Assert.Equal({"Bakker, K.", "Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
-                                                                                                c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                            End Sub))
+        Dim teksten = Brief("Informatie aan notaris i.v.m. eigendomsoverdracht.", Sub(c)
+                                                                                        Assert.Equal({"Bakker, K.", "Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
+                                                                                        c.ComboBox1.SelectedItem = "Jansen, P."
+                                                                                        c.ButtonMaakbrief.PerformClick()
+                                                                                        c.ComboBox1.SelectedItem = "Bakker, K."
+                                                                                    End Sub)
+        Assert.Equal(2, teksten.Length)
+        Assert.Contains("Verkoper: Jansen, P." & vbCrLf & "Koper: De Wit, R." & vbCrLf & "Datum overdracht: 01-12-2025", teksten(0))
+        Dim t = teksten(1)
         Assert.Contains("Mr. A. de Boer" & vbCrLf & "Zuiderweg 5" & vbCrLf & "9722 CC Groningen", t)
         Assert.Contains("Verkoper: Bakker, K." & vbCrLf & "Koper: Visser, L." & vbCrLf & "Datum overdracht: 15-07-2025", t)
         Assert.Contains("Appartementsrecht(en):" & vbCrLf & "A02 - Beneden - Wonen" & vbCrLf, t)
