@@ -115,10 +115,10 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief2_gives_each_owner_the_one_off_contribution_of_the_chosen_budget()
         Dim p = Pages(Assert.Single(Brief("Mededeling eenmalige bijdrage - aan eigenaars.", Sub(c)
-                                                                                                 Assert.Equal({"01-06-2025"}, c.ComboBox1.Items.Cast(Of String)().ToArray())
-                                                                                                 c.ComboBox1.SelectedItem = "01-06-2025"
-                                                                                                 c.MaskedTextBox1.Text = "20052025"
-                                                                                             End Sub)))
+                Assert.Equal({"01-06-2025"}, c.ComboBox1.Items.Cast(Of String)().ToArray())
+                c.ComboBox1.SelectedItem = "01-06-2025"
+                c.MaskedTextBox1.Text = "20052025"
+            End Sub)))
         Assert.Equal(2, p.Length)
         Assert.Contains("vastgesteld op een bedrag van € 750" & vbCrLf, p(0))
         Assert.Contains("vastgesteld op een bedrag van € 250" & vbCrLf, p(1))
@@ -129,10 +129,10 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief3_reminds_the_chosen_owner()
         Dim t = Assert.Single(Brief("Betalingsherinnering - aan eigenaar.", Sub(c)
-                                                                                 c.ComboBox1.SelectedItem = "Jansen, P."
-                                                                                 c.TextBox1.Text = "240,50"
-                                                                                 c.TextBox2.Text = "mei en juni"
-                                                                             End Sub))
+                c.ComboBox1.SelectedItem = "Jansen, P."
+                c.TextBox1.Text = "240,50"
+                c.TextBox2.Text = "mei en juni"
+            End Sub))
         Assert.Contains("P. Jansen en " & vbCrLf & "M. Jansen" & vbCrLf & "Laan 1", t)
         Assert.Contains("betalingsachterstand heeft van € 240,50", t)
         Assert.Contains("maand(en): mei en juni", t)
@@ -142,10 +142,10 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief4_adds_the_collection_costs_with_VAT()
         Dim t = Assert.Single(Brief("Aanmaning - aan eigenaar. (veertien dagen brief)", Sub(c)
-                                                                                              c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                              c.TextBox1.Text = "3000"
-                                                                                              c.TextBox5.Text = "maart t/m mei"
-                                                                                          End Sub))
+                c.ComboBox1.SelectedItem = "Bakker, K."
+                c.TextBox1.Text = "3000"
+                c.TextBox5.Text = "maart t/m mei"
+            End Sub))
         Assert.Contains("K. Bakker" & vbCrLf & "Dorpsstraat 2", t)
         Assert.Contains("Het openstaande bedrag is €3000 en is opgebouwd in de periode:" & vbCrLf & "maart t/m mei", t)
         Assert.Contains("bedragen de incassokosten €514,25 inclusief BTW.", t)
@@ -154,12 +154,12 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief5_asks_the_agency_to_collect_from_the_owner()
         Dim t = Assert.Single(Brief("Verzoek tot invordering - aan incassobureau.", Sub(c)
-                                                                                          Assert.Equal({"Incasso Noord BV"}, c.ComboBox2.Items.Cast(Of String)().ToArray())
-                                                                                          c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                          c.ComboBox2.SelectedItem = "Incasso Noord BV"
-                                                                                          c.TextBox1.Text = "500,00"
-                                                                                          c.MaskedTextBox2.Text = "01022025"
-                                                                                      End Sub))
+                Assert.Equal({"Incasso Noord BV"}, c.ComboBox2.Items.Cast(Of String)().ToArray())
+                c.ComboBox1.SelectedItem = "Bakker, K."
+                c.ComboBox2.SelectedItem = "Incasso Noord BV"
+                c.TextBox1.Text = "500,00"
+                c.MaskedTextBox2.Text = "01022025"
+            End Sub))
         Assert.Contains("Incasso Noord BV" & vbCrLf & "Postbus 10" & vbCrLf & "9700 ZZ Groningen", t)
         Assert.Contains("K. Bakker" & vbCrLf & "Dorpsstraat 2" & vbCrLf & "9751 BB Haren", t)
         Assert.Contains("Beheer Noord" & vbCrLf & "Laan 9" & vbCrLf & "9700 AB Groningen" & vbCrLf & "info@parkzicht.nl", t)
@@ -170,10 +170,10 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief6_tells_the_owner_which_agency_collects()
         Dim t = Assert.Single(Brief("Mededeling incassobureau ingeschakeld - aan eigenaar.", Sub(c)
-                                                                                                   c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                                   c.ComboBox2.SelectedItem = "Incasso Noord BV"
-                                                                                                   c.TextBox1.Text = "25"
-                                                                                               End Sub))
+                c.ComboBox1.SelectedItem = "Bakker, K."
+                c.ComboBox2.SelectedItem = "Incasso Noord BV"
+                c.TextBox1.Text = "25"
+            End Sub))
         Assert.Contains("K. Bakker" & vbCrLf & "Dorpsstraat 2", t)
         Assert.Contains("uit handen gegeven aan:" & vbCrLf & "Incasso Noord BV", t)
         Assert.Contains("€ 25 administratiekosten", t)
@@ -182,13 +182,13 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief7_sets_out_the_payment_plan()
         Dim t = Assert.Single(Brief("Overeenkomst betalingsregeling - aan eigenaar.", Sub(c)
-                                                                                            c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                            c.MaskedTextBox1.Text = "01042025"
-                                                                                            c.TextBox2.Text = "600"
-                                                                                            c.TextBox3.Text = "100"
-                                                                                            c.MaskedTextBox4.Text = "01052025"
-                                                                                            c.MaskedTextBox5.Text = "01102025"
-                                                                                        End Sub))
+                c.ComboBox1.SelectedItem = "Bakker, K."
+                c.MaskedTextBox1.Text = "01042025"
+                c.TextBox2.Text = "600"
+                c.TextBox3.Text = "100"
+                c.MaskedTextBox4.Text = "01052025"
+                c.MaskedTextBox5.Text = "01102025"
+            End Sub))
         Assert.Contains("K. Bakker" & vbCrLf & "Dorpsstraat 2", t)
         Assert.Contains("besproken op 01-04-2025, stellen wij hierbij een betaalafspraak voor om uw achterstand van € 600 te voldoen", t)
         Assert.Contains("een bedrag van € 100 als maandelijkse aflossing, vanaf 01-05-2025", t)
@@ -198,11 +198,11 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief8_gives_the_notary_the_entered_transfer_of_the_seller()
         Dim teksten = Brief("Informatie aan notaris i.v.m. eigendomsoverdracht.", Sub(c)
-                                                                                        Assert.Equal({"Bakker, K.", "Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
-                                                                                        c.ComboBox1.SelectedItem = "Jansen, P."
-                                                                                        c.ButtonMaakbrief.PerformClick()
-                                                                                        c.ComboBox1.SelectedItem = "Bakker, K."
-                                                                                    End Sub)
+                Assert.Equal({"Bakker, K.", "Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
+                c.ComboBox1.SelectedItem = "Jansen, P."
+                c.ButtonMaakbrief.PerformClick()
+                c.ComboBox1.SelectedItem = "Bakker, K."
+            End Sub)
         Assert.Equal(2, teksten.Length)
         Assert.Contains("Verkoper: Jansen, P." & vbCrLf & "Koper: De Wit, R." & vbCrLf & "Datum overdracht: 01-12-2025", teksten(0))
         Dim t = teksten(1)
@@ -218,9 +218,9 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief9_welcomes_the_buyer_of_a_processed_transfer()
         Dim t = Assert.Single(Brief("Welkom aan nieuwe eigenaar.", Sub(c)
-                                                                         Assert.Equal({"Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
-                                                                         c.ComboBox1.SelectedItem = "Jansen, P."
-                                                                     End Sub))
+                Assert.Equal({"Jansen, P."}, c.ComboBox1.Items.Cast(Of String)().ToArray())
+                c.ComboBox1.SelectedItem = "Jansen, P."
+            End Sub))
         Assert.Contains("P. Jansen en " & vbCrLf & "M. Jansen" & vbCrLf & "Laan 1", t)
         Assert.Contains("met ingang van 01-03-2025 het eigendom heeft verkregen" & vbCrLf & "van de appartementsrechten:" & vbCrLf & "A01 - Boven - Wonen", t)
         Assert.Contains("Voor u is dit een bedrag van €120,25 per maand. Met ingang van 01-04-2025", t)
@@ -241,12 +241,12 @@ Public Class CorrespondentieTests
     <Fact>
     Public Sub Brief11_invites_each_owner_with_a_proxy()
         Dim p = Pages(Assert.Single(Brief("Uitnodiging + volmacht voor jaarvergadering - aan eigenaars.", Sub(c)
-                                                                                                              c.ComboBox1.SelectedItem = "Buurthuis De Kern"
-                                                                                                              c.TextBox2.Text = "20.00"
-                                                                                                              c.MaskedTextBox1.Text = "20032025"
-                                                                                                              c.MaskedTextBox3.Text = "10032025"
-                                                                                                              c.TextBox7.Text = "Bijlagen"
-                                                                                                          End Sub)))
+                c.ComboBox1.SelectedItem = "Buurthuis De Kern"
+                c.TextBox2.Text = "20.00"
+                c.MaskedTextBox1.Text = "20032025"
+                c.MaskedTextBox3.Text = "10032025"
+                c.TextBox7.Text = "Bijlagen"
+            End Sub)))
         Assert.Equal(4, p.Length)
         Assert.Contains("K. Bakker", p(0))
         Assert.Contains("gehouden op donderdag 20 maart 2025, aanvang 20.00 uur," & vbCrLf & "in Buurthuis De Kern, Kerkstraat 3 te Groningen.", p(0))
