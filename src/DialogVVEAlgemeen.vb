@@ -93,7 +93,7 @@ Public Class DialogVVEAlgemeen
             ' querie_ok and bu_ok are shared flags, so they are reset to True after a failure;
             ' otherwise the next query would see a stale error.
             check_result()
-            If querie_ok = False Then
+            If querie_ok = False Or bu_ok = False Then
                 querie_ok = True
                 bu_ok = True
                 Exit Sub
@@ -134,11 +134,10 @@ Public Class DialogVVEAlgemeen
 
         backup_boekjaar()
         backup_vve()
-        ' If the backup fails, nothing is written; bu_ok is reset so the next attempt starts
-        ' clean.
+        ' If the backup fails, nothing is written; bu_ok stays False for OK_Button_Click, which
+        ' resets it so the next attempt starts clean.
         If Not bu_ok Then
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
-            bu_ok = True
             Exit Sub
         End If
 

@@ -23,8 +23,8 @@ Public Class DialogVerdeelsleutelsNieuw
         check_result()
 
         ' Reset the flags and the sum so a retry starts clean instead of adding onto the previous
-        ' total.
-        If Not querie_ok Then
+        ' total. A failed backup leaves bu_ok False, so nothing is reported saved.
+        If Not querie_ok Or Not bu_ok Then
             querie_ok = True
             bu_ok = True
             Breukdelen = 0
@@ -83,7 +83,6 @@ Public Class DialogVerdeelsleutelsNieuw
         ' The insert only runs when both backups succeeded.
         If Not bu_ok Then 'bu_ok = False
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
-            bu_ok = True
         Else
             sqlcmdtext = "INSERT INTO VvEVerdeelsleutels (Code, Omschrijving, Breukdelen, AppIndex) VALUES (@0, @1, @2, @3)"
             Code = FormVerdeelsleutels.evCode

@@ -17,22 +17,24 @@ Public Class DialogVerdeelsleutelsWijzigen
             get_appindex_string()
             update_bestand_alles()
             check_result()
-            If querie_ok = False Then
+            If querie_ok = False Or bu_ok = False Then
                 querie_ok = True
                 bu_ok = True
                 Breukdelen = 0
                 AppIndexChanged = False
                 Me.Close()
+                Exit Sub
             End If
         Else
             update_bestand_omschrijving()
             check_result()
-            If querie_ok = False Then
+            If querie_ok = False Or bu_ok = False Then
                 querie_ok = True
                 bu_ok = True
                 Breukdelen = 0
                 AppIndexChanged = False
                 Me.Close()
+                Exit Sub
             End If
         End If
         Breukdelen = 0
@@ -90,11 +92,10 @@ Public Class DialogVerdeelsleutelsWijzigen
         calling_routine = "DialogVerdeelsleutelsWijzigen-update_bestand_omschrijving"
         backup_boekjaar()
         backup_vve()
-        ' Both backups must succeed before the update runs. bu_ok is set back so the next attempt
-        ' starts clear.
+        ' Both backups must succeed before the update runs. A failure leaves bu_ok False for
+        ' OK_Button_Click, which sets it back so the next attempt starts clear.
         If bu_ok = False Then
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
-            bu_ok = True
             Exit Sub
         End If
         ' Only Omschrijving is set here, so the stored Breukdelen and AppIndex stay unchanged.
@@ -111,7 +112,6 @@ Public Class DialogVerdeelsleutelsWijzigen
         backup_vve()
         If bu_ok = False Then
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
-            bu_ok = True
             Exit Sub
         End If
         sqlcmdtext = "UPDATE VvEVerdeelsleutels SET Omschrijving = @1, Breukdelen = @2, AppIndex = @3 WHERE Code = @0"

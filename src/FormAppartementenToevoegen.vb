@@ -1,7 +1,7 @@
 Public Class FormAppartementenToevoegen
 
     ''' <summary>
-    ''' Set to False by insert_appartement when the input is rejected. The click handler reads it
+    ''' Set to False by insert_appartement when the input is rejected or the backup fails. The click handler reads it
     ''' and sets it back to True.
     ''' </summary>
     Dim invoer As Boolean = True
@@ -58,6 +58,7 @@ Public Class FormAppartementenToevoegen
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
             ' Reset so the next attempt tries the backup again.
             bu_ok = True
+            invoer = False
             Exit Sub
         End If
 

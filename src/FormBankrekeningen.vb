@@ -408,8 +408,8 @@ Public Class FormBankrekeningen
                             Exit Sub
                         End If
 
-                        ' The GBRekeningen row and the bank account row are only inserted when
-                        ' this number has no GBRekeningen row yet.
+                        ' The GBRekeningen row is only inserted when this number has no
+                        ' GBRekeningen row yet; the bank account row is inserted either way.
                         If dtGBRekeningen.Rows.Count = 0 Then
                             gbrekeningen()
                             check_result()
@@ -420,16 +420,16 @@ Public Class FormBankrekeningen
                                 laad_view()
                                 Exit Sub
                             End If
+                        End If
 
-                            vvebankrekeningen()
-                            check_result()
+                        vvebankrekeningen()
+                        check_result()
 
-                            If Not querie_ok Then
-                                querie_ok = True
-                                bu_ok = True
-                                laad_view()
-                                Exit Sub
-                            End If
+                        If Not querie_ok Then
+                            querie_ok = True
+                            bu_ok = True
+                            laad_view()
+                            Exit Sub
                         End If
                     End If
                 Case "Spaarrekening"
@@ -536,15 +536,15 @@ Public Class FormBankrekeningen
                                 laad_view()
                                 Exit Sub
                             End If
+                        End If
 
-                            vvebankrekeningen()
-                            check_result()
-                            If Not querie_ok Then
-                                querie_ok = True
-                                bu_ok = True
-                                laad_view()
-                                Exit Sub
-                            End If
+                        vvebankrekeningen()
+                        check_result()
+                        If Not querie_ok Then
+                            querie_ok = True
+                            bu_ok = True
+                            laad_view()
+                            Exit Sub
                         End If
                     End If
             End Select

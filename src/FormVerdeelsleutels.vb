@@ -91,6 +91,11 @@ Public Class FormVerdeelsleutels
 
         My.Forms.DialogVerdeelsleutelsWijzigen.ShowDialog()
         get_verdeelsleutels()
+        ' The reload selects the first row, so the boxes wait for a row header click again.
+        ButtonWijzigen.Enabled = False
+        TextBoxCode.Clear()
+        TextBoxOmschrijving.Clear()
+        TextBoxBreukdeel.Clear()
         If querie_ok = False Then
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
             querie_ok = True

@@ -1,0 +1,375 @@
+Imports System.Reflection
+
+''' <summary>
+''' Administratief → VvE gegevens: general data, apartments, allocation keys, bank accounts and
+''' transfers of ownership, each run from FormMain's menu.
+''' </summary>
+Public Class VvEGegevensTests
+    Public Sub New()
+        FreshData()
+    End Sub
+
+    Private Shared Sub Start(Optional ByVal jaar As String = Nothing)
+        Run(Sub()
+                Program.FormMain.Show()
+                If jaar IsNot Nothing Then Program.FormMain.ComboBoxBoekjaar.SelectedItem = jaar
+                Messages.Clear()
+            End Sub)
+    End Sub
+
+    ''' <summary>A year file as DialogBoekjaar makes it: the template, GBRekeningen from Grootboekschema.</summary>
+    Private Shared Sub MaakJaar(ByVal jaar As String)
+        Vve("INSERT INTO Boekjaren VALUES ('" & jaar & "','01-01-" & jaar & "','12','Lopend (actief)')")
+        IO.File.Copy(Application.StartupPath & "/AppData/DataNieuw/Boekjaar.sdf", Application.StartupPath & "/AppData/Data/" & jaar & ".sdf")
+        For Each r As DataRow In Vve("SELECT * FROM Grootboekschema").Rows
+            Year(jaar, "INSERT INTO GBRekeningen VALUES ('" & r(0).ToString & "','" & r(1).ToString & "',0,0,'" & r(2).ToString & "',0)")
+        Next
+    End Sub
+
+    ''' <summary>A click on a row's header, after the click made it the current row.</summary>
+    Private Shared Sub KiesRij(ByVal grid As DataGridView, ByVal rij As Integer)
+        grid.CurrentCell = grid.Rows(rij).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+        GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid,
+            {New DataGridViewCellMouseEventArgs(-1, rij, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+    End Sub
+
+    ''' <summary>
+    ''' Handler that runs h once per form, posted to the form's own message loop (so the boxes it
+    ''' raises are answered), and keeps an exception it throws, closing that form, for the test to report.
+    ''' </summary>
+    Private fout As Exception
+    Private ReadOnly gedaan As New HashSet(Of Form)
+    Private Function Bij(ByVal h As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   If Not gedaan.Add(f) Then Exit Sub
+                   f.BeginInvoke(Sub()
+                                     Try
+                                         h(f)
+                                     Catch ex As Exception
+                                         If fout Is Nothing Then fout = ex
+                                         f.Close()
+                                     Finally
+                                         gedaan.Remove(f)
+                                     End Try
+                                 End Sub)
+               End Sub
+    End Function
+
+    Private Sub Menu(ByVal item As Func(Of ToolStripMenuItem))
+        Run(Sub() item().PerformClick())
+        If fout IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fout).Throw()
+    End Sub
+
+    ''' <summary>buVVE.sdf made a link to itself, so the backup copy fails.</summary>
+    Private Shared Sub GeenBackup()
+        Dim pad = Application.StartupPath & "/AppData/Data/buVVE.sdf"
+        IO.File.Delete(pad)
+        Process.Start("ln", "-s buVVE.sdf " & pad).WaitForExit()
+    End Sub
+
+    Private Shared Sub Appartementen()
+        Vve("INSERT INTO VvEAppartementen VALUES ('A01','Jansen','Woning',1,25,'A01 - Jansen - Woning'), " &
+            "('A02','Bakker','Woning',1,35,'A02 - Bakker - Woning'), ('A03','Garage','Berging',1,40,'A03 - Garage - Berging')")
+    End Sub
+
+    <Fact>
+    Public Sub General_data_is_saved_and_read_back()
+        Start()
+        Dim vul = Sub(d As WindowsApplication1.DialogVVEAlgemeen)
+                      d.Naam_volgens_akteTextBox.Text = "VvE De Linde"
+                      d.TextBoxPlaats.Text = "Utrecht"
+                      d.KVK_nummerTextBox.Text = "12345678"
+                      d.Totaal_stemmenTextBox.Text = "3"
+                      d.Totaal_breukdeelTextBox.Text = "100"
+                      d.TextBoxEmail.Text = "bestuur@delinde.nl"
+                      d.Opslaan_Button.PerformClick()
+                  End Sub
+        Dim gelezen As String = Nothing
+        Handler = Bij(Sub(f)
+                      Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
+                      If gelezen Is Nothing Then vul(d) Else gelezen = d.Naam_volgens_akteTextBox.Text & "|" & d.Totaal_breukdeelTextBox.Text & "|" & d.TextBoxEmail.Text
+                      If gelezen Is Nothing Then gelezen = ""
+                      d.Sluiten_Button.PerformClick()
+                  End Sub)
+        Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
+        Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
+        Assert.Equal({"Wijzigingen zijn opgeslagen."}, Messages.ToArray())
+        Assert.Equal("VvE De Linde|100|bestuur@delinde.nl", gelezen)
+        Dim r = Vve("SELECT * FROM VvEAlgemeen").Rows
+        Assert.Equal(1, r.Count)
+        Assert.Equal({"VvE De Linde", "Utrecht", "12345678", "3", "100", "bestuur@delinde.nl"}, {r(0)(0), r(0)(4), r(0)(7), r(0)(8), r(0)(9), r(0)(12)}.Select(Function(v) v.ToString).ToArray())
+        Assert.StartsWith("T", r(0)(10).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub General_data_refuses_an_empty_field_and_text_in_a_number_field_and_is_not_saved_without_backup()
+        Start()
+        Handler = Bij(Sub(f)
+                      Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
+                      d.KVK_nummerTextBox.Text = ""
+                      d.Totaal_stemmenTextBox.Text = "3"
+                      d.Totaal_breukdeelTextBox.Text = "100"
+                      d.Opslaan_Button.PerformClick()
+                      d.KVK_nummerTextBox.Text = "12345678"
+                      d.Totaal_stemmenTextBox.Text = "drie"
+                      d.Opslaan_Button.PerformClick()
+                      d.Totaal_stemmenTextBox.Text = "3"
+                      GeenBackup()
+                      d.Opslaan_Button.PerformClick()
+                      d.Close()
+                  End Sub)
+        Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
+        Assert.Equal({"Niet alle gegevens zijn ingevoerd!", "KvK nummer, Totaal breukdeel en Totaal stemmen kunnen alleen een numerieke waarde hebben!"}, Messages.Take(2).ToArray())
+        Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
+        Assert.DoesNotContain("Wijzigingen zijn opgeslagen.", Messages)
+        Assert.Equal("0", Vve("SELECT KVKnummer FROM VvEAlgemeen").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub An_apartment_is_added_changed_and_deleted()
+        Start()
+        Handler = Bij(Sub(f)
+                      If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                          Dim l = CType(f, WindowsApplication1.FormAppartementenLijst)
+                          l.ButtonToevoegen.PerformClick()
+                          KiesRij(l.DataGridView1, 1)
+                          l.ButtonWijzigen.PerformClick()
+                          KiesRij(l.DataGridView1, 0)
+                          l.ButtonVerwijderen.PerformClick()
+                          l.Close()
+                      ElseIf TypeOf f Is WindowsApplication1.FormAppartementenToevoegen Then
+                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+                          For Each a In {({"A01", "Jansen", "Woning", "1", "25"}), ({"A02", "Bakker", "Woning", "1", "35"})}
+                              t.TextBoxIndex.Text = a(0) : t.TextBoxNaam.Text = a(1) : t.TextBoxBestemming.Text = a(2)
+                              t.TextBoxStemmen.Text = a(3) : t.TextBoxBreukdeel.Text = a(4)
+                              t.ButtonToevoegen.PerformClick()
+                          Next
+                          t.ButtonSluiten.PerformClick()
+                      Else
+                          Dim w = CType(f, WindowsApplication1.FormAppartementenWijzigen)
+                          Assert.Equal("A02", w.TextBoxIndex.Text)
+                          w.TextBoxNaam.Text = "De Vries"
+                          w.TextBoxBreukdeel.Text = "40"
+                          w.ButtonWijzigen.PerformClick()
+                          w.ButtonSluiten.PerformClick()
+                      End If
+                  End Sub)
+        Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
+        Assert.Equal({"Appartement index is toegevoegd aan het bestand.", "Appartement index is toegevoegd aan het bestand.",
+                      "Wijziging is verwerkt.", "U staat op het punt dit indexnummer uit het bestand te verwijderen. Doorgaan?",
+                      "Appartement index is verwijderd"}, Messages.ToArray())
+        Dim r = Vve("SELECT * FROM VvEAppartementen").Rows
+        Assert.Equal(1, r.Count)
+        Assert.Equal({"A02", "De Vries", "Woning", "1", "40", "A02 - De Vries - Woning"}, r(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub An_apartment_is_refused_with_an_empty_field_text_in_a_number_or_an_index_that_exists()
+        Appartementen()
+        Start()
+        Handler = Bij(Sub(f)
+                          If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                              CType(f, WindowsApplication1.FormAppartementenLijst).ButtonToevoegen.PerformClick()
+                              f.Close()
+                              Exit Sub
+                          End If
+                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+                          t.TextBoxIndex.Text = "A02" : t.TextBoxNaam.Text = "Smit" : t.TextBoxBestemming.Text = "Woning" : t.TextBoxStemmen.Text = "1"
+                          t.ButtonToevoegen.PerformClick()
+                          t.TextBoxBreukdeel.Text = "veel"
+                          t.ButtonToevoegen.PerformClick()
+                          t.TextBoxBreukdeel.Text = "20"
+                          t.ButtonToevoegen.PerformClick()
+                          t.Close()
+                      End Sub)
+        Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
+        Assert.Equal({"Niet alle gegevens zijn ingevoerd!", "Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!"}, Messages.Take(2).ToArray())
+        Assert.StartsWith("Fout: Query-insert/update VvEAppartementen", Messages(2))
+        Assert.Equal("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages.Last())
+        Assert.DoesNotContain("Appartement index is toegevoegd aan het bestand.", Messages)
+        Assert.Equal("Bakker", Vve("SELECT Naam FROM VvEAppartementen WHERE Indexnummer = 'A02'").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub An_apartment_is_not_reported_added_when_the_backup_fails()
+        GeenBackup()
+        Start()
+        Handler = Bij(Sub(f)
+                          If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                              CType(f, WindowsApplication1.FormAppartementenLijst).ButtonToevoegen.PerformClick()
+                              f.Close()
+                              Exit Sub
+                          End If
+                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+                          t.TextBoxIndex.Text = "A01" : t.TextBoxNaam.Text = "Jansen" : t.TextBoxBestemming.Text = "Woning"
+                          t.TextBoxStemmen.Text = "1" : t.TextBoxBreukdeel.Text = "25"
+                          t.ButtonToevoegen.PerformClick()
+                          t.Close()
+                      End Sub)
+        Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
+        Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
+        Assert.Equal(0, Vve("SELECT * FROM VvEAppartementen").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub An_allocation_key_is_added_and_changed_with_the_sum_of_its_shares()
+        Appartementen()
+        Start()
+        Dim lijst As WindowsApplication1.FormVerdeelsleutels = Nothing
+        Handler = Bij(Sub(f)
+                          If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
+                              lijst = CType(f, WindowsApplication1.FormVerdeelsleutels)
+                              lijst.ButtonNieuw.PerformClick()
+                              Assert.Equal({"A", "Lift", "65", "A01;A03:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+                              KiesRij(lijst.DataGridViewVs, 0)
+                              lijst.ButtonWijzigen.PerformClick()
+                              Assert.False(lijst.ButtonWijzigen.Enabled)
+                              f.Close()
+                          ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
+                              Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
+                              n.TextBoxOmschrijving.Text = "Lift"
+                              n.ListBoxAppIndex.SetSelected(0, True)
+                              n.ListBoxAppIndex.SetSelected(2, True)
+                              n.OK_Button.PerformClick()
+                          Else
+                              Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
+                              Assert.Equal("Lift", w.TextBoxOmschrijving.Text)
+                              w.TextBoxOmschrijving.Text = "Lift en trap"
+                              w.ButtonAppIndex.PerformClick()
+                              w.ListBoxAppIndex.SetSelected(0, True)
+                              w.ListBoxAppIndex.SetSelected(1, True)
+                              w.OK_Button.PerformClick()
+                          End If
+                      End Sub)
+        Menu(Function() Program.FormMain.VerdeelsleutelsToolStripMenuItem)
+        Assert.Equal({"De nieuwe verdeelsleutel is opgeslagen.", "De wijzigingen zijn opgeslagen."}, Messages.ToArray())
+        Assert.Equal({"A", "Lift en trap", "60", "A01;A02:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub An_allocation_key_is_not_reported_saved_when_its_backup_or_its_update_fails()
+        Appartementen()
+        Vve("INSERT INTO VvEVerdeelsleutels VALUES ('A','Lift',25,'A01:')")
+        Vve("CREATE TRIGGER weiger BEFORE UPDATE ON VvEVerdeelsleutels BEGIN SELECT RAISE(ABORT, 'geweigerd'); END")
+        Start()
+        Handler = Bij(Sub(f)
+                          If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
+                              Dim l = CType(f, WindowsApplication1.FormVerdeelsleutels)
+                              KiesRij(l.DataGridViewVs, 0)
+                              l.ButtonWijzigen.PerformClick()
+                              GeenBackup()
+                              l.ButtonNieuw.PerformClick()
+                              f.Close()
+                          ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
+                              Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
+                              n.TextBoxOmschrijving.Text = "Dak"
+                              n.ListBoxAppIndex.SetSelected(1, True)
+                              n.OK_Button.PerformClick()
+                              n.Cancel_Button.PerformClick()
+                          Else
+                              Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
+                              w.TextBoxOmschrijving.Text = "Lift en trap"
+                              w.OK_Button.PerformClick()
+                          End If
+                      End Sub)
+        Menu(Function() Program.FormMain.VerdeelsleutelsToolStripMenuItem)
+        Assert.Contains("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages)
+        Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
+        Assert.DoesNotContain(Messages, Function(m) m.Contains("opgeslagen"))
+        Assert.Equal({"A", "Lift", "25", "A01:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(v) v.ToString).ToArray())
+    End Sub
+
+    Private Shared Sub VulRekening(ByVal b As WindowsApplication1.FormBankrekeningen, ByVal soort As String, ByVal naam As String, ByVal iban As String)
+        b.ComboBoxRekSoort.SelectedItem = soort
+        b.TextBoxNaam.Text = naam
+        b.TextBoxTNV.Text = "VvE De Linde"
+        b.TextBoxPlaats.Text = "Utrecht"
+        b.TextBoxBIC.Text = "INGBNL2A"
+        b.TextBoxRekNummer.Text = iban
+        b.ButtonOpslaan.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub A_bank_account_is_added_with_its_ledger_account_and_deleted()
+        MaakJaar("2025")
+        Start("2025")
+        Handler = Bij(Sub(f)
+                          Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
+                          VulRekening(b, "Betaalrekening", "ING", "NL01INGB0001234567")
+                          VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
+                          Assert.Equal("1121 - ABN Bankrekening NL02ABNA0001234567", Vve("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows(0)(0))
+                          Assert.Equal("1121 - ABN Bankrekening NL02ABNA0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows(0)(0))
+                          Assert.Equal("1120 - ING Betaalrekening NL01INGB0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1120'").Rows(0)(0))
+                          KiesRij(b.DataGridViewBank, 1)
+                          b.ButtonVerwijderen.PerformClick()
+                          b.Close()
+                      End Sub)
+        Menu(Function() Program.FormMain.BankrekeningenToolStripMenuItem)
+        Assert.Equal({"Nieuwe Betaalrekening gegevens zijn opgeslagen en verwerkt.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt.",
+                      "U staat op het punt deze Bankrekening te verwijderen. Doorgaan?", "De Bankrekening is verwijderd uit het bestand."}, Messages.ToArray())
+        Assert.Equal({"ING|VvE De Linde|Utrecht|INGBNL2ANL01INGB0001234567|Betaalrekening|1120"},
+                     Vve("SELECT Banknaam || '|' || Tnv || '|' || Plaats || '|' || Rekeningnummer || '|' || SoortRekening || '|' || gbrB FROM VvEBankrekeningen").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Assert.Equal(0, Vve("SELECT * FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows.Count)
+        Assert.Equal(0, Year("2025", "SELECT * FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows.Count)
+        Assert.Equal("1121 - Bankrekening", Vve("SELECT RekeningNaam FROM Grootboektabel WHERE RekeningNummer = '1121'").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub A_bank_account_is_refused_with_an_empty_field_and_saved_where_its_ledger_row_is_left_in_the_year()
+        MaakJaar("2025")
+        Vve("INSERT INTO VvEBankrekeningen (Banknaam, Tnv, Plaats, Rekeningnummer, SoortRekening, gbrB) VALUES ('ING','VvE','Utrecht','INGBNL2ANL01INGB0001234567','Betaalrekening','1120')")
+        Year("2025", "INSERT INTO GBRekeningen VALUES ('1121','1121 - Bankrekening',0,0,'Balans',0)")
+        Start("2025")
+        Handler = Bij(Sub(f)
+                          Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
+                          VulRekening(b, "Bankrekening", "", "NL02ABNA0001234567")
+                          VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
+                          b.Close()
+                      End Sub)
+        Menu(Function() Program.FormMain.BankrekeningenToolStripMenuItem)
+        Assert.Equal({"Niet alle gegevens zijn ingevuld! Probeer het opnieuw.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt."}, Messages.ToArray())
+        Assert.Equal("ABN", Vve("SELECT Banknaam FROM VvEBankrekeningen WHERE gbrB = '1121'").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub A_transfer_is_entered_and_processed_into_register_service_costs_and_relations()
+        Appartementen()
+        Vve("INSERT INTO Relaties (Categorie, Debiteur, CompositNaam) VALUES ('App. Eigenaar','ja','Jansen'), ('Overig','nee','De Vries'), ('Notaris','nee','Notaris Smit')")
+        Vve("INSERT INTO Eigenaarregister (Appartement, Eigenaar, Begindatum, Einddatum) VALUES " &
+            "('A01 - Jansen - Woning','Pietersen','01-01-2010','01-01-2020'), ('A01 - Jansen - Woning','Jansen','01-01-2020','00-00-0000')")
+        For Each jaar In {"2025", "2026"}
+            MaakJaar(jaar)
+            Year(jaar, "INSERT INTO Servicekosten (Appartement, Eigenaar, Bijdrage) VALUES ('A01 - Jansen - Woning','Jansen',50), ('A02 - Bakker - Woning','Bakker',60)")
+            Year(jaar, "INSERT INTO Voorschot (Relatie, Bedrag, Omschrijving, GBR) VALUES ('Jansen',100,'Dak','8010')")
+        Next
+        Start("2025")
+        Handler = Bij(Sub(f)
+                          Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
+                          o.ComboBoxVerkoper.SelectedItem = "Jansen"
+                          o.ListBox1.SetSelected(0, True)
+                          o.MaskedTextBoxDatum.Text = "15-03-2025"
+                          o.ComboBoxKoper.SelectedItem = "De Vries"
+                          o.ButtonOpslaan.PerformClick()
+                          o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
+                          o.ButtonOpslaan.PerformClick()
+                          KiesRij(o.DataGridViewOverdracht, 0)
+                          o.CheckBox1.Checked = True
+                          o.ButtonVerwerken.PerformClick()
+                          o.Close()
+                      End Sub)
+        Menu(Function() Program.FormMain.EigendomsoverdrachtToolStripMenuItem)
+        Assert.Equal("Er is geen notaris gekozen voor deze overdracht!", Messages(0))
+        Assert.StartsWith("De nieuwe overdracht gegevens zijn opgeslagen.", Messages(1))
+        Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(2))
+        Assert.Equal(3, Messages.Count)
+        Assert.Equal("15-03-2025|Jansen|De Vries|Notaris Smit|Verwerkt|A01:|ja", Vve("SELECT DatumOverdracht || '|' || Verkoper || '|' || Koper || '|' || Notaris || '|' || Status || '|' || AppIndex || '|' || AkteGepasseerd FROM Eigendomsoverdracht").Rows(0)(0))
+        Assert.Equal({"Pietersen 01-01-2010 01-01-2020", "Jansen 01-01-2020 15-03-2025", "De Vries 15-03-2025 00-00-0000"},
+                     Vve("SELECT Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister WHERE Appartement = 'A01 - Jansen - Woning' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        For Each jaar In {"2025", "2026"}
+            Assert.Equal({"De Vries", "Bakker"}, Year(jaar, "SELECT Eigenaar FROM Servicekosten ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+            Assert.Equal("De Vries", Year(jaar, "SELECT Relatie FROM Voorschot").Rows(0)(0))
+        Next
+        Assert.Equal({"Jansen Overig nee", "De Vries App. Eigenaar ja"},
+                     Vve("SELECT CompositNaam || ' ' || Categorie || ' ' || Debiteur FROM Relaties WHERE Categorie <> 'Notaris' ORDER BY Relatienummer").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+    End Sub
+End Class
