@@ -290,7 +290,7 @@ Public Class VvEGegevensTests
     End Sub
 
     <Fact>
-    Public Sub A_bank_account_is_added_with_its_ledger_account_and_deleted()
+    Public Sub A_bank_account_is_added_with_its_ledger_account_changed_and_deleted()
         MaakJaar("2025")
         Start("2025")
         Handler = Bij(Sub(f)
@@ -301,11 +301,17 @@ Public Class VvEGegevensTests
                           Assert.Equal("1121 - ABN Bankrekening NL02ABNA0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows(0)(0))
                           Assert.Equal("1120 - ING Betaalrekening NL01INGB0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1120'").Rows(0)(0))
                           KiesRij(b.DataGridViewBank, 1)
+                          b.TextBoxNaam.Text = "ABN AMRO"
+                          b.ButtonWijzigen.PerformClick()
+                          Assert.Equal("1121 - ABN AMRO Bankrekening NL02ABNA0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows(0)(0))
+                          Assert.Equal("1121 - ABN AMRO Bankrekening NL02ABNA0001234567", Vve("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows(0)(0))
+                          Assert.Equal("ABN AMRO", Vve("SELECT Banknaam FROM VvEBankrekeningen WHERE gbrB = '1121'").Rows(0)(0))
+                          KiesRij(b.DataGridViewBank, 1)
                           b.ButtonVerwijderen.PerformClick()
                           b.Close()
                       End Sub)
         Menu(Function() Program.FormMain.BankrekeningenToolStripMenuItem)
-        Assert.Equal({"Nieuwe Betaalrekening gegevens zijn opgeslagen en verwerkt.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt.",
+        Assert.Equal({"Nieuwe Betaalrekening gegevens zijn opgeslagen en verwerkt.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt.", "Gegevens zijn gewijzigd.",
                       "U staat op het punt deze Bankrekening te verwijderen. Doorgaan?", "De Bankrekening is verwijderd uit het bestand."}, Messages.ToArray())
         Assert.Equal({"ING|VvE De Linde|Utrecht|INGBNL2ANL01INGB0001234567|Betaalrekening|1120"},
                      Vve("SELECT Banknaam || '|' || Tnv || '|' || Plaats || '|' || Rekeningnummer || '|' || SoortRekening || '|' || gbrB FROM VvEBankrekeningen").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
@@ -332,7 +338,7 @@ Public Class VvEGegevensTests
     End Sub
 
     <Fact>
-    Public Sub A_transfer_is_entered_and_processed_into_register_service_costs_and_relations()
+    Public Sub A_transfer_is_entered_changed_and_processed_into_register_service_costs_and_relations()
         Appartementen()
         Vve("INSERT INTO Relaties (Categorie, Debiteur, CompositNaam) VALUES ('App. Eigenaar','ja','Jansen'), ('Overig','nee','De Vries'), ('Notaris','nee','Notaris Smit')")
         Vve("INSERT INTO Eigenaarregister (Appartement, Eigenaar, Begindatum, Einddatum) VALUES " &
@@ -347,11 +353,14 @@ Public Class VvEGegevensTests
                           Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
                           o.ComboBoxVerkoper.SelectedItem = "Jansen"
                           o.ListBox1.SetSelected(0, True)
-                          o.MaskedTextBoxDatum.Text = "15-03-2025"
+                          o.MaskedTextBoxDatum.Text = "14-03-2025"
                           o.ComboBoxKoper.SelectedItem = "De Vries"
                           o.ButtonOpslaan.PerformClick()
                           o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
                           o.ButtonOpslaan.PerformClick()
+                          KiesRij(o.DataGridViewOverdracht, 0)
+                          o.MaskedTextBoxDatum.Text = "15-03-2025"
+                          o.ButtonWijzigen.PerformClick()
                           KiesRij(o.DataGridViewOverdracht, 0)
                           o.CheckBox1.Checked = True
                           o.ButtonVerwerken.PerformClick()
@@ -360,8 +369,9 @@ Public Class VvEGegevensTests
         Menu(Function() Program.FormMain.EigendomsoverdrachtToolStripMenuItem)
         Assert.Equal("Er is geen notaris gekozen voor deze overdracht!", Messages(0))
         Assert.StartsWith("De nieuwe overdracht gegevens zijn opgeslagen.", Messages(1))
-        Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(2))
-        Assert.Equal(3, Messages.Count)
+        Assert.Equal("De wijzigingen zijn opgeslagen.", Messages(2))
+        Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(3))
+        Assert.Equal(4, Messages.Count)
         Assert.Equal("15-03-2025|Jansen|De Vries|Notaris Smit|Verwerkt|A01:|ja", Vve("SELECT DatumOverdracht || '|' || Verkoper || '|' || Koper || '|' || Notaris || '|' || Status || '|' || AppIndex || '|' || AkteGepasseerd FROM Eigendomsoverdracht").Rows(0)(0))
         Assert.Equal({"Pietersen 01-01-2010 01-01-2020", "Jansen 01-01-2020 15-03-2025", "De Vries 15-03-2025 00-00-0000"},
                      Vve("SELECT Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister WHERE Appartement = 'A01 - Jansen - Woning' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
