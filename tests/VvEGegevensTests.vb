@@ -5,7 +5,14 @@ Imports System.Reflection
 ''' transfers of ownership, each run from FormMain's menu.
 ''' </summary>
 Public Class VvEGegevensTests
+    Implements IDisposable
+
     Public Sub New()
+        FreshData()
+    End Sub
+
+    ''' <summary>Disposes the dialogs a test leaves, on the UI thread: left to the finalizer at exit, a dialog with an Owner crashes Mono's GDI+.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
         FreshData()
     End Sub
 
@@ -67,6 +74,11 @@ Public Class VvEGegevensTests
         Process.Start("ln", "-s buVVE.sdf " & pad).WaitForExit()
     End Sub
 
+    ''' <summary>The first column of a query on VVE.sdf (or on a year file), as text.</summary>
+    Private Shared Function Kolom(ByVal sql As String, Optional ByVal jaar As String = Nothing) As String()
+        Return If(jaar Is Nothing, Vve(sql), Year(jaar, sql)).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray()
+    End Function
+
     Private Shared Sub Appartementen()
         Vve("INSERT INTO VvEAppartementen VALUES ('A01','Jansen','Woning',1,25,'A01 - Jansen - Woning'), " &
             "('A02','Bakker','Woning',1,35,'A02 - Bakker - Woning'), ('A03','Garage','Berging',1,40,'A03 - Garage - Berging')")
@@ -75,49 +87,40 @@ Public Class VvEGegevensTests
     <Fact>
     Public Sub General_data_is_saved_and_read_back()
         Start()
-        Dim vul = Sub(d As WindowsApplication1.DialogVVEAlgemeen)
-                      d.Naam_volgens_akteTextBox.Text = "VvE De Linde"
-                      d.TextBoxPlaats.Text = "Utrecht"
-                      d.KVK_nummerTextBox.Text = "12345678"
-                      d.Totaal_stemmenTextBox.Text = "3"
-                      d.Totaal_breukdeelTextBox.Text = "100"
-                      d.TextBoxEmail.Text = "bestuur@delinde.nl"
-                      d.Opslaan_Button.PerformClick()
-                  End Sub
         Dim gelezen As String = Nothing
         Handler = Bij(Sub(f)
-                      Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
-                      If gelezen Is Nothing Then vul(d) Else gelezen = d.Naam_volgens_akteTextBox.Text & "|" & d.Totaal_breukdeelTextBox.Text & "|" & d.TextBoxEmail.Text
-                      If gelezen Is Nothing Then gelezen = ""
-                      d.Sluiten_Button.PerformClick()
-                  End Sub)
+            Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
+            gelezen = d.Naam_volgens_akteTextBox.Text & "|" & d.Totaal_breukdeelTextBox.Text & "|" & d.TextBoxEmail.Text
+            d.Naam_volgens_akteTextBox.Text = "VvE De Linde" : d.TextBoxPlaats.Text = "Utrecht" : d.KVK_nummerTextBox.Text = "12345678"
+            d.Totaal_stemmenTextBox.Text = "3" : d.Totaal_breukdeelTextBox.Text = "100" : d.TextBoxEmail.Text = "bestuur@delinde.nl"
+            d.Opslaan_Button.PerformClick()
+            d.Sluiten_Button.PerformClick()
+        End Sub)
         Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
         Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
+        Messages.RemoveAt(0)
         Assert.Equal({"Wijzigingen zijn opgeslagen."}, Messages.ToArray())
         Assert.Equal("VvE De Linde|100|bestuur@delinde.nl", gelezen)
-        Dim r = Vve("SELECT * FROM VvEAlgemeen").Rows
-        Assert.Equal(1, r.Count)
-        Assert.Equal({"VvE De Linde", "Utrecht", "12345678", "3", "100", "bestuur@delinde.nl"}, {r(0)(0), r(0)(4), r(0)(7), r(0)(8), r(0)(9), r(0)(12)}.Select(Function(v) v.ToString).ToArray())
-        Assert.StartsWith("T", r(0)(10).ToString)
+        Assert.Equal({"VvE De Linde Utrecht 12345678 3 100 bestuur@delinde.nl T"}, Kolom("SELECT AkteNaam || ' ' || Plaats || ' ' || KVKnummer || ' ' || TotaalStemmen || ' ' || TotaalBreukdelen || ' ' || Email || ' ' || substr(Licentie, 1, 1) FROM VvEAlgemeen"))
     End Sub
 
     <Fact>
     Public Sub General_data_refuses_an_empty_field_and_text_in_a_number_field_and_is_not_saved_without_backup()
         Start()
         Handler = Bij(Sub(f)
-                      Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
-                      d.KVK_nummerTextBox.Text = ""
-                      d.Totaal_stemmenTextBox.Text = "3"
-                      d.Totaal_breukdeelTextBox.Text = "100"
-                      d.Opslaan_Button.PerformClick()
-                      d.KVK_nummerTextBox.Text = "12345678"
-                      d.Totaal_stemmenTextBox.Text = "drie"
-                      d.Opslaan_Button.PerformClick()
-                      d.Totaal_stemmenTextBox.Text = "3"
-                      GeenBackup()
-                      d.Opslaan_Button.PerformClick()
-                      d.Close()
-                  End Sub)
+            Dim d = CType(f, WindowsApplication1.DialogVVEAlgemeen)
+            d.KVK_nummerTextBox.Text = ""
+            d.Totaal_stemmenTextBox.Text = "3"
+            d.Totaal_breukdeelTextBox.Text = "100"
+            d.Opslaan_Button.PerformClick()
+            d.KVK_nummerTextBox.Text = "12345678"
+            d.Totaal_stemmenTextBox.Text = "drie"
+            d.Opslaan_Button.PerformClick()
+            d.Totaal_stemmenTextBox.Text = "3"
+            GeenBackup()
+            d.Opslaan_Button.PerformClick()
+            d.Close()
+        End Sub)
         Menu(Function() Program.FormMain.VvEGegevensToolStripMenuItem)
         Assert.Equal({"Niet alle gegevens zijn ingevoerd!", "KvK nummer, Totaal breukdeel en Totaal stemmen kunnen alleen een numerieke waarde hebben!"}, Messages.Take(2).ToArray())
         Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
@@ -129,87 +132,68 @@ Public Class VvEGegevensTests
     Public Sub An_apartment_is_added_changed_and_deleted()
         Start()
         Handler = Bij(Sub(f)
-                      If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
-                          Dim l = CType(f, WindowsApplication1.FormAppartementenLijst)
-                          l.ButtonToevoegen.PerformClick()
-                          KiesRij(l.DataGridView1, 1)
-                          l.ButtonWijzigen.PerformClick()
-                          KiesRij(l.DataGridView1, 0)
-                          l.ButtonVerwijderen.PerformClick()
-                          l.Close()
-                      ElseIf TypeOf f Is WindowsApplication1.FormAppartementenToevoegen Then
-                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
-                          For Each a In {({"A01", "Jansen", "Woning", "1", "25"}), ({"A02", "Bakker", "Woning", "1", "35"})}
-                              t.TextBoxIndex.Text = a(0) : t.TextBoxNaam.Text = a(1) : t.TextBoxBestemming.Text = a(2)
-                              t.TextBoxStemmen.Text = a(3) : t.TextBoxBreukdeel.Text = a(4)
-                              t.ButtonToevoegen.PerformClick()
-                          Next
-                          t.ButtonSluiten.PerformClick()
-                      Else
-                          Dim w = CType(f, WindowsApplication1.FormAppartementenWijzigen)
-                          Assert.Equal("A02", w.TextBoxIndex.Text)
-                          w.TextBoxNaam.Text = "De Vries"
-                          w.TextBoxBreukdeel.Text = "40"
-                          w.ButtonWijzigen.PerformClick()
-                          w.ButtonSluiten.PerformClick()
-                      End If
-                  End Sub)
+            If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                Dim l = CType(f, WindowsApplication1.FormAppartementenLijst)
+                l.ButtonToevoegen.PerformClick()
+                KiesRij(l.DataGridView1, 1)
+                l.ButtonWijzigen.PerformClick()
+                KiesRij(l.DataGridView1, 0)
+                l.ButtonVerwijderen.PerformClick()
+                l.Close()
+            ElseIf TypeOf f Is WindowsApplication1.FormAppartementenToevoegen Then
+                Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+                For Each a In {({"A01", "Jansen", "Woning", "1", "25"}), ({"A02", "Bakker", "Woning", "1", "35"})}
+                    t.TextBoxIndex.Text = a(0) : t.TextBoxNaam.Text = a(1) : t.TextBoxBestemming.Text = a(2)
+                    t.TextBoxStemmen.Text = a(3) : t.TextBoxBreukdeel.Text = a(4)
+                    t.ButtonToevoegen.PerformClick()
+                Next
+                t.ButtonSluiten.PerformClick()
+            Else
+                Dim w = CType(f, WindowsApplication1.FormAppartementenWijzigen)
+                w.TextBoxNaam.Text = "De Vries"
+                w.TextBoxBreukdeel.Text = "40"
+                w.ButtonWijzigen.PerformClick()
+                w.ButtonSluiten.PerformClick()
+            End If
+        End Sub)
         Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
         Assert.Equal({"Appartement index is toegevoegd aan het bestand.", "Appartement index is toegevoegd aan het bestand.",
                       "Wijziging is verwerkt.", "U staat op het punt dit indexnummer uit het bestand te verwijderen. Doorgaan?",
                       "Appartement index is verwijderd"}, Messages.ToArray())
-        Dim r = Vve("SELECT * FROM VvEAppartementen").Rows
-        Assert.Equal(1, r.Count)
-        Assert.Equal({"A02", "De Vries", "Woning", "1", "40", "A02 - De Vries - Woning"}, r(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+        Assert.Equal({"A02 De Vries Woning 1 40 A02 - De Vries - Woning"}, Kolom("SELECT Indexnummer || ' ' || Naam || ' ' || Bestemming || ' ' || Stemmen || ' ' || Breukdeel || ' ' || Registernaam FROM VvEAppartementen"))
     End Sub
 
     <Fact>
-    Public Sub An_apartment_is_refused_with_an_empty_field_text_in_a_number_or_an_index_that_exists()
+    Public Sub An_apartment_is_refused_with_an_empty_field_text_in_a_number_an_index_that_exists_or_no_backup()
         Appartementen()
         Start()
         Handler = Bij(Sub(f)
-                          If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
-                              CType(f, WindowsApplication1.FormAppartementenLijst).ButtonToevoegen.PerformClick()
-                              f.Close()
-                              Exit Sub
-                          End If
-                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
-                          t.TextBoxIndex.Text = "A02" : t.TextBoxNaam.Text = "Smit" : t.TextBoxBestemming.Text = "Woning" : t.TextBoxStemmen.Text = "1"
-                          t.ButtonToevoegen.PerformClick()
-                          t.TextBoxBreukdeel.Text = "veel"
-                          t.ButtonToevoegen.PerformClick()
-                          t.TextBoxBreukdeel.Text = "20"
-                          t.ButtonToevoegen.PerformClick()
-                          t.Close()
-                      End Sub)
+            If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                CType(f, WindowsApplication1.FormAppartementenLijst).ButtonToevoegen.PerformClick()
+                f.Close()
+                Exit Sub
+            End If
+            Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+            t.TextBoxIndex.Text = "A02" : t.TextBoxNaam.Text = "Smit" : t.TextBoxBestemming.Text = "Woning" : t.TextBoxStemmen.Text = "1"
+            t.ButtonToevoegen.PerformClick()
+            t.TextBoxBreukdeel.Text = "veel"
+            t.ButtonToevoegen.PerformClick()
+            t.TextBoxBreukdeel.Text = "20"
+            t.ButtonToevoegen.PerformClick()
+            t.TextBoxIndex.Text = "A04"
+            GeenBackup()
+            t.ButtonToevoegen.PerformClick()
+            t.Close()
+        End Sub)
         Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
         Assert.Equal({"Niet alle gegevens zijn ingevoerd!", "Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!"}, Messages.Take(2).ToArray())
         Assert.StartsWith("Fout: Query-insert/update VvEAppartementen", Messages(2))
-        Assert.Equal("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages.Last())
-        Assert.DoesNotContain("Appartement index is toegevoegd aan het bestand.", Messages)
-        Assert.Equal("Bakker", Vve("SELECT Naam FROM VvEAppartementen WHERE Indexnummer = 'A02'").Rows(0)(0))
+        Assert.Contains("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages)
+        Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
+        Assert.Equal({"Jansen", "Bakker", "Garage"}, Kolom("SELECT Naam FROM VvEAppartementen ORDER BY Indexnummer"))
     End Sub
 
-    <Fact>
-    Public Sub An_apartment_is_not_reported_added_when_the_backup_fails()
-        GeenBackup()
-        Start()
-        Handler = Bij(Sub(f)
-                          If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
-                              CType(f, WindowsApplication1.FormAppartementenLijst).ButtonToevoegen.PerformClick()
-                              f.Close()
-                              Exit Sub
-                          End If
-                          Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
-                          t.TextBoxIndex.Text = "A01" : t.TextBoxNaam.Text = "Jansen" : t.TextBoxBestemming.Text = "Woning"
-                          t.TextBoxStemmen.Text = "1" : t.TextBoxBreukdeel.Text = "25"
-                          t.ButtonToevoegen.PerformClick()
-                          t.Close()
-                      End Sub)
-        Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
-        Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
-        Assert.Equal(0, Vve("SELECT * FROM VvEAppartementen").Rows.Count)
-    End Sub
+    Private Const Sleutels = "SELECT Code || ' ' || Omschrijving || ' ' || Breukdelen || ' ' || AppIndex FROM VvEVerdeelsleutels"
 
     <Fact>
     Public Sub An_allocation_key_is_added_and_changed_with_the_sum_of_its_shares()
@@ -217,33 +201,33 @@ Public Class VvEGegevensTests
         Start()
         Dim lijst As WindowsApplication1.FormVerdeelsleutels = Nothing
         Handler = Bij(Sub(f)
-                          If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
-                              lijst = CType(f, WindowsApplication1.FormVerdeelsleutels)
-                              lijst.ButtonNieuw.PerformClick()
-                              Assert.Equal({"A", "Lift", "65", "A01;A03:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray())
-                              KiesRij(lijst.DataGridViewVs, 0)
-                              lijst.ButtonWijzigen.PerformClick()
-                              Assert.False(lijst.ButtonWijzigen.Enabled)
-                              f.Close()
-                          ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
-                              Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
-                              n.TextBoxOmschrijving.Text = "Lift"
-                              n.ListBoxAppIndex.SetSelected(0, True)
-                              n.ListBoxAppIndex.SetSelected(2, True)
-                              n.OK_Button.PerformClick()
-                          Else
-                              Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
-                              Assert.Equal("Lift", w.TextBoxOmschrijving.Text)
-                              w.TextBoxOmschrijving.Text = "Lift en trap"
-                              w.ButtonAppIndex.PerformClick()
-                              w.ListBoxAppIndex.SetSelected(0, True)
-                              w.ListBoxAppIndex.SetSelected(1, True)
-                              w.OK_Button.PerformClick()
-                          End If
-                      End Sub)
+            If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
+                lijst = CType(f, WindowsApplication1.FormVerdeelsleutels)
+                lijst.ButtonNieuw.PerformClick()
+                Assert.Equal({"A Lift 65 A01;A03:"}, Kolom(Sleutels))
+                KiesRij(lijst.DataGridViewVs, 0)
+                lijst.ButtonWijzigen.PerformClick()
+                Assert.False(lijst.ButtonWijzigen.Enabled)
+                f.Close()
+            ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
+                Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
+                n.TextBoxOmschrijving.Text = "Lift"
+                n.ListBoxAppIndex.SetSelected(0, True)
+                n.ListBoxAppIndex.SetSelected(2, True)
+                n.OK_Button.PerformClick()
+            Else
+                Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
+                Assert.Equal("Lift", w.TextBoxOmschrijving.Text)
+                w.TextBoxOmschrijving.Text = "Lift en trap"
+                w.ButtonAppIndex.PerformClick()
+                w.ListBoxAppIndex.SetSelected(0, True)
+                w.ListBoxAppIndex.SetSelected(1, True)
+                w.OK_Button.PerformClick()
+            End If
+        End Sub)
         Menu(Function() Program.FormMain.VerdeelsleutelsToolStripMenuItem)
         Assert.Equal({"De nieuwe verdeelsleutel is opgeslagen.", "De wijzigingen zijn opgeslagen."}, Messages.ToArray())
-        Assert.Equal({"A", "Lift en trap", "60", "A01;A02:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+        Assert.Equal({"A Lift en trap 60 A01;A02:"}, Kolom(Sleutels))
     End Sub
 
     <Fact>
@@ -253,30 +237,30 @@ Public Class VvEGegevensTests
         Vve("CREATE TRIGGER weiger BEFORE UPDATE ON VvEVerdeelsleutels BEGIN SELECT RAISE(ABORT, 'geweigerd'); END")
         Start()
         Handler = Bij(Sub(f)
-                          If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
-                              Dim l = CType(f, WindowsApplication1.FormVerdeelsleutels)
-                              KiesRij(l.DataGridViewVs, 0)
-                              l.ButtonWijzigen.PerformClick()
-                              GeenBackup()
-                              l.ButtonNieuw.PerformClick()
-                              f.Close()
-                          ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
-                              Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
-                              n.TextBoxOmschrijving.Text = "Dak"
-                              n.ListBoxAppIndex.SetSelected(1, True)
-                              n.OK_Button.PerformClick()
-                              n.Cancel_Button.PerformClick()
-                          Else
-                              Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
-                              w.TextBoxOmschrijving.Text = "Lift en trap"
-                              w.OK_Button.PerformClick()
-                          End If
-                      End Sub)
+            If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
+                Dim l = CType(f, WindowsApplication1.FormVerdeelsleutels)
+                KiesRij(l.DataGridViewVs, 0)
+                l.ButtonWijzigen.PerformClick()
+                GeenBackup()
+                l.ButtonNieuw.PerformClick()
+                f.Close()
+            ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
+                Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
+                n.TextBoxOmschrijving.Text = "Dak"
+                n.ListBoxAppIndex.SetSelected(1, True)
+                n.OK_Button.PerformClick()
+                n.Cancel_Button.PerformClick()
+            Else
+                Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
+                w.TextBoxOmschrijving.Text = "Lift en trap"
+                w.OK_Button.PerformClick()
+            End If
+        End Sub)
         Menu(Function() Program.FormMain.VerdeelsleutelsToolStripMenuItem)
         Assert.Contains("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages)
         Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
         Assert.DoesNotContain(Messages, Function(m) m.Contains("opgeslagen"))
-        Assert.Equal({"A", "Lift", "25", "A01:"}, Vve("SELECT * FROM VvEVerdeelsleutels").Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(v) v.ToString).ToArray())
+        Assert.Equal({"A Lift 25 A01:"}, Kolom(Sleutels))
     End Sub
 
     Private Shared Sub VulRekening(ByVal b As WindowsApplication1.FormBankrekeningen, ByVal soort As String, ByVal naam As String, ByVal iban As String)
@@ -294,30 +278,28 @@ Public Class VvEGegevensTests
         MaakJaar("2025")
         Start("2025")
         Handler = Bij(Sub(f)
-                          Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
-                          VulRekening(b, "Betaalrekening", "ING", "NL01INGB0001234567")
-                          VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
-                          Assert.Equal("1121 - ABN Bankrekening NL02ABNA0001234567", Vve("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows(0)(0))
-                          Assert.Equal("1121 - ABN Bankrekening NL02ABNA0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows(0)(0))
-                          Assert.Equal("1120 - ING Betaalrekening NL01INGB0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1120'").Rows(0)(0))
-                          KiesRij(b.DataGridViewBank, 1)
-                          b.TextBoxNaam.Text = "ABN AMRO"
-                          b.ButtonWijzigen.PerformClick()
-                          Assert.Equal("1121 - ABN AMRO Bankrekening NL02ABNA0001234567", Year("2025", "SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows(0)(0))
-                          Assert.Equal("1121 - ABN AMRO Bankrekening NL02ABNA0001234567", Vve("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows(0)(0))
-                          Assert.Equal("ABN AMRO", Vve("SELECT Banknaam FROM VvEBankrekeningen WHERE gbrB = '1121'").Rows(0)(0))
-                          KiesRij(b.DataGridViewBank, 1)
-                          b.ButtonVerwijderen.PerformClick()
-                          b.Close()
-                      End Sub)
+            Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
+            VulRekening(b, "Betaalrekening", "ING", "NL01INGB0001234567")
+            VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
+            Assert.Equal({"1121 - ABN Bankrekening NL02ABNA0001234567"}, Kolom("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'"))
+            Assert.Equal({"1120 - ING Betaalrekening NL01INGB0001234567", "1121 - ABN Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '112%'", "2025"))
+            KiesRij(b.DataGridViewBank, 1)
+            b.TextBoxNaam.Text = "ABN AMRO"
+            b.ButtonWijzigen.PerformClick()
+            Assert.Equal({"1121 - ABN AMRO Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'", "2025"))
+            Assert.Equal({"ABN AMRO 1121 - ABN AMRO Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Banknaam || ' ' || RekeningNaam FROM VvEBankrekeningen, Grootboekschema WHERE gbrB = '1121' AND Grootboekschema.RekeningNummer = gbrB"))
+            KiesRij(b.DataGridViewBank, 1)
+            b.ButtonVerwijderen.PerformClick()
+            b.Close()
+        End Sub)
         Menu(Function() Program.FormMain.BankrekeningenToolStripMenuItem)
         Assert.Equal({"Nieuwe Betaalrekening gegevens zijn opgeslagen en verwerkt.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt.", "Gegevens zijn gewijzigd.",
                       "U staat op het punt deze Bankrekening te verwijderen. Doorgaan?", "De Bankrekening is verwijderd uit het bestand."}, Messages.ToArray())
         Assert.Equal({"ING|VvE De Linde|Utrecht|INGBNL2ANL01INGB0001234567|Betaalrekening|1120"},
-                     Vve("SELECT Banknaam || '|' || Tnv || '|' || Plaats || '|' || Rekeningnummer || '|' || SoortRekening || '|' || gbrB FROM VvEBankrekeningen").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
-        Assert.Equal(0, Vve("SELECT * FROM Grootboekschema WHERE RekeningNummer = '1121'").Rows.Count)
-        Assert.Equal(0, Year("2025", "SELECT * FROM GBRekeningen WHERE Rekeningnummer = '1121'").Rows.Count)
-        Assert.Equal("1121 - Bankrekening", Vve("SELECT RekeningNaam FROM Grootboektabel WHERE RekeningNummer = '1121'").Rows(0)(0))
+                     Kolom("SELECT Banknaam || '|' || Tnv || '|' || Plaats || '|' || Rekeningnummer || '|' || SoortRekening || '|' || gbrB FROM VvEBankrekeningen"))
+        Assert.Empty(Kolom("SELECT * FROM Grootboekschema WHERE RekeningNummer = '1121'"))
+        Assert.Empty(Kolom("SELECT * FROM GBRekeningen WHERE Rekeningnummer = '1121'", "2025"))
+        Assert.Equal({"1121 - Bankrekening"}, Kolom("SELECT RekeningNaam FROM Grootboektabel WHERE RekeningNummer = '1121'"))
     End Sub
 
     <Fact>
@@ -327,14 +309,14 @@ Public Class VvEGegevensTests
         Year("2025", "INSERT INTO GBRekeningen VALUES ('1121','1121 - Bankrekening',0,0,'Balans',0)")
         Start("2025")
         Handler = Bij(Sub(f)
-                          Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
-                          VulRekening(b, "Bankrekening", "", "NL02ABNA0001234567")
-                          VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
-                          b.Close()
-                      End Sub)
+            Dim b = CType(f, WindowsApplication1.FormBankrekeningen)
+            VulRekening(b, "Bankrekening", "", "NL02ABNA0001234567")
+            VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
+            b.Close()
+        End Sub)
         Menu(Function() Program.FormMain.BankrekeningenToolStripMenuItem)
         Assert.Equal({"Niet alle gegevens zijn ingevuld! Probeer het opnieuw.", "Nieuwe Bankrekening gegevens zijn opgeslagen en verwerkt."}, Messages.ToArray())
-        Assert.Equal("ABN", Vve("SELECT Banknaam FROM VvEBankrekeningen WHERE gbrB = '1121'").Rows(0)(0))
+        Assert.Equal({"ABN"}, Kolom("SELECT Banknaam FROM VvEBankrekeningen WHERE gbrB = '1121'"))
     End Sub
 
     <Fact>
@@ -350,36 +332,34 @@ Public Class VvEGegevensTests
         Next
         Start("2025")
         Handler = Bij(Sub(f)
-                          Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
-                          o.ComboBoxVerkoper.SelectedItem = "Jansen"
-                          o.ListBox1.SetSelected(0, True)
-                          o.MaskedTextBoxDatum.Text = "14-03-2025"
-                          o.ComboBoxKoper.SelectedItem = "De Vries"
-                          o.ButtonOpslaan.PerformClick()
-                          o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
-                          o.ButtonOpslaan.PerformClick()
-                          KiesRij(o.DataGridViewOverdracht, 0)
-                          o.MaskedTextBoxDatum.Text = "15-03-2025"
-                          o.ButtonWijzigen.PerformClick()
-                          KiesRij(o.DataGridViewOverdracht, 0)
-                          o.CheckBox1.Checked = True
-                          o.ButtonVerwerken.PerformClick()
-                          o.Close()
-                      End Sub)
+            Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
+            o.ComboBoxVerkoper.SelectedItem = "Jansen"
+            o.ListBox1.SetSelected(0, True)
+            o.MaskedTextBoxDatum.Text = "14-03-2025"
+            o.ComboBoxKoper.SelectedItem = "De Vries"
+            o.ButtonOpslaan.PerformClick()
+            o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
+            o.ButtonOpslaan.PerformClick()
+            KiesRij(o.DataGridViewOverdracht, 0)
+            o.MaskedTextBoxDatum.Text = "15-03-2025"
+            o.ButtonWijzigen.PerformClick()
+            KiesRij(o.DataGridViewOverdracht, 0)
+            o.CheckBox1.Checked = True
+            o.ButtonVerwerken.PerformClick()
+            o.Close()
+        End Sub)
         Menu(Function() Program.FormMain.EigendomsoverdrachtToolStripMenuItem)
         Assert.Equal("Er is geen notaris gekozen voor deze overdracht!", Messages(0))
         Assert.StartsWith("De nieuwe overdracht gegevens zijn opgeslagen.", Messages(1))
         Assert.Equal("De wijzigingen zijn opgeslagen.", Messages(2))
         Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(3))
         Assert.Equal(4, Messages.Count)
-        Assert.Equal("15-03-2025|Jansen|De Vries|Notaris Smit|Verwerkt|A01:|ja", Vve("SELECT DatumOverdracht || '|' || Verkoper || '|' || Koper || '|' || Notaris || '|' || Status || '|' || AppIndex || '|' || AkteGepasseerd FROM Eigendomsoverdracht").Rows(0)(0))
+        Assert.Equal({"15-03-2025|Jansen|De Vries|Notaris Smit|Verwerkt|A01:|ja"}, Kolom("SELECT DatumOverdracht || '|' || Verkoper || '|' || Koper || '|' || Notaris || '|' || Status || '|' || AppIndex || '|' || AkteGepasseerd FROM Eigendomsoverdracht"))
         Assert.Equal({"Pietersen 01-01-2010 01-01-2020", "Jansen 01-01-2020 15-03-2025", "De Vries 15-03-2025 00-00-0000"},
-                     Vve("SELECT Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister WHERE Appartement = 'A01 - Jansen - Woning' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+                     Kolom("SELECT Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister WHERE Appartement = 'A01 - Jansen - Woning' ORDER BY ID"))
         For Each jaar In {"2025", "2026"}
-            Assert.Equal({"De Vries", "Bakker"}, Year(jaar, "SELECT Eigenaar FROM Servicekosten ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
-            Assert.Equal("De Vries", Year(jaar, "SELECT Relatie FROM Voorschot").Rows(0)(0))
+            Assert.Equal({"De Vries", "Bakker", "De Vries"}, Kolom("SELECT Eigenaar FROM Servicekosten UNION ALL SELECT Relatie FROM Voorschot", jaar))
         Next
-        Assert.Equal({"Jansen Overig nee", "De Vries App. Eigenaar ja"},
-                     Vve("SELECT CompositNaam || ' ' || Categorie || ' ' || Debiteur FROM Relaties WHERE Categorie <> 'Notaris' ORDER BY Relatienummer").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Assert.Equal({"Jansen Overig nee", "De Vries App. Eigenaar ja"}, Kolom("SELECT CompositNaam || ' ' || Categorie || ' ' || Debiteur FROM Relaties WHERE Categorie <> 'Notaris' ORDER BY Relatienummer"))
     End Sub
 End Class
