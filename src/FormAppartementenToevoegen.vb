@@ -1,8 +1,8 @@
 Public Class FormAppartementenToevoegen
 
     ''' <summary>
-    ''' Set to False by insert_appartement when the input is rejected or the backup fails. The click handler reads it
-    ''' and sets it back to True.
+    ''' Set to False by insert_appartement when the input is rejected or the backup fails. The
+    ''' click handler reads it and sets it back to True.
     ''' </summary>
     Dim invoer As Boolean = True
 
