@@ -810,10 +810,9 @@ Public Class FormEigendomsoverdracht
         Try
             aantal = ListBox1.Items.Count
             GetConnectionVVE()
-            ' Ends the current ownership of each listed apartment at the transfer date from grid
-            ' column 1; earlier owners' rows keep their end date. The list holds the Registernaam
-            ' values loaded when the row was selected.
-            sqlcmdtext = "UPDATE Eigenaarregister SET Einddatum = @0 WHERE Appartement = @1 AND Einddatum = '00-00-0000'"
+            ' Ends the ownership of each listed apartment at the transfer date from grid column 1.
+            ' The list holds the Registernaam values loaded when the row was selected.
+            sqlcmdtext = "UPDATE Eigenaarregister SET Einddatum = @0 WHERE Appartement = @1"
             ReDim sqlpar(1)
             ' The For bound is evaluated once, so assigning the update count to aantal inside the
             ' loop does not change the number of iterations.

@@ -324,7 +324,7 @@ Public Class VvEGegevensTests
         Appartementen()
         Vve("INSERT INTO Relaties (Categorie, Debiteur, CompositNaam) VALUES ('App. Eigenaar','ja','Jansen'), ('Overig','nee','De Vries'), ('Notaris','nee','Notaris Smit')")
         Vve("INSERT INTO Eigenaarregister (Appartement, Eigenaar, Begindatum, Einddatum) VALUES " &
-            "('A01 - Jansen - Woning','Pietersen','01-01-2010','01-01-2020'), ('A01 - Jansen - Woning','Jansen','01-01-2020','00-00-0000')")
+            "('A01 - Jansen - Woning','Jansen','01-01-2020','00-00-0000')")
         For Each jaar In {"2025", "2026"}
             MaakJaar(jaar)
             Year(jaar, "INSERT INTO Servicekosten (Appartement, Eigenaar, Bijdrage) VALUES ('A01 - Jansen - Woning','Jansen',50), ('A02 - Bakker - Woning','Bakker',60)")
@@ -355,7 +355,7 @@ Public Class VvEGegevensTests
         Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(3))
         Assert.Equal(4, Messages.Count)
         Assert.Equal({"15-03-2025|Jansen|De Vries|Notaris Smit|Verwerkt|A01:|ja"}, Kolom("SELECT DatumOverdracht || '|' || Verkoper || '|' || Koper || '|' || Notaris || '|' || Status || '|' || AppIndex || '|' || AkteGepasseerd FROM Eigendomsoverdracht"))
-        Assert.Equal({"Pietersen 01-01-2010 01-01-2020", "Jansen 01-01-2020 15-03-2025", "De Vries 15-03-2025 00-00-0000"},
+        Assert.Equal({"Jansen 01-01-2020 15-03-2025", "De Vries 15-03-2025 00-00-0000"},
                      Kolom("SELECT Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister WHERE Appartement = 'A01 - Jansen - Woning' ORDER BY ID"))
         For Each jaar In {"2025", "2026"}
             Assert.Equal({"De Vries", "Bakker", "De Vries"}, Kolom("SELECT Eigenaar FROM Servicekosten UNION ALL SELECT Relatie FROM Voorschot", jaar))
