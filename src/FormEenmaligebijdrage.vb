@@ -38,9 +38,9 @@ Public Class FormEenmaligebijdrage
                 ComboBoxBegroting.Items.Clear()
             End If
 
-            ' Only budgets with status 'EenmaligD' are listed. update_status sets 'EenmaligDB', so
-            ' a processed budget no longer appears after the reload.
-            sqlcmdtext = "SELECT * FROM Begrotingen WHERE Status = 'EenmaligD'"
+            ' Only computed budgets are listed: 'EenmaligD' by shares, 'EenmaligGD' in equal parts.
+            ' update_status adds a 'B', so a processed budget no longer appears after the reload.
+            sqlcmdtext = "SELECT * FROM Begrotingen WHERE Status = 'EenmaligD' OR Status = 'EenmaligGD'"
             GetConnectionVVE()
 
             dtBegrotingen = data.GetTableVVE(sqlcmdtext)
@@ -307,7 +307,8 @@ Public Class FormEenmaligebijdrage
             ' get_eenmaligebijdrage and against Factuurmaand in get_verkoopfacturen.
             sqlcmdtext = "UPDATE Begrotingen SET Status = @0 WHERE Boekjaar = @1"
             Dim myArayStatusVVE(1)  ' Declareer een 1-dimensionale array.
-            myArayStatusVVE(0) = "EenmaligDB"
+            ' 'EenmaligD' becomes 'EenmaligDB', 'EenmaligGD' becomes 'EenmaligGDB'.
+            myArayStatusVVE(0) = dtBegrotingen.Rows(ComboBoxBegroting.SelectedIndex).Item(1) & "B"
             myArayStatusVVE(1) = ComboBoxBegroting.Text
             GetConnectionVVE()
             recordcount = data.UpdateTableVVE(sqlcmdtext, myArayStatusVVE)

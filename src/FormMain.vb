@@ -80,6 +80,16 @@ Public Class FormMain
         If boekjaar_gekozen() Then FormEigendomsoverdracht.ShowDialog()
     End Sub
 
+    Private Sub BegrotingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BegrotingToolStripMenuItem.Click
+        If Not boekjaar_gekozen() Then Exit Sub
+        Dim keuze As System.Windows.Forms.DialogResult
+        ' Retry means the payment date was not confirmed, so the choice is asked again.
+        Do
+            keuze = DialogBegrotingKeuze.ShowDialog()
+        Loop While keuze = System.Windows.Forms.DialogResult.Retry
+        If keuze = System.Windows.Forms.DialogResult.OK Then FormBegroting.ShowDialog()
+    End Sub
+
     Private Sub OnderhoudToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnderhoudToolStripMenuItem.Click
         FormOnderhoud.ShowDialog()
     End Sub
