@@ -47,7 +47,6 @@ Partial Class FormBegroting
         'LabelBegroting
         '
         Me.LabelBegroting.AutoSize = True
-        Me.LabelBegroting.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LabelBegroting.Location = New System.Drawing.Point(13, 13)
         Me.LabelBegroting.Name = "LabelBegroting"
         Me.LabelBegroting.Size = New System.Drawing.Size(63, 13)

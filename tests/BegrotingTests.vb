@@ -5,6 +5,15 @@ Imports System.Reflection
 ''' computes (FormServicekosten, FormEenmaligebijdrage).
 ''' </summary>
 Public Class BegrotingTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Disposes the forms this test left, so none is finalized at the end of the run.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FreshData()
+    End Sub
+
     Public Sub New()
         FreshData()
         ' The year as DialogBoekjaar makes it: Boekjaren and Begrotingen rows, the template copied,
@@ -47,15 +56,17 @@ Public Class BegrotingTests
 
     ''' <summary>
     ''' Starts the program, chooses 2025 and clicks Financieel → Begroting; the dialog is answered
-    ''' with the radio button given (and a new budget with this Betaaldatum), the budget screen is
-    ''' handed to werk and closed.
+    ''' with the radio button given and a new budget with this Betaaldatum (or the budget bestaand);
+    ''' the budget screen is handed to werk and closed.
     ''' </summary>
-    Private Sub Begroting(ByVal keuze As Func(Of DialogBegrotingKeuze, RadioButton), ByVal betaaldatum As Date, ByVal werk As Action(Of FormBegroting))
+    Private Sub Begroting(ByVal keuze As Func(Of DialogBegrotingKeuze, RadioButton), ByVal betaaldatum As Date, ByVal werk As Action(Of FormBegroting), Optional ByVal bestaand As String = Nothing)
         Handler = Sub(f) Later(f, Sub()
                                       If TypeOf f Is DialogBegrotingKeuze Then
                                           Dim d = CType(f, DialogBegrotingKeuze)
                                           keuze(d).Checked = True
-                                          If d.ComboBox1.Visible Then
+                                          If bestaand IsNot Nothing Then
+                                              d.ComboBox1.SelectedItem = bestaand
+                                          ElseIf d.ComboBox1.Visible Then
                                               d.ComboBox1.SelectedItem = "Nieuwe eenmalige begroting"
                                               d.DateTimePicker1.Value = betaaldatum
                                           End If
@@ -111,7 +122,17 @@ Public Class BegrotingTests
                                                                           End Sub)
         Assert.Equal({"01 - Boven - Wonen|Jansen|1500|14-06-2025", "02 - Midden - Wonen|Jansen|1500|14-06-2025", "03 - Beneden - Winkel|Pietersen|2000|14-06-2025"},
                      Rows(Year("2025", "SELECT Appartement, Eigenaar, Bijdrage, Betaaldatum FROM Eenmaligebijdrage ORDER BY Appartement")))
-        Assert.Equal({"Dak|5000|A|14-06-2025"}, Rows(Year("2025", "SELECT Begrotingspost, Bedrag, Verdeelsleutel, Betaaldatum FROM BegrotingEM")))
+        ' The existing budget again, with a line more: the new run replaces the first.
+        Dim label As String = ""
+        Begroting(Function(d) d.RadioButtonEenmalig, Nothing, Sub(b)
+                                                                 label = b.LabelBegroting.Text & " " & b.DataGridViewBegroting.Rows.Count
+                                                                 Post(b, "Goot", "600", 1)
+                                                                 b.ButtonBerekenen.PerformClick()
+                                                             End Sub, "Begroting 14-06-2025")
+        Assert.Equal("Eenmalige begroting 14-06-2025 (volgens breukdelen) 1", label)
+        Assert.Equal({"01 - Boven - Wonen|1800", "02 - Midden - Wonen|1800", "03 - Beneden - Winkel|2000"},
+                     Rows(Year("2025", "SELECT Appartement, Bijdrage FROM Eenmaligebijdrage ORDER BY Appartement")))
+        Assert.Equal({"Dak|5000|A|14-06-2025", "Goot|600|B|14-06-2025"}, Rows(Year("2025", "SELECT Begrotingspost, Bedrag, Verdeelsleutel, Betaaldatum FROM BegrotingEM ORDER BY ID")))
         Assert.Equal({"2025|Voorlopig", "14-06-2025|EenmaligD"}, Rows(Vve("SELECT Boekjaar, Status FROM Begrotingen ORDER BY rowid")))
     End Sub
 
