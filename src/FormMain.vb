@@ -80,6 +80,10 @@ Public Class FormMain
         If boekjaar_gekozen() Then FormEigendomsoverdracht.ShowDialog()
     End Sub
 
+    Private Sub RelatiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RelatiesToolStripMenuItem.Click
+        FormRelatieOverzicht.ShowDialog()
+    End Sub
+
     Private Sub OnderhoudToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnderhoudToolStripMenuItem.Click
         FormOnderhoud.ShowDialog()
     End Sub
