@@ -5,27 +5,25 @@ Public Class RelatiesTests
         FreshData()
     End Sub
 
-    Private Sub Relatie(ByVal naam As String, ByVal composit As String, ByVal categorie As String)
-        Vve("INSERT INTO Relaties (Naam, Adres, Postcode, Woonplaats, Categorie, Debiteur, CompositNaam, NaamAan1, Aanhef) VALUES ('" & naam & "', 'Dorpsstraat 1', '1234 AB', 'Ons Dorp', '" & categorie & "', 'nee', '" & composit & "', '" & composit & "', 'heer " & naam & "')")
+    Private Sub Relatie(ByVal naam As String, ByVal voorletters As String, ByVal categorie As String)
+        Vve("INSERT INTO Relaties (Naam, Voorletters, Adres, Postcode, Woonplaats, Categorie, Debiteur, CompositNaam, NaamAan1, Aanhef) VALUES ('" & naam & "', '" & voorletters & "', 'Dorpsstraat 1', '1234 AB', 'Ons Dorp', '" & categorie & "', 'nee', '" & naam & ", " & voorletters & "', 'De heer " & naam & "', 'heer " & naam & "')")
     End Sub
 
     ''' <summary>
     ''' Opens the overview from FormMain's menu, clicks the row header of the grid row that shows
     ''' this name (as the user does before Wijzigen, Details or Verwijderen), runs knoppen on the
-    ''' overview and closes it. The forms that open from it go to formulier. The clicks are posted
-    ''' to the overview's own loop, as a user's clicks come, so the forms they open can be answered.
+    ''' overview and closes it. The forms that open from it go to formulier. Each form's clicks are
+    ''' posted to its own loop, as a user's clicks come, so the boxes and forms they open are answered.
     ''' </summary>
     Private Sub Overzicht(ByVal composit As String, ByVal knoppen As Action(Of FormRelatieOverzicht), ByVal formulier As Action(Of Form))
         Dim fout As Exception = Nothing
-        Dim geopend As Boolean = False
+        Dim bezig As New HashSet(Of Form)
         Handler = Sub(f As Form)
-                      If Not TypeOf f Is FormRelatieOverzicht Then
-                          formulier(f)
-                      ElseIf Not geopend Then
-                          geopend = True
-                          Dim o = CType(f, FormRelatieOverzicht)
-                          o.BeginInvoke(New Action(Sub()
-                                                       Try
+                      If Not bezig.Add(f) Then Exit Sub
+                      f.BeginInvoke(New Action(Sub()
+                                                   Try
+                                                       If TypeOf f Is FormRelatieOverzicht Then
+                                                           Dim o = CType(f, FormRelatieOverzicht)
                                                            If composit IsNot Nothing Then
                                                                Dim row = o.RelatiesDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) Not r.IsNewRow AndAlso r.Cells(52).Value.ToString = composit)
                                                                o.RelatiesDataGridView.CurrentCell = row.Cells(0)
@@ -33,12 +31,15 @@ Public Class RelatiesTests
                                                                    {New DataGridViewCellMouseEventArgs(-1, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
                                                            End If
                                                            knoppen(o)
-                                                       Catch ex As Exception
-                                                           fout = ex
-                                                       End Try
-                                                       o.ButtonSluiten.PerformClick()
-                                                   End Sub))
-                      End If
+                                                       Else
+                                                           formulier(f)
+                                                       End If
+                                                   Catch ex As Exception
+                                                       If fout Is Nothing Then fout = ex
+                                                   End Try
+                                                   If f.Visible Then f.Close()
+                                                   bezig.Remove(f)
+                                               End Sub))
                   End Sub
         Run(Sub()
                 Program.FormMain.Show()
@@ -81,8 +82,8 @@ Public Class RelatiesTests
 
     <Fact>
     Public Sub Wijzigen_saves_the_relation_of_the_current_row_and_Details_saves_nothing()
-        Relatie("Zwart", "Zwart, P.", "Overig")
-        Relatie("Aalders", "Aalders, K.", "Overig")
+        Relatie("Zwart", "P.", "Overig")
+        Relatie("Aalders", "K.", "Overig")
         Dim opened As New List(Of String)
         Dim wijzig = Sub(f As Form)
                          Dim w = CType(f, FormRelatieWijzigen)
@@ -105,8 +106,8 @@ Public Class RelatiesTests
 
     <Fact>
     Public Sub Verwijderen_deletes_the_relation_of_the_current_row()
-        Relatie("Zwart", "Zwart, P.", "Overig")
-        Relatie("Aalders", "Aalders, K.", "Notaris")
+        Relatie("Zwart", "P.", "Overig")
+        Relatie("Aalders", "K.", "Notaris")
         Dim left As Integer
         Overzicht("Zwart, P.", Sub(o)
                                    o.ButtonVerwijderen.PerformClick()
@@ -119,7 +120,7 @@ Public Class RelatiesTests
 
     <Fact>
     Public Sub A_required_field_left_empty_writes_nothing()
-        Relatie("Zwart", "Zwart, P.", "Overig")
+        Relatie("Zwart", "P.", "Overig")
         Overzicht("Zwart, P.", Sub(o)
                                    o.ButtonNieuw.PerformClick()
                                    o.ButtonWijzigen.PerformClick()
