@@ -95,7 +95,7 @@ Public Class MenuTests
         Assert.Equal({"Dit programma draait onder een tijdelijke licentie met een geldigheid van 30 dagen."}, Messages.ToArray())
         Assert.Equal({"Administratief  - VvE-Gegevens - Algemeen", "Administratief - VvE Gegevens - Appartementen",
                       "Administratief  - VvE-Gegevens - Bankrekeningen", "Administratief - VvE-Gegevens - Verdeelsleutels",
-                      "Administratief  - Contracten en verzekeringen", "Administratief - Eigendomsoverdracht",
+                      "Administratief  - Contracten en verzekeringen", "Administratief - Eigendomsoverdracht", "Administratief - Relatieoverzicht",
                       "Financieel - Boekingen", "Financieel - Selectie - Begroting", "Financieel - Overzichten",
                       "Technisch  - Onderhoud", "Technisch - Reparaties"}, opened.ToArray())
     End Sub
