@@ -145,7 +145,7 @@ Partial Class FormRelatieWijzigen
         'ComboBoxCategorie
         '
         Me.ComboBoxCategorie.FormattingEnabled = True
-        Me.ComboBoxCategorie.Items.AddRange(New Object() {"App. Eigenaar", "Notaris", "Overig"})
+        Me.ComboBoxCategorie.Items.AddRange(New Object() {"App. Eigenaar", "Notaris", "Incassobureau", "Overig"})
         Me.ComboBoxCategorie.Location = New System.Drawing.Point(148, 311)
         Me.ComboBoxCategorie.Name = "ComboBoxCategorie"
         Me.ComboBoxCategorie.Size = New System.Drawing.Size(150, 21)

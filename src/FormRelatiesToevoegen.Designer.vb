@@ -135,7 +135,7 @@ Partial Class FormRelatiesToevoegen
         'ComboBoxCategorie
         '
         Me.ComboBoxCategorie.FormattingEnabled = True
-        Me.ComboBoxCategorie.Items.AddRange(New Object() {"App. Eigenaar", "Notaris", "Overig"})
+        Me.ComboBoxCategorie.Items.AddRange(New Object() {"App. Eigenaar", "Notaris", "Incassobureau", "Overig"})
         Me.ComboBoxCategorie.Location = New System.Drawing.Point(148, 285)
         Me.ComboBoxCategorie.Name = "ComboBoxCategorie"
         Me.ComboBoxCategorie.Size = New System.Drawing.Size(150, 21)
