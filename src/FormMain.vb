@@ -118,7 +118,7 @@ Public Class FormMain
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         connVVE.Close()
         connBoekjaar.Close()
-        TargetBackupDir = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
+        TargetBackupDir = FolderBrowserDialog1.SelectedPath
         Put_Data()
     End Sub
 
@@ -126,8 +126,7 @@ Public Class FormMain
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         connVVE.Close()
         connBoekjaar.Close()
-        ' Get_Data takes the file names after BronBackupDir, so it ends with the separator.
-        BronBackupDir = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
+        BronBackupDir = FolderBrowserDialog1.SelectedPath
         Get_Data()
         If Licence() = False Then
             Me.Close()

@@ -130,8 +130,7 @@ Module ModuleBackUp
             ' Only top-level files are taken, so subfolders are not copied.
             MyFiles = System.IO.Directory.GetFiles(BronBackupDir, "*.*")
             For Each MyFile In MyFiles
-                ' This leaves just the file name only when BronBackupDir ends with a backslash.
-                MyFileOnly = MyFile.Substring(BronBackupDir.Length)
+                MyFileOnly = System.IO.Path.GetFileName(MyFile)
                 System.IO.File.Copy(System.IO.Path.Combine(BronBackupDir, MyFileOnly), _
                                     System.IO.Path.Combine(TargetBackupDir, MyFileOnly), True)
             Next
@@ -151,7 +150,7 @@ Module ModuleBackUp
                 MyFileOnly As String
             MyFiles = System.IO.Directory.GetFiles(BronBackupDir, "*.*")
             For Each MyFile In MyFiles
-                MyFileOnly = MyFile.Substring(BronBackupDir.Length)
+                MyFileOnly = System.IO.Path.GetFileName(MyFile)
                 System.IO.File.Copy(System.IO.Path.Combine(BronBackupDir, MyFileOnly), _
                                     System.IO.Path.Combine(TargetBackupDir, MyFileOnly), True)
             Next

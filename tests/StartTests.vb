@@ -99,4 +99,34 @@ Public Class MenuTests
                       "Financieel - Boekingen", "Financieel - Selectie - Begroting", "Financieel - Overzichten",
                       "Technisch  - Onderhoud", "Technisch - Reparaties"}, opened.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Back_up_to_a_folder_and_restore_from_it()
+        Dim map = IO.Path.Combine(IO.Path.GetTempPath(), "vve-backup-test")
+        If IO.Directory.Exists(map) Then IO.Directory.Delete(map, True)
+        IO.Directory.CreateDirectory(map)
+        Handler = Sub(f) f.DialogResult = DialogResult.OK
+        Run(Sub()
+                Program.FormMain.Show()
+                Program.FormMain.FolderBrowserDialog1.SelectedPath = map
+                Program.FormMain.BackupToolStripMenuItem.PerformClick()
+            End Sub)
+        Assert.True(IO.File.Exists(IO.Path.Combine(map, "VVE.sdf")))
+        Vve("INSERT INTO Boekjaren VALUES ('2025','01-01-2025','12','Lopend (actief)')")
+        Run(Sub() Program.FormMain.HerstelToolStripMenuItem.PerformClick())
+        Assert.Equal(0, Vve("SELECT * FROM Boekjaren").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Licence_reset_asks_the_licence_data_again()
+        Handler = Sub(f) f.Close()
+        Run(Sub()
+                Program.FormMain.Show()
+                Program.FormMain.LicentieResetToolStripMenuItem.PerformClick()
+                Application.DoEvents()
+                Assert.False(Program.FormMain.Visible)
+            End Sub)
+        Assert.Equal("T0", Vve("SELECT Licentie FROM VvEAlgemeen").Rows(0)(0))
+        Assert.Contains(Messages, Function(m) m.StartsWith("Er heeft een reset plaatsgevonden"))
+    End Sub
 End Class
