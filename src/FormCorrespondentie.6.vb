@@ -23,6 +23,8 @@ Partial Public Class FormCorrespondentie
         Next
         ' De datum van de brief, b.v. "5 maart 2025".
         DatumBrief = Format(Today, "d MMMM yyyy")
+        ' Geopend met "Aandeel reservefonds" in FormInstellingen: het scherm begint op die brief.
+        If FormInstellingen.jaareinde Then ComboBoxBriefmodellen.SelectedItem = "Aandeel in reservefonds - aan eigenaars." : FormInstellingen.jaareinde = False
     End Sub
 
     ''' <summary>

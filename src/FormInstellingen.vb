@@ -28,11 +28,6 @@ Public Class FormInstellingen
     Dim TotCredit2600GBR As Decimal
     Dim Saldo2600GBR As Decimal
     Dim check As String
-    ''' <summary>
-    ''' Read after each backup_boekjaar or herstel_boekjaar call. When it is False, it is set back
-    ''' to True after the message, so the next action does not see the old failure.
-    ''' </summary>
-    Dim bu_ok As Boolean = True
     Public jaareinde As Boolean = False
     Dim sqlcmdtext As String
     Public boekGBR As String
@@ -660,6 +655,7 @@ Public Class FormInstellingen
 
             If bu_ok = False Then
                 MsgBox("Boeken kan niet plaatsvinden i.v.m. falen backup mechanisme!")
+                bu_ok = True
                 Exit Sub
             End If
 

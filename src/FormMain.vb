@@ -88,6 +88,14 @@ Public Class FormMain
         FormReparaties.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' The year tasks make a new year or close one, so the years are read again afterwards.
+    ''' </summary>
+    Private Sub InstellingenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstellingenToolStripMenuItem.Click
+        FormInstellingen.ShowDialog()
+        get_boekjaren()
+    End Sub
+
     Private Sub CorrespondentieToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CorrespondentieToolStripMenuItem.Click
         If boekjaar_gekozen() Then FormCorrespondentie.ShowDialog()
     End Sub
