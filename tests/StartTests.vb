@@ -96,7 +96,7 @@ Public Class MenuTests
         Assert.Equal({"Administratief  - VvE-Gegevens - Algemeen", "Administratief - VvE Gegevens - Appartementen",
                       "Administratief  - VvE-Gegevens - Bankrekeningen", "Administratief - VvE-Gegevens - Verdeelsleutels",
                       "Administratief  - Contracten en verzekeringen", "Administratief - Eigendomsoverdracht", "Administratief - Relatieoverzicht",
-                      "Financieel - Boekingen", "Financieel - Selectie - Begroting", "Financieel - Overzichten",
+                      "Financieel - Boekingen", "Financieel - Selectie - Begroting", "Financieel - Overzichten", "Financieel  -  Instellingen",
                       "Technisch  - Onderhoud", "Technisch - Reparaties"}, opened.ToArray())
     End Sub
 
