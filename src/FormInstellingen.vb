@@ -811,8 +811,8 @@ Public Class FormInstellingen
             MsgBox("Er is geen boekjaar geselecteerd!")
             Exit Sub
         End If
-        ' This is a public flag set before the correspondence form opens, and it is not reset
-        ' here.
+        ' This is a public flag set before the correspondence form opens. FormCorrespondentie's
+        ' Load reads it to start on the reserve-fund letter and resets it.
         jaareinde = True
         FormCorrespondentie.ShowDialog()
 
