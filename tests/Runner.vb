@@ -27,12 +27,7 @@ Module Runner
                 Thread.Sleep(50)
             End While
         End Using
-        ' Screens left open would be finalized at exit, where Mono's GDI+ can fail the process.
-        Ui.Run(Sub()
-                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                       f.Dispose()
-                   Next
-               End Sub)
+        Ui.CloseScreens()
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0 AndAlso passed > 0, 0, 1)
     End Function

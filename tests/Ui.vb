@@ -90,6 +90,18 @@ Public Module Ui
         Messages.Clear()
         Answers.Clear()
         Handler = Nothing
+        CloseScreens()
+        Run(Sub()
+                ModuleQueries.querie_ok = True
+                ModuleBackUp.bu_ok = True
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Disposes every screen and the program's default instances, so none is left for the
+    ''' finalizer, which under Mono can fail the process at exit.
+    ''' </summary>
+    Public Sub CloseScreens()
         Run(Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     f.Dispose()
@@ -100,8 +112,6 @@ Public Module Ui
                     If f IsNot Nothing Then f.Dispose()
                     p.SetValue(WindowsApplication1.My.MyProject.Forms, Nothing)
                 Next
-                ModuleQueries.querie_ok = True
-                ModuleBackUp.bu_ok = True
             End Sub)
     End Sub
 
