@@ -163,20 +163,14 @@ Partial Public Class FormCorrespondentie
         End Try
     End Sub
 
+    ''' <summary>
+    ''' dtVoorschot is ModuleQueries' table, which select_boekjaar_record fills.
+    ''' </summary>
     Private Sub get_voorschot()
         calling_routine = "FormCorrespondentie-get_voorschot"
-        GetConnectionBoekjaar()
-        Try
-            sqlcmdtext = "SELECT * FROM Voorschot ORDER BY GBR"
-            dtVoorschot = data.GetTableBoekjaar(sqlcmdtext)
-        Catch ex As Exception
-            MsgBox("Fout: - " & Err.Number)
-            MsgBox(ex.Message)
-            querie_ok = False
-            Exit Sub
-        Finally
-            connBoekjaar.Close()
-        End Try
+        sqlcmdtext = "SELECT * FROM Voorschot ORDER BY GBR"
+        DBtabel = "Voorschot"
+        select_boekjaar_record()
     End Sub
 
     ''' <summary>
