@@ -66,13 +66,13 @@ Public Class DialogGrootboekrekeningen
         select_boekjaar_record()
     End Sub
 
-    Private Sub getGBKaarten(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrootboekrekeningenDataGridView.RowHeaderMouseClick
+    Private Sub getGBKaarten(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrootboekrekeningenDataGridView.RowHeaderMouseClick, GrootboekrekeningenDataGridView.CellMouseClick
 
         calling_routine = "DialogGrootboekrekeningen-get_GBKaarten"
         Dim R As Integer
-        Dim R_nummer As String = GrootboekrekeningenDataGridView.CurrentCell.Value 'DataGridViewrij
-        ' The account number is the first four characters of the clicked cell, e.g. "12345" gives
-        ' "1234"; a shorter value makes Substring throw.
+        Dim R_nummer As String = GrootboekrekeningenDataGridView.CurrentRow.Cells(0).Value 'DataGridViewrij
+        ' The account number is the first four characters of the clicked row's Rekeningnummer,
+        ' e.g. "12345" gives "1234"; a shorter value makes Substring throw.
         R_nummer = R_nummer.Substring(0, 4)
         sqlcmdtext = "SELECT * FROM GBKaarten WHERE Rekeningnummer =" & R_nummer & "ORDER BY Sorteer"
         DBtabel = "GBKaarten"

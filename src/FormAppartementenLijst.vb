@@ -15,7 +15,7 @@ Public Class FormAppartementenLijst
 
         'Enable / disable de knoppen Wijzigen en Verwijderen
         ButtonWijzigen.Enabled = False
-        ' These buttons only become active through a row header click, and only when the table has
+        ' These buttons only become active through a click on a row, and only when the table has
         ' rows.
         ButtonVerwijderen.Enabled = False
 
@@ -166,7 +166,7 @@ Public Class FormAppartementenLijst
         End If
     End Sub
 
-    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.RowHeaderMouseClick
+    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.RowHeaderMouseClick, DataGridView1.CellMouseClick
         Dim Rowcount As Integer
 
         Rowcount = dtVvEAppartementen.Rows.Count

@@ -594,7 +594,7 @@ Public Class FormBankafschriften
         Af = Decimal.Parse(TextBoxAf.Text)
         Bij = Decimal.Parse(TextBoxBij.Text)
         Status = "Opgeslagen"
-        ' The text box holds the key of the row loaded by a row header click. Otherwise it is
+        ' The text box holds the key of the row loaded by a click on a row. Otherwise it is
         ' empty, and an empty text does not convert to Integer.
         Boekstuk = TextBoxBoekstuk.Text
         insert_update_bankafschriften(Boekstuk, Datum, Afschriftnummer, Tegenrekening, Omschrijving, Af, Bij, Status, Referentie, GBR)
@@ -1391,7 +1391,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                ' Referentie still holds the value read at the row header click, so an invoice
+                ' Referentie still holds the value read at the click on the row, so an invoice
                 ' link stays on the row when it returns to 'Opgeslagen'.
                 Status = "Opgeslagen"
                 update_status()
@@ -2110,10 +2110,10 @@ Public Class FormBankafschriften
     End Sub
 
     ''' <summary>
-    ''' Only a row header click loads a row into the entry fields; clicking a cell does not. The
+    ''' A click on a row's header or on one of its cells loads that row into the entry fields. The
     ''' cell indexes follow the column order set up in the Load handler.
     ''' </summary>
-    Private Sub DataGridViewAfschr_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewAfschr.RowHeaderMouseClick
+    Private Sub DataGridViewAfschr_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewAfschr.RowHeaderMouseClick, DataGridViewAfschr.CellMouseClick
         If FormMain.boekjaarafgesloten = True Then
             Exit Sub
         Else

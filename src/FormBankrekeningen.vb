@@ -103,9 +103,9 @@ Public Class FormBankrekeningen
     End Sub
 
     ''' <summary>
-    ''' Only a click on a row header loads a row into the fields. Clicking a cell does not.
+    ''' A click on a row's header or on one of its cells loads that row into the fields.
     ''' </summary>
-    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick
+    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
 
         TextBoxNaam.Text = DataGridViewBank.CurrentRow.Cells(0).Value.ToString
         TextBoxTNV.Text = DataGridViewBank.CurrentRow.Cells(1).Value.ToString

@@ -156,7 +156,7 @@ Public Class FormBegroting
         ButtonVerwijderen.Enabled = False
     End Sub
 
-    Private Sub DataGridViewBegroting_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBegroting.RowHeaderMouseClick
+    Private Sub DataGridViewBegroting_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBegroting.RowHeaderMouseClick, DataGridViewBegroting.CellMouseClick
         If DataGridViewBegroting.Rows.Count = 0 Then Exit Sub
         Dim regel As DataGridViewRow = DataGridViewBegroting.Rows(e.RowIndex)
         ID = regel.Cells("ID").Value

@@ -150,7 +150,7 @@ Public Class FormContracten
             params(4) = MaskedTextBoxEind.Text
             params(5) = MaskedTextBoxVerlenging.Text
             params(6) = TextBoxMap.Text
-            ' Needs a current grid row. This button is enabled only after a row header click.
+            ' Needs a current grid row. This button is enabled only after a click on a row.
             params(7) = DataGridViewContracten.CurrentRow.Cells(0).Value
 
             GetConnectionVVE()
@@ -302,7 +302,7 @@ Public Class FormContracten
         Me.Close()
     End Sub
 
-    Private Sub DataGridViewContracten_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewContracten.RowHeaderMouseClick
+    Private Sub DataGridViewContracten_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewContracten.RowHeaderMouseClick, DataGridViewContracten.CellMouseClick
         'Schermelementen initialiseren
         ButtonWijzigen.Enabled = True
         ButtonNieuw.Enabled = True

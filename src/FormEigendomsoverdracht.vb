@@ -884,7 +884,7 @@ Public Class FormEigendomsoverdracht
 
     End Sub
 
-    Private Sub DataGridViewOverdracht_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOverdracht.RowHeaderMouseClick
+    Private Sub DataGridViewOverdracht_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOverdracht.RowHeaderMouseClick, DataGridViewOverdracht.CellMouseClick
         Dim txt As String
         Dim teller As Integer
         Dim pos As Short

@@ -161,7 +161,7 @@ Public Class FormMemoriaal
         End Try
     End Sub
 
-    Private Sub DataGridViewMemoriaal_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewMemoriaal.RowHeaderMouseClick
+    Private Sub DataGridViewMemoriaal_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewMemoriaal.RowHeaderMouseClick, DataGridViewMemoriaal.CellMouseClick
 
         If FormMain.boekjaarafgesloten = True Then
             ButtonAnnuleren.Enabled = False

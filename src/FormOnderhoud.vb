@@ -40,7 +40,7 @@ Public Class FormOnderhoud
 
     ''' <summary>
     ''' Puts the form in insert mode: Opslaan is enabled, and Nieuw and Wijzigen stay disabled until
-    ''' a row header is clicked.
+    ''' a row is clicked.
     ''' </summary>
     Private Sub init_controls()
 
@@ -309,7 +309,7 @@ Public Class FormOnderhoud
 
     End Sub
 
-    Private Sub DataGridViewOnderhoud_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOnderhoud.RowHeaderMouseClick
+    Private Sub DataGridViewOnderhoud_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOnderhoud.RowHeaderMouseClick, DataGridViewOnderhoud.CellMouseClick
 
         'Gegevens uiterst links weergeven in invoervelden.
         ButtonWijzigen.Enabled = True

@@ -18,7 +18,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
             .MultiSelect = False
         End With
 
-        ' These buttons stay off until a row header is clicked, because their handlers read
+        ' These buttons stay off until a row is clicked, because their handlers read
         ' CurrentRow.
         ButtonWijzigen.Enabled = False
         ButtonVerwijderen.Enabled = False
@@ -119,8 +119,8 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
                 'bepaal hoeveel records er verwijderd zijn, zodat zeker is dat er geen andere record is mee verwijderd
                 recordcount = data.UpdateTableVVE(sqlcmdtext, params)
 
-                dtRelaties.Rows(RelatiesDataGridView.CurrentRow.Index).Delete()
-                dtRelaties.AcceptChanges()
+                ' The list is read anew by getRelaties below. Removing the row from the bound
+                ' table first leaves Mono's grid on a row that is gone.
 
                 MsgBox("Relatie is verwijderd uit het bestand.")
 
@@ -161,7 +161,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
         FormRelatieWijzigen.ShowDialog()
     End Sub
 
-    Private Sub RelatiesDataGridView_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles RelatiesDataGridView.RowHeaderMouseClick
+    Private Sub RelatiesDataGridView_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles RelatiesDataGridView.RowHeaderMouseClick, RelatiesDataGridView.CellMouseClick
         'na een muisklik laat de knopen juist staan
         Dim result = dtRelaties.Rows.Count()
 

@@ -173,7 +173,7 @@ Public Class FormReparaties
             parameters(9) = MaskedTextboxAfspraak.Text
             parameters(10) = MaskedTextBoxAfgehandeld.Text
             parameters(11) = TextBoxContactVvE.Text
-            ' Wijzigen is enabled only after a row header click, so CurrentRow is the row loaded
+            ' Wijzigen is enabled only after a click on a row, so CurrentRow is the row loaded
             ' into the fields.
             parameters(12) = DataGridViewReparaties.CurrentRow.Cells(0).Value
             GetConnectionVVE()
@@ -267,10 +267,10 @@ Public Class FormReparaties
     End Sub
 
     ''' <summary>
-    ''' Only a row header click loads a record. Opslaan is disabled so the loaded record cannot be
+    ''' A click on a row loads its record. Opslaan is disabled so the loaded record cannot be
     ''' inserted again as a new row. Nieuw returns the form to insert mode.
     ''' </summary>
-    Private Sub DataGridViewReparaties_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewReparaties.RowHeaderMouseClick
+    Private Sub DataGridViewReparaties_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewReparaties.RowHeaderMouseClick, DataGridViewReparaties.CellMouseClick
         ButtonWijzigen.Enabled = True
         ButtonNieuw.Enabled = True
         ButtonOpslaan.Enabled = False

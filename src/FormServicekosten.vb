@@ -665,8 +665,8 @@ Public Class FormServicekosten
         End Try
     End Sub
 
-    Private Sub DataGridViewProlongatie_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewProlongatie.RowHeaderMouseClick
-        ' The run button is enabled only after a row header is clicked and is disabled again after
+    Private Sub DataGridViewProlongatie_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewProlongatie.RowHeaderMouseClick, DataGridViewProlongatie.CellMouseClick
+        ' The run button is enabled only after a row is clicked and is disabled again after
         ' each run, so each month has to be picked explicitly.
         ButtonProlongatie.Enabled = True
     End Sub

@@ -68,7 +68,7 @@ Public Class FormVerdeelsleutels
 
     Private Sub ButtonNieuw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonNieuw.Click
 
-        ' Wijzigen stays off until a row header is clicked again.
+        ' Wijzigen stays off until a row is clicked again.
         ButtonWijzigen.Enabled = False
         TextBoxCode.Clear()
         TextBoxOmschrijving.Clear()
@@ -91,7 +91,7 @@ Public Class FormVerdeelsleutels
 
         My.Forms.DialogVerdeelsleutelsWijzigen.ShowDialog()
         get_verdeelsleutels()
-        ' The reload selects the first row, so the boxes wait for a row header click again.
+        ' The reload selects the first row, so the boxes wait for a click on a row again.
         ButtonWijzigen.Enabled = False
         TextBoxCode.Clear()
         TextBoxOmschrijving.Clear()
@@ -105,7 +105,7 @@ Public Class FormVerdeelsleutels
 
     End Sub
 
-    Private Sub DataGridViewVs_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewVs.RowHeaderMouseClick
+    Private Sub DataGridViewVs_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewVs.RowHeaderMouseClick, DataGridViewVs.CellMouseClick
 
         ' Cells 0 to 2 are Code, Omschrijving and Breukdelen, in query order.
         TextBoxCode.Text = DataGridViewVs.CurrentRow.Cells(0).Value.ToString()

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Financieel → Begroting: DialogBegrotingKeuze, FormBegroting, and the screens that invoice what it
 ''' computes (FormServicekosten, FormEenmaligebijdrage).
@@ -90,11 +88,6 @@ Public Class BegrotingTests
         b.ButtonToevoegen.PerformClick()
     End Sub
 
-    Private Shared Sub ClickRowHeader(ByVal grid As DataGridView, ByVal row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(-1, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
-    End Sub
-
     Private Shared Function Rows(ByVal table As DataTable) As String()
         Return table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) Convert.ToString(v)))).ToArray()
     End Function
@@ -167,7 +160,7 @@ Public Class BegrotingTests
                 Program.FormMain.ComboBoxBoekjaar.SelectedItem = "2025"
                 Dim f = Program.FormServicekosten
                 f.Show()
-                ClickRowHeader(f.DataGridViewProlongatie, 0)
+                ClickCell(f.DataGridViewProlongatie, 0)
                 f.ButtonProlongatie.PerformClick()
             End Sub)
         Assert.Contains("Prolongatie servicekosten is correct uitgevoerd.", Messages)
@@ -182,11 +175,11 @@ Public Class BegrotingTests
         Begroting(Function(d) d.RadioButtonPeriodiek, Nothing, Sub(b)
                                                                  Post(b, "Onderhoud", "1000", 0)
                                                                  Post(b, "Lift", "600", 1)
-                                                                 ClickRowHeader(b.DataGridViewBegroting, 0)
+                                                                 ClickCell(b.DataGridViewBegroting, 0)
                                                                  b.TextBoxBedrag.Text = "1500,50"
                                                                  b.ComboBoxVerdeelsleutel.SelectedIndex = 1
                                                                  b.ButtonWijzigen.PerformClick()
-                                                                 ClickRowHeader(b.DataGridViewBegroting, 1)
+                                                                 ClickCell(b.DataGridViewBegroting, 1)
                                                                  b.ButtonVerwijderen.PerformClick()
                                                              End Sub)
         Assert.Equal({"Onderhoud|1500.5|B"}, Rows(Year("2025", "SELECT Begrotingspost, CAST(Bedrag AS TEXT), Verdeelsleutel FROM Begroting")))
@@ -245,7 +238,7 @@ Public Class BegrotingTests
         Assert.Contains("Er is geen boekjaar geselecteerd!", Messages)
         Dim toonbaar As String = ""
         Begroting(Function(d) d.RadioButtonPeriodiek, Nothing, Sub(b)
-                                                                 ClickRowHeader(b.DataGridViewBegroting, 0)
+                                                                 ClickCell(b.DataGridViewBegroting, 0)
                                                                  toonbaar = b.DataGridViewBegroting.Rows.Count & " " & b.ButtonToevoegen.Enabled & " " & b.ButtonWijzigen.Enabled & " " & b.ButtonVerwijderen.Enabled & " " & b.ButtonBerekenen.Enabled
                                                              End Sub)
         Assert.Equal("1 False False False False", toonbaar)

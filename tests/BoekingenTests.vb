@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports WindowsApplication1
 
 ''' <summary>
@@ -69,14 +68,6 @@ Public Class BoekingenTests
                   End Sub)
     End Sub
 
-    ''' <summary>
-    ''' A click on the row header, which is how these screens load a row into their fields.
-    ''' </summary>
-    Private Sub ClickRow(ByVal grid As DataGridView, ByVal row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        grid.GetType().GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(-1, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
-    End Sub
-
     Private Function Rekening(ByVal nummer As String) As String
         Dim r = Year("2025", "SELECT TotaalDebet, TotaalCredit, Saldo FROM GBRekeningen WHERE Rekeningnummer = '" & nummer & "'").Rows(0)
         Return String.Join("/", CDec(r(0)), CDec(r(1)), CDec(r(2)))
@@ -91,7 +82,7 @@ Public Class BoekingenTests
                  b.ComboBoxVerwerking.SelectedItem = "Ontvangen of gestorneerde bijdrage"
                  b.TextBoxBij.Text = "300"
                  b.ButtonOpslaan.PerformClick()
-                 ClickRow(b.DataGridViewAfschr, 0)
+                 ClickCell(b.DataGridViewAfschr, 0)
                  b.TextBoxBij.Text = "325.50"
                  b.ButtonBoeken.PerformClick()
                  Assert.Equal("1325,50", b.TextBoxNieuwSaldo.Text)
@@ -114,7 +105,7 @@ Public Class BoekingenTests
              "UPDATE GBRekeningen SET TotaalDebet = 250, Saldo = 250 WHERE Rekeningnummer = '1400';" &
              "UPDATE GBRekeningen SET TotaalCredit = 250, Saldo = 750 WHERE Rekeningnummer = '1120'")
         Bank(Sub(b)
-                 ClickRow(b.DataGridViewAfschr, 0)
+                 ClickCell(b.DataGridViewAfschr, 0)
                  Assert.False(b.ButtonBoeken.Enabled)
                  b.ButtonAnnuleren.PerformClick()
                  b.ComboBoxFilter.SelectedItem = "Verwerkt"
@@ -211,7 +202,7 @@ Public Class BoekingenTests
                           m.TextBoxOmschrijving.Text = "Correctie"
                           m.TextBoxBedrag.Text = "150.25"
                           m.ButtonOpslaan.PerformClick()
-                          ClickRow(m.DataGridViewMemoriaal, 0)
+                          ClickCell(m.DataGridViewMemoriaal, 0)
                           m.ButtonBoeken.PerformClick()
                       End If
                   End Sub)

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Technisch - Onderhoud and Reparaties (new, change, print to WordPad) and Administratief -
 ''' Contracten en verzekeringen (new, change, delete), opened from FormMain's menu.
@@ -20,14 +18,6 @@ Public Class OnderhoudReparatiesContractenTests
         For Each lijst In {"onderhoud.txt", "reparaties.txt"}
             IO.File.Delete(IO.Path.Combine(IO.Path.GetTempPath(), lijst))
         Next
-    End Sub
-
-    ''' <summary>
-    ''' A click on a row's header: the row becomes current, then the grid's handler runs.
-    ''' </summary>
-    Private Shared Sub KlikRij(ByVal grid As DataGridView, ByVal rij As Integer)
-        grid.CurrentCell = grid.Rows(rij).Cells(0)
-        GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(-1, rij, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
     End Sub
 
     ''' <summary>
@@ -72,7 +62,7 @@ Public Class OnderhoudReparatiesContractenTests
                 o.TextBoxOmschrijving.Text = "Kozijnen schilderen"
                 o.TextBoxUitvoeringDoor.Text = "Schildersbedrijf Bos"
                 o.ButtonOpslaan.PerformClick()
-                KlikRij(o.DataGridViewOnderhoud, 1)
+                ClickCell(o.DataGridViewOnderhoud, 1)
                 o.ComboBoxStatus.SelectedItem = "Afspraak"
                 o.MaskedTextBoxAfspraak.Text = "15-05-2025"
                 o.ButtonWijzigen.PerformClick()
@@ -115,7 +105,7 @@ Public Class OnderhoudReparatiesContractenTests
                 r.TextBoxKorteOmschrijving.Text = "Lekkage in de berging"
                 r.TextBoxGemeldDoor.Text = "App. 7"
                 r.ButtonOpslaan.PerformClick()
-                KlikRij(r.DataGridViewReparaties, 1)
+                ClickCell(r.DataGridViewReparaties, 1)
                 r.ComboBoxStatus.SelectedItem = "In behandeling"
                 r.TextBoxUitvoeringDoor.Text = "Loodgieter De Vries"
                 r.ButtonWijzigen.PerformClick()
@@ -162,7 +152,7 @@ Public Class OnderhoudReparatiesContractenTests
                 c.MaskedTextBoxEind.Text = "31-12-2027"
                 c.TextBoxMap.Text = "/contracten"
                 c.ButtonOpslaan.PerformClick()
-                KlikRij(c.DataGridViewContracten, 0)
+                ClickCell(c.DataGridViewContracten, 0)
                 Assert.Equal("LS-2025-01", c.TextBoxContractnummer.Text)
                 c.ComboBoxLeverancier.Text = "Verzekeraar Achmea"
                 c.MaskedTextBoxVerlenging.Text = "01-10-2027"
@@ -194,9 +184,9 @@ Public Class OnderhoudReparatiesContractenTests
         Answers.Enqueue(DialogResult.No)
         Scherm(Of FormContracten)(Function(m) m.ContractenToolStripMenuItem,
             Sub(c)
-                KlikRij(c.DataGridViewContracten, 1)
+                ClickCell(c.DataGridViewContracten, 1)
                 c.ButtonVerwijder.PerformClick()
-                KlikRij(c.DataGridViewContracten, 1)
+                ClickCell(c.DataGridViewContracten, 1)
                 c.ButtonVerwijder.PerformClick()
             End Sub)
         Assert.Equal({"U staat op het punt om dit contract uit het bestand te verwijderen. Doorgaan?", "Verwijderen gestopt.",

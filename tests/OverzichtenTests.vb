@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports WindowsApplication1
 
 ''' <summary>
@@ -147,8 +146,7 @@ Public Class OverzichtenTests
                                 Dim dialoog = CType(d, DialogGrootboekrekeningen)
                                 Dim grid = dialoog.GrootboekrekeningenDataGridView
                                 Dim rij = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString = "1120").Index
-                                grid.CurrentCell = grid.Rows(rij).Cells(0)
-                                GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(-1, rij, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+                                ClickCell(grid, rij, 2)
                                 dialoog.ButtonAfdrukken.PerformClick()
                                 Wacht()
                                 dialoog.Close()

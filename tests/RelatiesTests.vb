@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class RelatiesTests
     Public Sub New()
         FreshData()
@@ -26,9 +24,7 @@ Public Class RelatiesTests
                                                            Dim o = CType(f, FormRelatieOverzicht)
                                                            If composit IsNot Nothing Then
                                                                Dim row = o.RelatiesDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) Not r.IsNewRow AndAlso r.Cells(52).Value.ToString = composit)
-                                                               o.RelatiesDataGridView.CurrentCell = row.Cells(0)
-                                                               GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o.RelatiesDataGridView,
-                                                                   {New DataGridViewCellMouseEventArgs(-1, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+                                                               ClickCell(o.RelatiesDataGridView, row.Index)
                                                            End If
                                                            knoppen(o)
                                                        Else
@@ -106,14 +102,14 @@ Public Class RelatiesTests
 
     <Fact>
     Public Sub Verwijderen_deletes_the_relation_of_the_current_row()
-        Relatie("Zwart", "P.", "Overig")
         Relatie("Aalders", "K.", "Notaris")
+        Relatie("Zwart", "P.", "Overig")
         Dim left As Integer
         Overzicht("Zwart, P.", Sub(o)
                                    o.ButtonVerwijderen.PerformClick()
                                    left = o.RelatiesDataGridView.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
                                End Sub, Nothing)
-        Assert.Equal({"U staat op het punt relatienummer: 1, uit het bestand te verwijderen! Doorgaan?", "Relatie is verwijderd uit het bestand."}, Messages.Skip(1).ToArray())
+        Assert.Equal({"U staat op het punt relatienummer: 2, uit het bestand te verwijderen! Doorgaan?", "Relatie is verwijderd uit het bestand."}, Messages.Skip(1).ToArray())
         Assert.Equal(1, left)
         Assert.Equal("Aalders, K.", Vve("SELECT CompositNaam FROM Relaties").Rows.Cast(Of DataRow).Single()(0))
     End Sub

@@ -130,6 +130,20 @@ Public Module Ui
     End Function
 
     ''' <summary>
+    ''' A user's click on a cell of a grid's row (by default its first shown cell), through the
+    ''' grid's own mouse handling (a click on a row header raises nothing under Mono).
+    ''' </summary>
+    Public Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, Optional ByVal column As Integer = -1)
+        If Not grid.Rows(row).Displayed Then grid.FirstDisplayedScrollingRowIndex = row
+        If column < 0 Then column = grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index
+        Dim cell = grid.GetCellDisplayRectangle(column, row, False)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The program's default instances, on the thread that asks (the one Run uses).
     ''' </summary>
     Friend ReadOnly Property Program As WindowsApplication1.My.MyProject.MyForms

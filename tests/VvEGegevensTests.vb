@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Administratief → VvE gegevens: general data, apartments, allocation keys, bank accounts and
 ''' transfers of ownership, each run from FormMain's menu.
@@ -31,13 +29,6 @@ Public Class VvEGegevensTests
         For Each r As DataRow In Vve("SELECT * FROM Grootboekschema").Rows
             Year(jaar, "INSERT INTO GBRekeningen VALUES ('" & r(0).ToString & "','" & r(1).ToString & "',0,0,'" & r(2).ToString & "',0)")
         Next
-    End Sub
-
-    ''' <summary>A click on a row's header, after the click made it the current row.</summary>
-    Private Shared Sub KiesRij(ByVal grid As DataGridView, ByVal rij As Integer)
-        grid.CurrentCell = grid.Rows(rij).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-        GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid,
-            {New DataGridViewCellMouseEventArgs(-1, rij, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
     End Sub
 
     ''' <summary>
@@ -135,9 +126,9 @@ Public Class VvEGegevensTests
             If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
                 Dim l = CType(f, WindowsApplication1.FormAppartementenLijst)
                 l.ButtonToevoegen.PerformClick()
-                KiesRij(l.DataGridView1, 1)
+                ClickCell(l.DataGridView1, 1)
                 l.ButtonWijzigen.PerformClick()
-                KiesRij(l.DataGridView1, 0)
+                ClickCell(l.DataGridView1, 0)
                 l.ButtonVerwijderen.PerformClick()
                 l.Close()
             ElseIf TypeOf f Is WindowsApplication1.FormAppartementenToevoegen Then
@@ -205,7 +196,7 @@ Public Class VvEGegevensTests
                 lijst = CType(f, WindowsApplication1.FormVerdeelsleutels)
                 lijst.ButtonNieuw.PerformClick()
                 Assert.Equal({"A Lift 65 A01;A03:"}, Kolom(Sleutels))
-                KiesRij(lijst.DataGridViewVs, 0)
+                ClickCell(lijst.DataGridViewVs, 0)
                 lijst.ButtonWijzigen.PerformClick()
                 Assert.False(lijst.ButtonWijzigen.Enabled)
                 f.Close()
@@ -239,7 +230,7 @@ Public Class VvEGegevensTests
         Handler = Bij(Sub(f)
             If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
                 Dim l = CType(f, WindowsApplication1.FormVerdeelsleutels)
-                KiesRij(l.DataGridViewVs, 0)
+                ClickCell(l.DataGridViewVs, 0)
                 l.ButtonWijzigen.PerformClick()
                 GeenBackup()
                 l.ButtonNieuw.PerformClick()
@@ -283,12 +274,12 @@ Public Class VvEGegevensTests
             VulRekening(b, "Bankrekening", "ABN", "NL02ABNA0001234567")
             Assert.Equal({"1121 - ABN Bankrekening NL02ABNA0001234567"}, Kolom("SELECT RekeningNaam FROM Grootboekschema WHERE RekeningNummer = '1121'"))
             Assert.Equal({"1120 - ING Betaalrekening NL01INGB0001234567", "1121 - ABN Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '112%'", "2025"))
-            KiesRij(b.DataGridViewBank, 1)
+            ClickCell(b.DataGridViewBank, 1)
             b.TextBoxNaam.Text = "ABN AMRO"
             b.ButtonWijzigen.PerformClick()
             Assert.Equal({"1121 - ABN AMRO Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Omschrijving FROM GBRekeningen WHERE Rekeningnummer = '1121'", "2025"))
             Assert.Equal({"ABN AMRO 1121 - ABN AMRO Bankrekening NL02ABNA0001234567"}, Kolom("SELECT Banknaam || ' ' || RekeningNaam FROM VvEBankrekeningen, Grootboekschema WHERE gbrB = '1121' AND Grootboekschema.RekeningNummer = gbrB"))
-            KiesRij(b.DataGridViewBank, 1)
+            ClickCell(b.DataGridViewBank, 1)
             b.ButtonVerwijderen.PerformClick()
             b.Close()
         End Sub)
@@ -340,10 +331,10 @@ Public Class VvEGegevensTests
             o.ButtonOpslaan.PerformClick()
             o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
             o.ButtonOpslaan.PerformClick()
-            KiesRij(o.DataGridViewOverdracht, 0)
+            ClickCell(o.DataGridViewOverdracht, 0)
             o.MaskedTextBoxDatum.Text = "15-03-2025"
             o.ButtonWijzigen.PerformClick()
-            KiesRij(o.DataGridViewOverdracht, 0)
+            ClickCell(o.DataGridViewOverdracht, 0)
             o.CheckBox1.Checked = True
             o.ButtonVerwerken.PerformClick()
             o.Close()
