@@ -48,7 +48,7 @@ Public Class FormBeginbalans
                         credit = credit + kaart(4)
                     End If
                 Next
-                DataGridViewBeginbalans.Rows.Add(row(0).ToString, row(1).ToString, debet, credit)
+                DataGridViewBeginbalans.Rows.Add(row(0).ToString, row(1).ToString, debet.ToString, credit.ToString)
             Next
 
         Catch ex As Exception

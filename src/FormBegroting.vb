@@ -333,8 +333,9 @@ Public Class FormBegroting
         Else
             Status = "EenmaligD"
         End If
-        sqlcmdtext = "UPDATE Begrotingen SET Status = @1 WHERE Boekjaar = @0"
-        insert_update_begrotingen(BoekjaarB, Status, Nothing)
+        ' Datum is the day the budget was made definitive, which the letters print.
+        sqlcmdtext = "UPDATE Begrotingen SET Status = @1, Datum = @2 WHERE Boekjaar = @0"
+        insert_update_begrotingen(BoekjaarB, Status, Format(Today, "dd-MM-yyyy"))
         check_result()
         If querie_ok = False Then
             querie_ok = True

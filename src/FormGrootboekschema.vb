@@ -98,8 +98,8 @@ Public Class FormGrootboekschema
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. (FormGrootboekschema-FormLoad)")
             Me.Close()
         End If
-        ' Captured once at Load. The single-year branch of ButtonUitSchema_Click uses it together
-        ' with the dtGBRekeningen rows loaded here.
+        ' The single-year branch of ButtonUitSchema_Click reads GBRekeningen again before it
+        ' removes an account.
         MaxRowsG = dtGBRekeningen.Rows.Count
         ' Rename controls stay hidden until ButtonGBRwijzigen_Click shows them for a selected
         ' schema entry.
@@ -328,8 +328,12 @@ Public Class FormGrootboekschema
                             connBoekjaar.Close()
                         Next
                     Else
-                        ' Uses the table loaded at Load, not a fresh read, and stops at the first
-                        ' matching name.
+                        ' Reads what the year's file holds now, so an account added or renamed since
+                        ' Load is found, and stops at the first matching name.
+                        sqlcmdtext = "SELECT * FROM GBRekeningen"
+                        DBtabel = "GBRekeningen"
+                        select_boekjaar_record()
+                        MaxRowsG = dtGBRekeningen.Rows.Count
                         For indxG = 0 To MaxRowsG - 1
                             If dtGBRekeningen.Rows(indxG)(1) = reknumS Then
                                 If dtGBRekeningen.Rows(indxG)(2) = 0 And dtGBRekeningen.Rows(indxG)(3) = 0 Then

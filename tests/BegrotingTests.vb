@@ -103,7 +103,7 @@ Public Class BegrotingTests
         Assert.Equal({"01 - Boven - Wonen|Jansen|450", "02 - Midden - Wonen|Jansen|450", "03 - Beneden - Winkel|Pietersen|400"},
                      Rows(Year("2025", "SELECT Appartement, Eigenaar, Bijdrage FROM Servicekosten ORDER BY Appartement")))
         Assert.Equal({"Onderhoud|12000|A", "Lift|3600|B"}, Rows(Year("2025", "SELECT Begrotingspost, Bedrag, Verdeelsleutel FROM Begroting ORDER BY ID")))
-        Assert.Equal("Definitief", Vve("SELECT Status FROM Begrotingen WHERE Boekjaar = '2025'").Rows(0)(0))
+        Assert.Equal({"Definitief|" & Format(Today, "dd-MM-yyyy")}, Rows(Vve("SELECT Status, Datum FROM Begrotingen WHERE Boekjaar = '2025'")))
         Assert.Contains("De maandelijkse servicekosten per appartement zijn berekend.", Messages)
     End Sub
 

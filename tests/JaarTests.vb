@@ -51,6 +51,14 @@ Public Class JaarTests
                   End Sub
     End Sub
 
+    ''' <summary>Types text into a grid's cell as a user does: in the cell's editor, then the edit ends.</summary>
+    Private Shared Sub Typ(ByVal grid As DataGridView, ByVal rij As Integer, ByVal kolom As Integer, ByVal tekst As String)
+        grid.CurrentCell = grid.Rows(rij).Cells(kolom)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = tekst
+        grid.EndEdit()
+    End Sub
+
     Private Function Rijen(ByVal table As DataTable) As String()
         Return table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(c) c.ToString))).ToArray()
     End Function
@@ -104,6 +112,23 @@ Public Class JaarTests
     End Sub
 
     <Fact>
+    Public Sub Taking_over_in_the_first_year_fails_and_leaves_no_file_of_the_year_before()
+        Jaar("2025", "Lopend (actief)", "1120,0,0,0")
+        Doe(Sub(f)
+                      If TypeOf f Is FormInstellingen Then
+                          CType(f, FormInstellingen).Button3.PerformClick()
+                          CType(f, FormInstellingen).Button8.PerformClick()
+                      ElseIf TypeOf f Is DialogBeginbalans Then
+                          CType(f, DialogBeginbalans).RadioButtonOvernemen.Checked = True
+                          CType(f, DialogBeginbalans).OK_Button.PerformClick()
+                      End If
+                  End Sub)
+        Instellingen("2025")
+        Assert.Equal("Ophalen van gegevens vorig boekjaar is mislukt!", Messages.Last())
+        Assert.False(IO.File.Exists(Application.StartupPath & "/AppData/Data/2024.sdf"))
+    End Sub
+
+    <Fact>
     Public Sub The_opening_balance_entered_by_hand_replaces_the_earlier_one()
         Jaar("2026", "Lopend (actief)", "0800,0,100,-100;1120,100,0,100;1300,0,0,0;2600,100,100,0;8010,0,0,0")
         Year("2026", "INSERT INTO GBKaarten VALUES ('BB:1','01-01-2026','Beginsaldo',0,100,'0800','0101'), ('BB-1','01-01-2026','Beginsaldo Rek. 0800',100,0,'2600','0101')," &
@@ -119,11 +144,11 @@ Public Class JaarTests
                       ElseIf TypeOf f Is FormBeginbalans Then
                           Dim b = CType(f, FormBeginbalans)
                           getoond = b.DataGridViewBeginbalans.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(2).Value & "|" & r.Cells(3).Value)).ToArray()
-                          b.DataGridViewBeginbalans.Rows(1).Cells(2).Value = "duizend"
+                          Typ(b.DataGridViewBeginbalans, 1, 2, "duizend")
                           b.ButtonOpslaan.PerformClick()
-                          b.DataGridViewBeginbalans.Rows(0).Cells(3).Value = "1250,50"
-                          b.DataGridViewBeginbalans.Rows(1).Cells(2).Value = "1000"
-                          b.DataGridViewBeginbalans.Rows(2).Cells(2).Value = "250,50"
+                          Typ(b.DataGridViewBeginbalans, 0, 3, "1250,50")
+                          Typ(b.DataGridViewBeginbalans, 1, 2, "")
+                          Typ(b.DataGridViewBeginbalans, 2, 2, "1250,50")
                           b.ButtonOpslaan.PerformClick()
                           b.ButtonSluiten.PerformClick()
                       End If
@@ -132,11 +157,31 @@ Public Class JaarTests
         Assert.Equal({"0800|0|100", "1120|100|0", "1300|0|0"}, getoond)
         Assert.Equal({"Het bedrag bij rekening 1120 is geen getal!", "De beginbalans is opgeslagen."}, Messages.Skip(1).ToArray())
         Assert.Equal({"BB:1|01-01-2026|Beginsaldo|0|1250,5|0800|0101", "BB-1|01-01-2026|Beginsaldo Rek. 0800|1250,5|0|2600|0101",
-                      "BB:2|01-01-2026|Beginsaldo|1000|0|1120|0101", "BB-2|01-01-2026|Beginsaldo Rek. 1120|0|1000|2600|0101",
-                      "BB:3|01-01-2026|Beginsaldo|250,5|0|1300|0101", "BB-3|01-01-2026|Beginsaldo Rek. 1300|0|250,5|2600|0101"},
+                      "BB:2|01-01-2026|Beginsaldo|1250,5|0|1300|0101", "BB-2|01-01-2026|Beginsaldo Rek. 1300|0|1250,5|2600|0101"},
                      Rijen(Year("2026", "SELECT * FROM GBKaarten")))
-        Assert.Equal({"0800|0|1250,5|-1250,5", "1120|1000|0|1000", "1300|250,5|0|250,5", "2600|1250,5|1250,5|0", "8010|0|0|0"},
+        Assert.Equal({"0800|0|1250,5|-1250,5", "1120|0|0|0", "1300|1250,5|0|1250,5", "2600|1250,5|1250,5|0", "8010|0|0|0"},
                      Rijen(Year("2026", "SELECT Rekeningnummer, TotaalDebet, TotaalCredit, Saldo FROM GBRekeningen ORDER BY 1")))
+    End Sub
+
+    <Fact>
+    Public Sub An_account_added_to_the_chart_and_removed_in_the_same_opening_leaves_the_year()
+        Jaar("2025", "Lopend (actief)", "1120,0,0,0")
+        Doe(Sub(f)
+                      If TypeOf f Is FormInstellingen Then
+                          CType(f, FormInstellingen).ButtonGrootboekschema.PerformClick()
+                          CType(f, FormInstellingen).Button8.PerformClick()
+                      ElseIf TypeOf f Is FormGrootboekschema Then
+                          Dim g = CType(f, FormGrootboekschema)
+                          g.ListBoxGBRlijst.SelectedItem = "1100 - Kas"
+                          g.ButtonNaarSchema.PerformClick()
+                          g.ListBoxGBRschema.SelectedItem = "1100 - Kas"
+                          g.ButtonUitSchema.PerformClick()
+                          g.ButtonSluiten.PerformClick()
+                      End If
+                  End Sub)
+        Instellingen("2025")
+        Assert.Equal({"1120"}, Rijen(Year("2025", "SELECT Rekeningnummer FROM GBRekeningen")))
+        Assert.Equal({"1100"}, Rijen(Vve("SELECT RekeningNummer FROM Grootboektabel WHERE RekeningNummer = '1100'")))
     End Sub
 
     <Fact>

@@ -40,10 +40,12 @@ Namespace System.Data.SqlServerCe
 
     Public Class SqlCeCommand
         Friend ReadOnly Inner As SqliteCommand
+        Friend ReadOnly Connection As SqlCeConnection
 
         Public ReadOnly Property Parameters As SqlCeParameterCollection
 
         Public Sub New(commandText As String, connection As SqlCeConnection)
+            Me.Connection = connection
             Inner = New SqliteCommand(ToSqlite(commandText), connection.Inner)
             Parameters = New SqlCeParameterCollection(Inner)
         End Sub
@@ -92,10 +94,18 @@ Namespace System.Data.SqlServerCe
             _command = selectCommand
         End Sub
 
+        ' As SQL Server Compact's adapter: a closed connection is opened (through the check that the
+        ' file exists) and closed again after.
         Public Function Fill(dataTable As DataTable) As Integer
-            Using adapter As New SqliteDataAdapter(_command.Inner)
-                Return adapter.Fill(dataTable)
-            End Using
+            Dim closed = _command.Connection.Inner.State = ConnectionState.Closed
+            If closed Then _command.Connection.Open()
+            Try
+                Using adapter As New SqliteDataAdapter(_command.Inner)
+                    Return adapter.Fill(dataTable)
+                End Using
+            Finally
+                If closed Then _command.Connection.Close()
+            End Try
         End Function
     End Class
 
