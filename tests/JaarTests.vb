@@ -59,6 +59,20 @@ Public Class JaarTests
         grid.EndEdit()
     End Sub
 
+    ''' <summary>Beginbalans, overnemen, in the year given.</summary>
+    Private Sub Overnemen(ByVal jaar As String)
+        Doe(Sub(f)
+                      If TypeOf f Is FormInstellingen Then
+                          CType(f, FormInstellingen).Button3.PerformClick()
+                          CType(f, FormInstellingen).Button8.PerformClick()
+                      ElseIf TypeOf f Is DialogBeginbalans Then
+                          CType(f, DialogBeginbalans).RadioButtonOvernemen.Checked = True
+                          CType(f, DialogBeginbalans).OK_Button.PerformClick()
+                      End If
+                  End Sub)
+        Instellingen(jaar)
+    End Sub
+
     Private Function Rijen(ByVal table As DataTable) As String()
         Return table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(c) c.ToString))).ToArray()
     End Function
@@ -92,16 +106,7 @@ Public Class JaarTests
     Public Sub The_opening_balance_is_taken_over_from_the_previous_year()
         Jaar("2025", "Afgesloten", "0800,0,5300,-5300;1120,5000,0,5000;1300,300,0,300;2600,0,0,0;9010,5300,0,5300")
         Jaar("2026", "Lopend (actief)", "0800,0,0,0;1120,0,0,0;1300,0,0,0;2600,0,0,0")
-        Doe(Sub(f)
-                      If TypeOf f Is FormInstellingen Then
-                          CType(f, FormInstellingen).Button3.PerformClick()
-                          CType(f, FormInstellingen).Button8.PerformClick()
-                      ElseIf TypeOf f Is DialogBeginbalans Then
-                          CType(f, DialogBeginbalans).RadioButtonOvernemen.Checked = True
-                          CType(f, DialogBeginbalans).OK_Button.PerformClick()
-                      End If
-                  End Sub)
-        Instellingen("2026")
+        Overnemen("2026")
         Assert.Contains("Beginbalans is overgenomen uit vorig boekjaar.", Messages)
         Assert.Equal({"BB:1|01-01-2026|Beginsaldo|0|5300|0800|0101", "BB-1|01-01-2026|Beginsaldo Rek. 0800|5300|0|2600|0101",
                       "BB:2|01-01-2026|Beginsaldo|5000|0|1120|0101", "BB-2|01-01-2026|Beginsaldo Rek. 1120|0|5000|2600|0101",
@@ -114,16 +119,7 @@ Public Class JaarTests
     <Fact>
     Public Sub Taking_over_in_the_first_year_fails_and_leaves_no_file_of_the_year_before()
         Jaar("2025", "Lopend (actief)", "1120,0,0,0")
-        Doe(Sub(f)
-                      If TypeOf f Is FormInstellingen Then
-                          CType(f, FormInstellingen).Button3.PerformClick()
-                          CType(f, FormInstellingen).Button8.PerformClick()
-                      ElseIf TypeOf f Is DialogBeginbalans Then
-                          CType(f, DialogBeginbalans).RadioButtonOvernemen.Checked = True
-                          CType(f, DialogBeginbalans).OK_Button.PerformClick()
-                      End If
-                  End Sub)
-        Instellingen("2025")
+        Overnemen("2025")
         Assert.Equal("Ophalen van gegevens vorig boekjaar is mislukt!", Messages.Last())
         Assert.False(IO.File.Exists(Application.StartupPath & "/AppData/Data/2024.sdf"))
     End Sub
