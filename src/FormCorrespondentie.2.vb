@@ -24,6 +24,7 @@ Partial Public Class FormCorrespondentie
     ''' </summary>
     Private Sub brief4()
 
+        Dim ApplicationWord As Word.Application = Nothing
         Try
 
 
@@ -34,10 +35,11 @@ Partial Public Class FormCorrespondentie
             Dim Bedrag As Decimal = Decimal.Parse(Achterstand)
             Dim Klant, BTW As Decimal
             Periode = TextBox5.Text
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each rij As DataRow In dtEigenaren.Rows
 
                 ' If several rows match, the last one wins. If none match, the name and address
-                ' fields keep what an earlier letter left in them, because they are class fields.
+                ' fields stay empty: they are class fields, cleared above.
                 If rij.Item(52).ToString = ComboBox1.Text.ToString Then
                     ' CStr throws on a database null. A null in any of these columns ends in the
                     ' catch.
@@ -61,8 +63,8 @@ Partial Public Class FormCorrespondentie
             If Bedrag < 2500 Or Bedrag = 2500 Then CAB = "1"
             If Bedrag > 2500 And Bedrag < 5000 Or Bedrag = 5000 Then CAB = "2"
             If Bedrag > 5000 And Bedrag < 10000 Or Bedrag = 10000 Then CAB = "3"
-            If Bedrag > 10000 And Bedrag < 190000 Or Bedrag = 190000 Then CAB = "4"
-            If Bedrag > 190000 Then CAB = "5"
+            If Bedrag > 10000 And Bedrag < 200000 Or Bedrag = 200000 Then CAB = "4"
+            If Bedrag > 200000 Then CAB = "5"
 
             ' The tiers join up at 2500, 5000 and 10000. For example, 2500 gives 375 in both tier
             ' 1 and tier 2, and 5000 gives 625 in both tier 2 and tier 3.
@@ -83,11 +85,11 @@ Partial Public Class FormCorrespondentie
                     ' 2675.
                     Klant = (Bedrag - 10000) / 100 * 1 + 375 + 250 + 250
                 Case "5"
-                    ' 0.5% of the part above 190000, plus a fixed 2775. For example, 390000 gives
+                    ' 0.5% of the part above 200000, plus a fixed 2775. For example, 400000 gives
                     ' 1000 + 2775 = 3775.
-                    Klant = ((Bedrag - 190000) / 100 * 0.5)
+                    Klant = ((Bedrag - 200000) / 100 * 0.5)
                     ' Caps the total at 9550 (6775 + 2775). The cap applies once the amount passes
-                    ' 1545000.
+                    ' 1555000.
                     If Klant > 6775 Then
                         Klant = 9550
 
@@ -104,7 +106,6 @@ Partial Public Class FormCorrespondentie
 
 
             'word
-            Dim ApplicationWord As Word.Application
             Dim wrdDoc As Word.Document
 
             ' Each letter starts a new Word instance. It stays hidden until the text is complete,
@@ -167,6 +168,7 @@ Partial Public Class FormCorrespondentie
             MsgBox(ex.Message)
             ' Err.Number is taken from the caught exception and shown after its message.
             MsgBox("Fout: brief4 - " & Err.Number)
+            If ApplicationWord IsNot Nothing Then ApplicationWord.Quit(SaveChanges:=False)
         End Try
     End Sub
     ''' <summary>
@@ -174,8 +176,10 @@ Partial Public Class FormCorrespondentie
     ''' ComboBox1, and the agency comes from dtIncasso via ComboBox2.
     ''' </summary>
     Private Sub brief5()
+        Dim ApplicationWord As Word.Application = Nothing
         Try
 
+            NaamDeb = "" : AdresDeb = "" : PCWDeb = ""
             For Each rij As DataRow In dtEigenaren.Rows
                 If rij.Item(52).ToString = ComboBox1.Text.ToString Then
                     NaamDeb = CStr(rij.Item(53))
@@ -189,6 +193,7 @@ Partial Public Class FormCorrespondentie
             LaatsteBetaling = MaskedTextBox2.Text
 
             'Incasso na 3 aanmaningen
+            NaamAan1 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each rij As DataRow In dtIncasso.Rows
                 ' dtIncasso is read with the same column positions as dtEigenaren (52, 53, 55, 5,
                 ' 6, 7), so both tables must share that layout.
@@ -203,7 +208,6 @@ Partial Public Class FormCorrespondentie
 
             Afsluiting = TextBoxAfsluiting.Text
 
-            Dim ApplicationWord As Word.Application
             Dim wrdDoc As Word.Document
 
             ApplicationWord = CreateObject("Word.Application")
@@ -247,6 +251,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief5 - " & Err.Number)
             MsgBox(ex.Message)
+            If ApplicationWord IsNot Nothing Then ApplicationWord.Quit(SaveChanges:=False)
         End Try
 
 
@@ -256,10 +261,12 @@ Partial Public Class FormCorrespondentie
     ''' ComboBox2.
     ''' </summary>
     Private Sub brief6()
+        Dim ApplicationWord As Word.Application = Nothing
         Try
             Boete = TextBox1.Text
             ' The agency name is taken from the combo text as is, not looked up in dtIncasso.
             Incassobureau = ComboBox2.Text
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each rij As DataRow In dtEigenaren.Rows
 
                 If rij.Item(52).ToString = ComboBox1.Text.ToString Then
@@ -276,7 +283,6 @@ Partial Public Class FormCorrespondentie
 
             Afsluiting = TextBoxAfsluiting.Text
 
-            Dim ApplicationWord As Word.Application
             Dim wrdDoc As Word.Document
 
             ApplicationWord = CreateObject("Word.Application")
@@ -319,6 +325,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief6 - " & Err.Number)
             MsgBox(ex.Message)
+            If ApplicationWord IsNot Nothing Then ApplicationWord.Quit(SaveChanges:=False)
         End Try
 
     End Sub

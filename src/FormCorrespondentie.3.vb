@@ -34,6 +34,7 @@ Partial Public Class FormCorrespondentie
     Private Sub brief7()
         ' Builds the payment-plan letter for the owner chosen in ComboBox1. Any failure, including
         ' a missing logo or a Word start-up error, is caught here and shown as two message boxes.
+        Dim appWord As Word.Application = Nothing
         Try
             ' ophalen gegevens
             DatumRegeling = MaskedTextBox1.Text
@@ -42,9 +43,9 @@ Partial Public Class FormCorrespondentie
             DatumIngang = MaskedTextBox4.Text
             DatumEind = MaskedTextBox5.Text
             ' There is no Exit For, so the last matching row wins. If no row matches, the
-            ' recipient fields keep the values from an earlier letter. Column 52 is the key, 53
-            ' and 54 the names, 55 the salutation, 5 the address, and 6 and 7 the postcode and
-            ' place.
+            ' recipient fields stay empty. Column 52 is the key, 53 and 54 the names, 55 the
+            ' salutation, 5 the address, and 6 and 7 the postcode and place.
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
                 If row.Item(52).ToString = ComboBox1.Text.ToString Then
                     NaamAan1 = row.Item(53)
@@ -57,7 +58,7 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
 
             'Begin van Word document
-            Dim appWord As Word.Application = CreateObject("Word.Application")
+            appWord = CreateObject("Word.Application")
             Dim docAanschrijvingen As Word.Document
             docAanschrijvingen = appWord.Documents.Add()
             'Voordat u wat kunt invoegen, moet een Document actief zijn
@@ -131,6 +132,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief7 - " & Err.Number)
             MsgBox(ex.Message)
+            If appWord IsNot Nothing Then appWord.Quit(SaveChanges:=False)
         End Try
     End Sub
 
@@ -140,6 +142,7 @@ Partial Public Class FormCorrespondentie
     ''' </summary>
     Private Sub brief8()
         Dim totaalServicekosten As Decimal
+        Dim appWord As Word.Application = Nothing
         Try
             ' ophalen gegevens
             Verkoper = ComboBox1.Text
@@ -203,6 +206,7 @@ Partial Public Class FormCorrespondentie
             Next
 
             ' Opzoeken adres van de notaris
+            NaamAan1 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtNotaris.Rows
                 If row.Item(52).ToString = dtEigendomsoverdracht.Rows(0).Item(4) Then
                     NaamAan1 = row.Item(53)
@@ -214,7 +218,7 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
 
             'Begin van Word document
-            Dim appWord As Word.Application = CreateObject("Word.Application")
+            appWord = CreateObject("Word.Application")
             Dim docAanschrijvingen As Word.Document
             docAanschrijvingen = appWord.Documents.Add()
             'Voordat u wat kunt invoegen, moet een Document actief zijn
@@ -304,6 +308,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief8 - " & Err.Number)
             MsgBox(ex.Message)
+            If appWord IsNot Nothing Then appWord.Quit(SaveChanges:=False)
         End Try
     End Sub
 

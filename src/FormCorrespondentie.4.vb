@@ -9,6 +9,7 @@ Partial Public Class FormCorrespondentie
 
     Private Sub brief9()
         Dim servicekostenTotaal As Decimal
+        Dim oWApp As Word.Application = Nothing
         Try
             Koper = ComboBox1.Text
             If dtEigendomsoverdracht.Rows.Count > 0 Then
@@ -41,7 +42,8 @@ Partial Public Class FormCorrespondentie
             DatumStart = "01-" & maandstart & "-" & JaarOverdracht.ToString
 
             ' The owner is matched on column 52 against the chosen buyer. If several rows match,
-            ' the last one wins. If none match, the address fields keep their earlier values.
+            ' the last one wins. If none match, the address fields stay empty.
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
                 Dim cell As Object = row(52)
                 If (cell.ToString = ComboBox1.Text.ToString) Then
@@ -55,7 +57,7 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
             ' Each call starts a new Word instance. It stays hidden until all text has been typed
             ' and is then left open for the user.
-            Dim oWApp As Word.Application = CreateObject("Word.Application")
+            oWApp = CreateObject("Word.Application")
             Dim oWDoc As Word.Document = oWApp.Documents.Add
             Dim oMissingObj As Object = Reflection.Missing.Value
             oWDoc.Activate()
@@ -121,17 +123,19 @@ Partial Public Class FormCorrespondentie
             ' The error number and the message are shown in separate boxes.
             MsgBox("Fout: brief9 - " & Err.Number)
             MsgBox(ex.Message)
+            If oWApp IsNot Nothing Then oWApp.Quit(SaveChanges:=False)
         Finally
         End Try
     End Sub
     Private Sub brief10()
+        Dim oWApp As Word.Application = Nothing
         Try
             aandeel_reserve()
             ' The same count limits the owner loop and the search in breukdeelPE, so breukdeelPE
             ' must hold at least as many rows as dtEigenaren.
             Dim teller = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
-            Dim oWApp As Word.Application = CreateObject("Word.Application")
+            oWApp = CreateObject("Word.Application")
             Dim oWDoc As Word.Document = oWApp.Documents.Add
             Dim oMissingObj As Object = Reflection.Missing.Value
             oWDoc.Activate()
@@ -189,6 +193,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief10 - " & Err.Number)
             MsgBox(ex.Message)
+            If oWApp IsNot Nothing Then oWApp.Quit(SaveChanges:=False)
         Finally
         End Try
     End Sub

@@ -22,10 +22,10 @@ Partial Public Class FormCorrespondentie
 
 
     Private Sub brief11()
+        Dim appWord As Microsoft.Office.Interop.Word.Application = Nothing
         Try
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
-            Dim appWord As Microsoft.Office.Interop.Word.Application
             Dim docWord As Microsoft.Office.Interop.Word.Document
             Dim tmp As Object
 
@@ -34,8 +34,8 @@ Partial Public Class FormCorrespondentie
             NaamLocatie = ComboBox1.Text
             get_vergadering()
             ' Every relation whose column 52 equals the chosen location is checked and the last
-            ' match wins. With no match, AdresLocatie and PCWLocatie keep whatever value the
-            ' previous call left in these shared fields.
+            ' match wins. With no match, AdresLocatie and PCWLocatie stay empty.
+            AdresLocatie = "" : PCWLocatie = ""
             For Each row As DataRow In dtRelaties.Rows
                 If row(52).ToString = ComboBox1.Text.ToString Then
                     AdresLocatie = row(5)
@@ -148,15 +148,16 @@ Partial Public Class FormCorrespondentie
             ' first, then the message.
             MsgBox("Fout: brief11 - " & Err.Number)
             MsgBox(ex.Message)
+            If appWord IsNot Nothing Then appWord.Quit(SaveChanges:=False)
         Finally
         End Try
     End Sub
 
     Private Sub brief13()
+        Dim appWord As Microsoft.Office.Interop.Word.Application = Nothing
         Try
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
-            Dim appWord As Microsoft.Office.Interop.Word.Application
             Dim docWord As Microsoft.Office.Interop.Word.Document
             Dim tmp As Object
 
@@ -216,13 +217,14 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief13 - " & Err.Number)
             MsgBox(ex.Message)
+            If appWord IsNot Nothing Then appWord.Quit(SaveChanges:=False)
         Finally
         End Try
     End Sub
 
     Private Sub brief14()
+        Dim appWord As Microsoft.Office.Interop.Word.Application = Nothing
         Try
-            Dim appWord As Microsoft.Office.Interop.Word.Application
             Dim docWord As Microsoft.Office.Interop.Word.Document
             Dim tmp As Object
             ' GroepsNaam is cleared on every call so a group from an earlier call cannot enable
@@ -241,9 +243,9 @@ Partial Public Class FormCorrespondentie
 
             GroepsNaam = ""
 
-            ' The last matching relation wins. With no match, the name and address fields keep
-            ' their values from an earlier letter, while GroepsNaam stays empty so only NaamAan1
-            ' is printed.
+            ' The last matching relation wins. With no match, the name and address fields stay
+            ' empty.
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtRelaties.Rows
                 If row(52).ToString = ComboBox1.Text.ToString Then
                     NaamAan1 = row(53)
@@ -287,6 +289,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief14 - " & Err.Number)
             MsgBox(ex.Message)
+            If appWord IsNot Nothing Then appWord.Quit(SaveChanges:=False)
         End Try
     End Sub
 

@@ -56,6 +56,7 @@ Partial Public Class FormCorrespondentie
         '---- Voer het bedrag in waar dit eigenaar aan verschuldigd is.
         '--------------------------------------------------------------------------------------------------------------
 
+        Dim oWord As Word.Application = Nothing
         Try
             ' This question is the only check that the right fiscal year is chosen. Answering No
             ' exits before Word is started, so nothing is created.
@@ -77,7 +78,6 @@ Partial Public Class FormCorrespondentie
             Dim aantal As Integer = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
             Dim row As DataRow
-            Dim oWord As Word.Application
             Dim oDoc As Word.Document
             Dim oRange As Object 'Word.Range
             Dim totPerEigenaar As Decimal
@@ -196,6 +196,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief1 - " & Err.Number)
             MsgBox(ex.Message)
+            If oWord IsNot Nothing Then oWord.Quit(SaveChanges:=False)
         End Try
 
     End Sub
@@ -207,6 +208,7 @@ Partial Public Class FormCorrespondentie
         '---- Voer het eenmalig bedrag in waar dit eigenaar aan verschuldigd is.
         '--------------------------------------------------------------------------------------------------------------
 
+        Dim oWord As Word.Application = Nothing
         Try
             ' The one-off amount below is summed from dtServicekosten with the same key match as
             ' brief1. No advances are added in this letter.
@@ -220,7 +222,6 @@ Partial Public Class FormCorrespondentie
             DatumBetaling = ComboBox1.Text
 
             Dim row As DataRow
-            Dim oWord As Word.Application
             Dim oDoc As Word.Document
             Dim oRange As Object 'Word.Range
             Dim totPerEigenaar As Decimal
@@ -306,6 +307,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox("Fout: brief2 - " & Err.Number)
             MsgBox(ex.Message)
+            If oWord IsNot Nothing Then oWord.Quit(SaveChanges:=False)
         End Try
     End Sub
 
@@ -316,6 +318,7 @@ Partial Public Class FormCorrespondentie
         '---- Voer de achterstand en de periode in waar deze eigenaar aan verschuldigd is.
         '--------------------------------------------------------------------------------------------------------------
 
+        Dim oWord As Word.Application = Nothing
         Try
 
             ' Arrears amount and period are printed exactly as typed, without any check.
@@ -325,10 +328,11 @@ Partial Public Class FormCorrespondentie
             Dim row As DataRow
 
             'Haal de Naam, Adres en Postcode op van de persoon die in de ComboBox1 staat
+            NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row In dtEigenaren.Rows
                 ' The text in ComboBox1 is compared as text with column 52. The loop does not stop
                 ' at a match, so with duplicate keys the last row wins. With no match, the address
-                ' fields keep the values from the previous letter.
+                ' fields stay empty.
                 If row(52).ToString = ComboBox1.Text.ToString Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
@@ -342,7 +346,6 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
 
 
-            Dim oWord As Word.Application
             Dim oDoc As Word.Document
             Dim oRange As Object 'Word.Range
 
@@ -400,6 +403,7 @@ Partial Public Class FormCorrespondentie
         Catch ex As Exception
             MsgBox(ex.Message)
             MsgBox("Fout: brief3 - " & Err.Number)
+            If oWord IsNot Nothing Then oWord.Quit(SaveChanges:=False)
         End Try
 
     End Sub

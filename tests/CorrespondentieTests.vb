@@ -291,4 +291,56 @@ Public Class CorrespondentieTests
         Assert.Contains("U hebt nog geen keuze gemaakt" & vbCrLf & "uit een van de brief modellen!", Messages)
         Assert.Empty(WordTexts())
     End Sub
+    <Fact>
+    Public Sub Each_letter_that_fails_quits_its_hidden_Word()
+        Dim verborgen = Function() Microsoft.Office.Interop.Word.Application.Running.Where(Function(w) Not w.Visible).Count()
+        Dim voor = verborgen()
+        Gebruik(Sub(c)
+                    c.CheckBox1.Checked = True
+                    c.TextBox1.Text = "100"
+                    c.MaskedTextBox1.Text = "20032025"
+                    For Each model As String In c.ComboBoxBriefmodellen.Items
+                        c.ComboBoxBriefmodellen.SelectedItem = model
+                        If c.ComboBox1.Items.Count > 0 Then c.ComboBox1.SelectedIndex = 0
+                        c.ButtonMaakbrief.PerformClick()
+                    Next
+                    c.Close()
+                End Sub)
+        Run(Sub()
+                Program.FormMain.Show()
+                Program.FormMain.ComboBoxBoekjaar.SelectedItem = "2025"
+                Program.FormMain.CorrespondentieToolStripMenuItem.PerformClick()
+            End Sub)
+        If fout IsNot Nothing Then Throw fout
+        Assert.Equal(13, Messages.Where(Function(m) m.StartsWith("Fout: brief")).Count())
+        Assert.Equal(voor, verborgen())
+    End Sub
+
+    <Fact>
+    Public Sub A_name_that_is_no_owner_gets_no_address_of_an_earlier_letter()
+        Dim teksten = Brief("Betalingsherinnering - aan eigenaar.", Sub(c)
+                c.ComboBox1.SelectedItem = "Jansen, P."
+                c.ButtonMaakbrief.PerformClick()
+                c.ComboBox1.Text = "Jansen P."
+                c.ButtonMaakbrief.PerformClick()
+                c.ComboBoxBriefmodellen.SelectedItem = "Overeenkomst betalingsregeling - aan eigenaar."
+                c.ComboBox1.Text = "Jansen P."
+            End Sub)
+        Assert.Equal(3, teksten.Length)
+        Assert.Contains("P. Jansen", teksten(0))
+        Assert.DoesNotContain("P. Jansen", teksten(1))
+        Assert.DoesNotContain("P. Jansen", teksten(2))
+    End Sub
+
+    <Fact>
+    Public Sub Brief8_without_a_known_notary_gets_no_address_of_an_earlier_letter()
+        Vve("UPDATE Eigendomsoverdracht SET Notaris = '' WHERE Verkoper = 'Bakker, K.'")
+        Dim teksten = Brief("Informatie aan notaris i.v.m. eigendomsoverdracht.", Sub(c)
+                c.ComboBox1.SelectedItem = "Jansen, P."
+                c.ButtonMaakbrief.PerformClick()
+                c.ComboBox1.SelectedItem = "Bakker, K."
+            End Sub)
+        Assert.Contains("Zuiderweg 5", teksten(0))
+        Assert.DoesNotContain("Zuiderweg 5", teksten(1))
+    End Sub
 End Class

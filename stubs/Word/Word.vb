@@ -2,7 +2,8 @@
 ' had here. It offers only the members the program calls. Each document keeps the text typed into
 ' it; when the application is made visible, each document's text is written to a file
 ' Word-<number>.txt in the temp folder, so that what a letter or report says can be read.
-' A page break is written as a form feed character.
+' A page break is written as a form feed character. Running holds each instance until it is
+' quit, so that one left running hidden can be seen.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -25,6 +26,15 @@ Namespace Microsoft.Office.Interop.Word
         Public ReadOnly Property Documents As New Documents(Me)
         Public ReadOnly Property Selection As New Selection(Me)
         Friend ActiveDocument As Document
+        Public Shared ReadOnly Running As New List(Of Application)
+
+        Public Sub New()
+            Running.Add(Me)
+        End Sub
+
+        Public Sub Quit(Optional SaveChanges As Object = Nothing)
+            Running.Remove(Me)
+        End Sub
 
         Public Property Visible As Boolean
             Get
@@ -101,8 +111,9 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class InlineShapes
-        ' The picture itself is not kept: only text is.
+        ' The picture itself is not kept: only text is. A missing file fails, as in Word.
         Public Function AddPicture(fileName As String) As Object
+            If Not File.Exists(fileName) Then Throw New FileNotFoundException("Het bestand is niet gevonden.", fileName)
             Return Nothing
         End Function
     End Class
