@@ -94,6 +94,7 @@ Public Class DialogBegrotingKeuze
     Private Sub RadioButtonPeriodiek_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPeriodiek.CheckedChanged
         Label2.Visible = False
         ComboBox1.Visible = False
+        ComboBox1.Text = ""
         OK_Button.Enabled = True
         EenmaligeKeuze = ""
     End Sub

@@ -354,7 +354,7 @@ Public Class FormEenmaligebijdrage
         get_GBR()
 
         ' Controleer of de GBR 8020 - bestaat
-        If GBRok = False Then
+        If GBRok = False And querie_ok Then
             MsgBox("Grootboekrekening '8020 - Eenmalige bijdrage' ontbreekt!" + Chr(13) + Chr(10) + "Pas eerst het grootboekschema aan.")
             connBoekjaar.Close()
             Exit Sub
@@ -368,59 +368,60 @@ Public Class FormEenmaligebijdrage
 
         ' verkoopfacturen boeken
         boek_verkoopfacturen()
-        ' When a step fails, the remaining steps are skipped. Writes from earlier steps are not
-        ' undone here, and the backups above were taken before any of them.
-        check_result()
+        ' When a step fails, the remaining steps are skipped and check_result puts back the
+        ' backups above, taken before any write; the connection is closed first so they can be
+        ' copied over the year's file.
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
 
         get_verkoopfacturen()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         ' Debiteuren (balansrekeningen) boeken
         boek_balans_1300()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
 
         ' exploitatie boeken
         boek_exploitatie_8020()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
 
         boek_GBR()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
 
         update_status()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
 

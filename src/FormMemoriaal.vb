@@ -181,7 +181,9 @@ Public Class FormMemoriaal
                 ButtonBoeken.Enabled = True
             Else
                 If Me.DataGridViewMemoriaal.CurrentRow.Cells(4).Value.ToString = "Geboekt" Then
+                    ButtonWijzigen.Enabled = False
                     ButtonAnnuleren.Enabled = True
+                    ButtonBoeken.Enabled = False
                 Else
                     ButtonWijzigen.Enabled = False
                     ButtonAnnuleren.Enabled = False
@@ -418,12 +420,12 @@ Public Class FormMemoriaal
         debet = bedrag
         credit = 0
         boek_GBK()
-        ' After each step the flags are reset, so a failing step does not stop the steps that
-        ' follow.
+        ' A failing step has its files put back by check_result and stops the posting.
         check_result()
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         refBkst = "MEMO=" + Me.DataGridViewMemoriaal.CurrentRow.Cells(0).Value.ToString
@@ -434,6 +436,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         ' Adding the same amount to both totals of 2500 leaves its saldo unchanged. For example,
@@ -446,6 +449,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         ' The first four characters of the account text are used as the Rekeningnummer. The
@@ -460,6 +464,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         boek_GBR()
@@ -467,6 +472,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         GBRid = Me.DataGridViewMemoriaal.CurrentRow.Cells(6).Value.ToString.Substring(0, 4)
@@ -478,6 +484,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         boek_GBR()
@@ -485,6 +492,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         ' change status
@@ -494,6 +502,7 @@ Public Class FormMemoriaal
         If querie_ok = False Then
             querie_ok = True
             bu_ok = True
+            Exit Sub
         End If
 
         MsgBox("De gegevens zijn geboekt in de administratie.")
@@ -634,6 +643,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
             MsgBox("De boeking is geannuleerd.")
             get_memoriaal()
@@ -650,6 +660,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             refBkst = "MEMO=" + Me.DataGridViewMemoriaal.CurrentRow.Cells(0).Value.ToString
@@ -658,6 +669,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             ' This undoes the 2500 totals of the posting with negative amounts on both sides, so
@@ -669,6 +681,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             GBRid = Me.DataGridViewMemoriaal.CurrentRow.Cells(5).Value.ToString.Substring(0, 4)
@@ -682,6 +695,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             boek_GBR()
@@ -689,6 +703,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             GBRid = Me.DataGridViewMemoriaal.CurrentRow.Cells(6).Value.ToString.Substring(0, 4)
@@ -700,6 +715,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             boek_GBR()
@@ -707,6 +723,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
 
             ' change status
@@ -716,6 +733,7 @@ Public Class FormMemoriaal
             If querie_ok = False Then
                 querie_ok = True
                 bu_ok = True
+                Exit Sub
             End If
             MsgBox("De boeking is geannuleerd en uit de administratie verwijderd.")
             get_memoriaal()

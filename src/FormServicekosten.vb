@@ -40,6 +40,7 @@ Public Class FormServicekosten
             MsgBox("Er zijn geen eigenaren in het relatiebestand gevonden" & vbCrLf & _
                 "die servicekosten moeten betalen!")
             Close()
+            Exit Sub
         End If
         get_voorschot()
         If querie_ok = False Then
@@ -185,80 +186,80 @@ Public Class FormServicekosten
             Exit Sub
         End If
         GetConnectionBoekjaar()
-        ' A failing step stops the run, but rows written by earlier steps stay in place; nothing
-        ' in this routine undoes them.
+        ' A failing step stops the run; check_result then puts back the files backed up above,
+        ' which it can only copy over the year's file once the connection is closed.
         boek_verkoopfacturen()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         voorschotten()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         ' Reads the invoices back after inserting them, because the ledger lines need their
         ' Boekstuk and the insert does not return it. The filter is on the month name only.
         get_verkoopfacturen()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         get_GBR()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         boek_balans_1300()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         boek_exploitatie_8010()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         boek_voorschotten()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         boek_GBR()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         update_prolongatie()
-        check_result()
         If querie_ok = False Then
+            connBoekjaar.Close()
+            check_result()
             querie_ok = True
             bu_ok = True
-            connBoekjaar.Close()
             Exit Sub
         End If
         connBoekjaar.Close()
@@ -404,6 +405,8 @@ Public Class FormServicekosten
             TABLE_SELECT_PARAMS(0) = maand
             dtVerkoopfacturen = data.GetTableBoekjaar(sqlcmdtext, TABLE_SELECT_PARAMS)
             aantalV = dtVerkoopfacturen.Rows.Count
+            ' Starts at zero on every run, also after a run that stopped before boek_GBR.
+            totaalbedrag = 0
             Dim i As Integer
             For i = 0 To aantalV - 1
                 totaalbedrag = totaalbedrag + dtVerkoopfacturen.Rows(i).Item(4)
@@ -577,9 +580,6 @@ Public Class FormServicekosten
                     Next
                 End If
             Next
-            ' Reset so that a next run from the same open form starts the debtor total at zero,
-            ' since get_verkoopfacturen only adds to it.
-            totaalbedrag = 0
         Catch ex As Exception
             MsgBox("Fout: - " & Err.Number & " - " & calling_routine)
             MsgBox(ex.Message)

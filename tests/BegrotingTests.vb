@@ -243,4 +243,25 @@ Public Class BegrotingTests
                                                              End Sub)
         Assert.Equal("1 False False False False", toonbaar)
     End Sub
+    <Fact>
+    Public Sub FormServicekosten_a_run_after_a_failed_one_books_the_month_once()
+        Year("2025", "INSERT INTO Servicekosten (Appartement, Eigenaar, Bijdrage) VALUES ('01 - Boven - Wonen','Jansen',450), ('03 - Beneden - Winkel','Pietersen',400);" &
+             "CREATE TRIGGER vol BEFORE INSERT ON GBKaarten WHEN NEW.Rekeningnummer = '8010' BEGIN SELECT RAISE(ABORT, 'Schijf vol'); END")
+        Run(Sub()
+                Program.FormMain.Show()
+                Program.FormMain.ComboBoxBoekjaar.SelectedItem = "2025"
+                Program.FormServicekosten.Show()
+                ClickCell(Program.FormServicekosten.DataGridViewProlongatie, 0)
+                Program.FormServicekosten.ButtonProlongatie.PerformClick()
+            End Sub)
+        Assert.Contains("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages)
+        Year("2025", "DROP TRIGGER vol")
+        Run(Sub()
+                ClickCell(Program.FormServicekosten.DataGridViewProlongatie, 0)
+                Program.FormServicekosten.ButtonProlongatie.PerformClick()
+            End Sub)
+        Assert.Contains("Prolongatie servicekosten is correct uitgevoerd.", Messages)
+        Assert.Equal(2, Year("2025", "SELECT * FROM Verkoopfacturen").Rows.Count)
+        Assert.Equal({"1300|850|0|850", "8010|0|850|-850"}, Rows(Year("2025", "SELECT Rekeningnummer, TotaalDebet, TotaalCredit, Saldo FROM GBRekeningen WHERE Rekeningnummer IN ('1300','8010') ORDER BY 1")))
+    End Sub
 End Class

@@ -214,6 +214,53 @@ Public Class BoekingenTests
         Assert.Equal({"MEMO-1", "MEMO:1", "MEMO;1", "MEMO=1"}, Year("2025", "SELECT RefBoekstuk FROM GBKaarten ORDER BY RefBoekstuk").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' Financieel - Boekingen - Memoriaal with an entry of 100 from 1320 to 8010 saved; work follows.
+    ''' </summary>
+    Private Sub Memoriaal(ByVal work As Action(Of FormMemoriaal))
+        Boekingen(Sub(f)
+                      If TypeOf f Is FormBoekingen Then
+                          CType(f, FormBoekingen).ButtonMemoriaal.PerformClick()
+                      Else
+                          Dim m = CType(f, FormMemoriaal)
+                          m.ComboBoxVan.Text = "1320 - Nog te ontvangen bedragen"
+                          m.ComboBoxNaar.Text = "8010 - Servicekosten"
+                          m.TextBoxOmschrijving.Text = "Correctie"
+                          m.TextBoxBedrag.Text = "100"
+                          m.ButtonOpslaan.PerformClick()
+                          work(m)
+                      End If
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_posted_memorial_entry_chosen_after_a_saved_one_cannot_be_posted_again()
+        Year("2025", "INSERT INTO Memoriaal (Datum, Omschrijving, Bedrag, Status, GBRvan, GBRnaar) VALUES ('02-01-2025', 'Eerste', 100, 'Opgeslagen', '1320 - Nog te ontvangen bedragen', '8010 - Servicekosten')")
+        Memoriaal(Sub(m)
+                      ClickCell(m.DataGridViewMemoriaal, 0)
+                      m.ButtonBoeken.PerformClick()
+                      ClickCell(m.DataGridViewMemoriaal, 1)
+                      ClickCell(m.DataGridViewMemoriaal, 0)
+                      m.ButtonBoeken.PerformClick()
+                  End Sub)
+        Assert.Equal(4, Year("2025", "SELECT * FROM GBKaarten").Rows.Count)
+        Assert.Equal("100/100/0", Rekening("2500"))
+    End Sub
+
+    <Fact>
+    Public Sub A_memorial_posting_that_fails_halfway_is_undone_and_not_reported_as_posted()
+        Year("2025", "DELETE FROM GBRekeningen WHERE Rekeningnummer = '8010'")
+        Memoriaal(Sub(m)
+                      ClickCell(m.DataGridViewMemoriaal, 0)
+                      m.ButtonBoeken.PerformClick()
+                  End Sub)
+        Assert.Contains("Bestanden zijn hersteld. Gegevens zijn NIET verwerkt.", Messages)
+        Assert.DoesNotContain("De gegevens zijn geboekt in de administratie.", Messages)
+        Assert.Equal("Opgeslagen", Year("2025", "SELECT Status FROM Memoriaal").Rows(0)(0))
+        Assert.Equal(0, Year("2025", "SELECT * FROM GBKaarten").Rows.Count)
+        Assert.Equal("0/0/0", Rekening("2500"))
+    End Sub
+
     <Fact>
     Public Sub The_chosen_invoices_are_put_in_payment_on_a_date_other_than_today()
         Year("2025", "INSERT INTO Inkoopfacturen (Leverancier, Factuurnummer, Bedrag, Status) VALUES ('Schilder B.V.', 'F1', 100, 'Geboekt'), ('Energie BV', 'E7', 80, 'Geboekt'), ('Lift BV', 'L3', 60, 'Betaald')")
