@@ -174,7 +174,7 @@ Public Class FormEigendomsoverdracht
 
         calling_routine = "FormEigendomsoverdracht-laad_listbox"
         ' Single quotes in the name are doubled so the SQL literal stays closed.
-        sqlcmdtext = "SELECT Appartement FROM Eigenaarregister WHERE Eigenaar ='" & Replace(Verkoper, "'", "''") & "'"
+        sqlcmdtext = "SELECT Appartement FROM Eigenaarregister WHERE Eigenaar ='" & Replace(Verkoper, "'", "''") & "' AND Einddatum = '00-00-0000'"
         DBtabel = "Eigenaarregister"
         select_vve_record()
         If querie_ok = False Then
@@ -183,7 +183,7 @@ Public Class FormEigendomsoverdracht
         End If
 
         regels = dtEigenaarregister.Rows.Count
-        ' A seller with no rows in Eigenaarregister closes the whole form, not only the list.
+        ' A seller who owns no apartment now closes the whole form, not only the list.
         If regels = 0 Then
             MsgBox("Het appartementen bestand is leeg.")
             listboxleeg = True
@@ -495,13 +495,14 @@ Public Class FormEigendomsoverdracht
 
         calling_routine = "FormEigendomsoverdracht-ButtonVerwerken"
 
-        ' Processing uses the stored row, not the form fields, so edits to date, seller, buyer or
-        ' notary must be saved with Wijzigen first. The apartment list and status are not
-        ' compared.
+        ' Processing uses the stored row, not the form fields, so edits to date, seller, buyer,
+        ' notary or a list reloaded with ButtonIndex must be saved with Wijzigen first. The status
+        ' is not compared.
         If MaskedTextBoxDatum.Text <> Me.DataGridViewOverdracht.CurrentRow.Cells(1).Value.ToString _
             Or ComboBoxVerkoper.Text <> Me.DataGridViewOverdracht.CurrentRow.Cells(2).Value.ToString _
             Or ComboBoxKoper.Text <> Me.DataGridViewOverdracht.CurrentRow.Cells(3).Value.ToString _
-            Or ComboBoxNotaris.Text <> Me.DataGridViewOverdracht.CurrentRow.Cells(4).Value.ToString Then
+            Or ComboBoxNotaris.Text <> Me.DataGridViewOverdracht.CurrentRow.Cells(4).Value.ToString _
+            Or ListboxSelectieChanged = True Then
 
             MsgBox("Gewijzigde gegevens zijn niet opgeslagen! Druk eerst op wijzigen en daarna op verwerken.")
             Exit Sub
@@ -810,9 +811,10 @@ Public Class FormEigendomsoverdracht
         Try
             aantal = ListBox1.Items.Count
             GetConnectionVVE()
-            ' Ends the ownership of each listed apartment at the transfer date from grid column 1.
-            ' The list holds the Registernaam values loaded when the row was selected.
-            sqlcmdtext = "UPDATE Eigenaarregister SET Einddatum = @0 WHERE Appartement = @1"
+            ' Ends the current ownership (Einddatum "00-00-0000") of each listed apartment at the
+            ' transfer date from grid column 1. The list holds the Registernaam values loaded when
+            ' the row was selected.
+            sqlcmdtext = "UPDATE Eigenaarregister SET Einddatum = @0 WHERE Appartement = @1 AND Einddatum = '00-00-0000'"
             ReDim sqlpar(1)
             ' The For bound is evaluated once, so assigning the update count to aantal inside the
             ' loop does not change the number of iterations.

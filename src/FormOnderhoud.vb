@@ -201,9 +201,9 @@ Public Class FormOnderhoud
             parameters(8) = MaskedTextBoxOpgevoerd.Text
             parameters(9) = MaskedTextBoxAfspraak.Text
             parameters(10) = MaskedTextBoxUitgevoerd.Text
-            ' The key comes from the grid's current row, not from TextBoxVolgnummer. Whichever row
-            ' is current at click time is the one that gets updated.
-            parameters(11) = DataGridViewOnderhoud.CurrentRow.Cells(0).Value
+            ' The key is the loaded record's number in TextBoxVolgnummer, not the grid's current
+            ' row, which the arrow keys move without loading that row.
+            parameters(11) = TextBoxVolgnummer.Text
             'Verbinding met database verzorgen.
             GetConnectionVVE()
             'Query uitvoeren.
@@ -317,7 +317,7 @@ Public Class FormOnderhoud
         ' returns the form to insert mode.
         ButtonNieuw.Enabled = True
         ButtonOpslaan.Enabled = False
-        MaskedTextBoxPlanDatum.Text = CStr(DataGridViewOnderhoud.CurrentRow.Cells(1).Value)
+        MaskedTextBoxPlanDatum.Text = DataGridViewOnderhoud.CurrentRow.Cells(1).Value.ToString
         ' ToString turns DBNull into empty text, so empty database fields show as blank fields.
         TextBoxVolgnummer.Text = DataGridViewOnderhoud.CurrentRow.Cells(0).Value.ToString
         ComboBoxSoortWerk.Text = DataGridViewOnderhoud.CurrentRow.Cells(2).Value.ToString

@@ -14,6 +14,8 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
         'opmaak datagridview.
         With RelatiesDataGridView
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            ' No empty new-entry row: every row is a stored relation the buttons can act on.
+            .AllowUserToAddRows = False
             ' Single row selection keeps CurrentRow as the one relation every button acts on.
             .MultiSelect = False
         End With
@@ -77,8 +79,8 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
         row = RelatiesDataGridView.CurrentRow.Index
         FormRelatieWijzigen.ShowDialog()
         getRelaties()
-        ' Selection is restored by position after the reload, not by relatienummer.
-        RelatiesDataGridView.Rows(row).Cells(0).Selected = True
+        ' The current row is restored by position after the reload, not by relatienummer.
+        RelatiesDataGridView.CurrentCell = RelatiesDataGridView.Rows(row).Cells(0)
 
     End Sub
 
@@ -143,6 +145,12 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
 
                 'Toon de data in het datagridview.
                 getRelaties()
+                ' With the last relation gone there is no row left to act on.
+                If dtRelaties.Rows.Count = 0 Then
+                    ButtonWijzigen.Enabled = False
+                    ButtonVerwijderen.Enabled = False
+                    ButtonDetails.Enabled = False
+                End If
 
                 If querie_ok = False Then
                     MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)

@@ -173,9 +173,9 @@ Public Class FormReparaties
             parameters(9) = MaskedTextboxAfspraak.Text
             parameters(10) = MaskedTextBoxAfgehandeld.Text
             parameters(11) = TextBoxContactVvE.Text
-            ' Wijzigen is enabled only after a click on a row, so CurrentRow is the row loaded
-            ' into the fields.
-            parameters(12) = DataGridViewReparaties.CurrentRow.Cells(0).Value
+            ' The key is the loaded record's number in TextBoxReparatieNummer, not the grid's
+            ' current row, which the arrow keys move without loading that row.
+            parameters(12) = TextBoxReparatieNummer.Text
             GetConnectionVVE()
             result = data.UpdateTableVVE(sqlcmdtext, parameters)
             MsgBox("De wijziging is opgeslagen.")
@@ -275,7 +275,7 @@ Public Class FormReparaties
         ButtonNieuw.Enabled = True
         ButtonOpslaan.Enabled = False
 
-        MaskedTextBoxDatumMelding.Text = DataGridViewReparaties.CurrentRow.Cells(1).Value
+        MaskedTextBoxDatumMelding.Text = DataGridViewReparaties.CurrentRow.Cells(1).Value.ToString
         TextBoxReparatieNummer.Text = DataGridViewReparaties.CurrentRow.Cells(0).Value.ToString
         ComboBoxSoortReparatie.Text = DataGridViewReparaties.CurrentRow.Cells(2).Value.ToString
         ComboBoxStatus.Text = DataGridViewReparaties.CurrentRow.Cells(3).Value.ToString

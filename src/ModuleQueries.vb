@@ -251,7 +251,7 @@ Module ModuleQueries
                 Case "Reparaties"
                     recordcount = data.UpdateTableVVE(sqlcmdtext)
                     dtReparaties.AcceptChanges()
-                Case "VvVAlgemeen"
+                Case "VvEAlgemeen"
                     recordcount = data.UpdateTableVVE(sqlcmdtext)
                     dtVvEAlgemeen.AcceptChanges()
                 Case "VvEAppartementen"

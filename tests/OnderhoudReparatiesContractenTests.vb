@@ -82,6 +82,28 @@ Public Class OnderhoudReparatiesContractenTests
         Assert.Contains("           Afspraak: 15-05-2025", lijst)
     End Sub
 
+    ''' <summary>The arrow key Down on a grid: it moves the current row without a click.</summary>
+    Private Shared Sub PijlOmlaag(ByVal grid As DataGridView)
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Down)})
+    End Sub
+
+    <Fact>
+    Public Sub Onderhoud_wijzigen_schrijft_het_geladen_record_dat_ook_zonder_plandatum_laadt()
+        Vve("INSERT INTO Onderhoud (Plandatum, SoortWerk, Status, Omschrijving) VALUES ('01-03-2025', 'Dakbedekking', 'Opgevoerd', 'Dak inspecteren'), (NULL, 'Schilderwerk', 'Opgevoerd', 'Kozijnen schilderen')")
+        Dim geladen As String = Nothing
+        Scherm(Of FormOnderhoud)(Function(m) m.OnderhoudToolStripMenuItem,
+            Sub(o)
+                ClickCell(o.DataGridViewOnderhoud, 0)
+                PijlOmlaag(o.DataGridViewOnderhoud)
+                o.ComboBoxStatus.SelectedItem = "Afspraak"
+                o.ButtonWijzigen.PerformClick()
+                ClickCell(o.DataGridViewOnderhoud, 1)
+                geladen = o.TextBoxOmschrijving.Text
+            End Sub)
+        Assert.Equal("Kozijnen schilderen", geladen)
+        Assert.Equal({"1 Afspraak Dak inspecteren", "2 Opgevoerd Kozijnen schilderen"}, Vve("SELECT ID || ' ' || Status || ' ' || Omschrijving FROM Onderhoud ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Onderhoud_zonder_omschrijving_wordt_geweigerd()
         Scherm(Of FormOnderhoud)(Function(m) m.OnderhoudToolStripMenuItem,
@@ -124,6 +146,23 @@ Public Class OnderhoudReparatiesContractenTests
                         "    Soort reparatie: Lekkage" & Environment.NewLine & "             Status: In behandeling" & Environment.NewLine &
                         "       Omschrijving: Lekkage in de berging" & Environment.NewLine & "        Gemeld door: App. 7" & Environment.NewLine &
                         "    Uitvoering door: Loodgieter De Vries", lijst)
+    End Sub
+
+    <Fact>
+    Public Sub Reparatie_wijzigen_schrijft_het_geladen_record_dat_ook_zonder_meldingsdatum_laadt()
+        Vve("INSERT INTO Reparaties (DatumMelding, SoortReparatie, Status, Omschrijving) VALUES ('02-02-2025', 'Lift', 'Aangemeld', 'Lift staat stil'), (NULL, 'Lekkage', 'Aangemeld', 'Lekkage in de berging')")
+        Dim geladen As String = Nothing
+        Scherm(Of FormReparaties)(Function(m) m.ReparatiesToolStripMenuItem,
+            Sub(r)
+                ClickCell(r.DataGridViewReparaties, 0)
+                PijlOmlaag(r.DataGridViewReparaties)
+                r.ComboBoxStatus.SelectedItem = "In behandeling"
+                r.ButtonWijzigen.PerformClick()
+                ClickCell(r.DataGridViewReparaties, 1)
+                geladen = r.TextBoxKorteOmschrijving.Text
+            End Sub)
+        Assert.Equal("Lekkage in de berging", geladen)
+        Assert.Equal({"1 In behandeling Lift staat stil", "2 Aangemeld Lekkage in de berging"}, Vve("SELECT ID || ' ' || Status || ' ' || Omschrijving FROM Reparaties ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
     End Sub
 
     <Fact>

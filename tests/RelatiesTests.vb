@@ -143,4 +143,27 @@ Public Class RelatiesTests
         Assert.Equal({"Niet alle gegevens zijn ingevoerd!", "Niet alle gegevens zijn ingevoerd!"}, Messages.Skip(1).ToArray())
         Assert.Equal({"1 Dorpsstraat 1 Ons Dorp"}, Vve("SELECT Relatienummer || ' ' || Adres || ' ' || Woonplaats FROM Relaties").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub After_Wijzigen_Verwijderen_deletes_the_relation_shown_and_after_the_last_one_the_buttons_go_off()
+        Relatie("Zwart", "P.", "Overig")
+        Relatie("Aalders", "K.", "Overig")
+        Overzicht("Zwart, P.", Sub(o)
+                                   o.ButtonWijzigen.PerformClick()
+                                   o.ButtonVerwijderen.PerformClick()
+                                   ClickCell(o.RelatiesDataGridView, o.RelatiesDataGridView.Rows.Count - 1)
+                                   o.ButtonVerwijderen.PerformClick()
+                                   o.ButtonVerwijderen.PerformClick()
+                                   Assert.False(o.ButtonWijzigen.Enabled Or o.ButtonDetails.Enabled)
+                               End Sub,
+                  Sub(f As Form)
+                      Dim w = CType(f, FormRelatieWijzigen)
+                      w.TextBoxAdres.Text = "Nieuwe weg 9"
+                      w.ButtonWijzigen.PerformClick()
+                      w.ButtonSluiten.PerformClick()
+                  End Sub)
+        Assert.Equal({"Wijziging is verwerkt.", "U staat op het punt relatienummer: 1, uit het bestand te verwijderen! Doorgaan?", "Relatie is verwijderd uit het bestand.",
+                      "U staat op het punt relatienummer: 2, uit het bestand te verwijderen! Doorgaan?", "Relatie is verwijderd uit het bestand."}, Messages.Skip(1).ToArray())
+        Assert.Equal(0, Vve("SELECT * FROM Relaties").Rows.Count)
+    End Sub
 End Class

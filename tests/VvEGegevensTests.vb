@@ -353,4 +353,39 @@ Public Class VvEGegevensTests
         Next
         Assert.Equal({"Jansen Overig nee", "De Vries App. Eigenaar ja"}, Kolom("SELECT CompositNaam || ' ' || Categorie || ' ' || Debiteur FROM Relaties WHERE Categorie <> 'Notaris' ORDER BY Relatienummer"))
     End Sub
+
+    <Fact>
+    Public Sub A_transfer_offers_only_apartments_still_owned_and_processes_only_its_own_keeping_earlier_owners()
+        Appartementen()
+        MaakJaar("2025")
+        Vve("INSERT INTO Relaties (Categorie, Debiteur, CompositNaam) VALUES ('App. Eigenaar','ja','Jansen'), ('Overig','nee','De Vries'), ('Notaris','nee','Notaris Smit')")
+        Vve("INSERT INTO Eigenaarregister (Appartement, Eigenaar, Begindatum, Einddatum) VALUES ('A01 - Jansen - Woning','Pietersen','01-01-2010','01-01-2020'), " &
+            "('A01 - Jansen - Woning','Jansen','01-01-2020','00-00-0000'), ('A02 - Bakker - Woning','Jansen','01-01-2015','01-06-2022'), ('A03 - Garage - Berging','Jansen','01-01-2020','00-00-0000')")
+        Start("2025")
+        Dim lijst As String() = Nothing
+        Handler = Bij(Sub(f)
+            Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
+            o.ComboBoxVerkoper.SelectedItem = "Jansen"
+            lijst = o.ListBox1.Items.Cast(Of String).ToArray()
+            o.ListBox1.SetSelected(0, True)
+            o.MaskedTextBoxDatum.Text = "14-03-2025"
+            o.ComboBoxKoper.SelectedItem = "De Vries"
+            o.ComboBoxNotaris.SelectedItem = "Notaris Smit"
+            o.ButtonOpslaan.PerformClick()
+            ClickCell(o.DataGridViewOverdracht, 0)
+            o.ButtonIndex.PerformClick()
+            o.CheckBox1.Checked = True
+            o.ButtonVerwerken.PerformClick()
+            ClickCell(o.DataGridViewOverdracht, 0)
+            o.CheckBox1.Checked = True
+            o.ButtonVerwerken.PerformClick()
+            o.Close()
+        End Sub)
+        Menu(Function() Program.FormMain.EigendomsoverdrachtToolStripMenuItem)
+        Assert.Equal({"A01 - Jansen - Woning", "A03 - Garage - Berging"}, lijst)
+        Assert.Equal("Gewijzigde gegevens zijn niet opgeslagen! Druk eerst op wijzigen en daarna op verwerken.", Messages(1))
+        Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(2))
+        Assert.Equal({"A01 Pietersen 01-01-2010 01-01-2020", "A01 Jansen 01-01-2020 14-03-2025", "A02 Jansen 01-01-2015 01-06-2022", "A03 Jansen 01-01-2020 00-00-0000", "A01 De Vries 14-03-2025 00-00-0000"},
+                     Kolom("SELECT substr(Appartement, 1, 3) || ' ' || Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister ORDER BY ID"))
+    End Sub
 End Class
