@@ -150,8 +150,9 @@ Public Class FormContracten
             params(4) = MaskedTextBoxEind.Text
             params(5) = MaskedTextBoxVerlenging.Text
             params(6) = TextBoxMap.Text
-            ' Needs a current grid row. This button is enabled only after a click on a row.
-            params(7) = DataGridViewContracten.CurrentRow.Cells(0).Value
+            ' The loaded contract's number in TextBoxVolgnummer, not the grid's current row, which
+            ' the arrow keys move without loading that row.
+            params(7) = TextBoxVolgnummer.Text
 
             GetConnectionVVE()
             recordcount = data.UpdateTableVVE(sqlcmdtext, params)

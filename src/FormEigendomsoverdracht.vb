@@ -120,13 +120,14 @@ Public Class FormEigendomsoverdracht
         ButtonNieuw.Enabled = False
         ButtonWijzigen.Enabled = False
         ' Only Opslaan is enabled in this blank state; the other buttons come on when a row is
-        ' selected or the checkbox is ticked.
+        ' selected, and the checkbox with them.
         ButtonOpslaan.Enabled = True
         ButtonVerwerken.Enabled = False
         ButtonIndex.Enabled = False
         MaskedTextBoxDatum.Clear()
         TextBoxStatus.Clear()
         CheckBox1.Checked = False
+        CheckBox1.Enabled = False
         ListboxSelectieChanged = False
         ListBox1.Items.Clear()
         ' MultiSimple lets each click toggle an entry, so several apartment rights can be chosen
@@ -306,7 +307,9 @@ Public Class FormEigendomsoverdracht
             Exit Sub
         End If
 
-        id_overdracht = Me.DataGridViewOverdracht.CurrentRow.Cells(0).Value
+        ' The transfer loaded into the fields, not the grid's current row, which the arrow keys
+        ' move without loading that row.
+        id_overdracht = ID
         datum_overdracht = MaskedTextBoxDatum.Text
         verkoper_overdracht = ComboBoxVerkoper.Text
         koper_overdracht = ComboBoxKoper.Text
@@ -895,6 +898,7 @@ Public Class FormEigendomsoverdracht
         Dim i As Integer
 
         Try
+            ID = Me.DataGridViewOverdracht.CurrentRow.Cells(0).Value
             MaskedTextBoxDatum.Text = Me.DataGridViewOverdracht.CurrentRow.Cells(1).Value.ToString
             ComboBoxVerkoper.Text = Me.DataGridViewOverdracht.CurrentRow.Cells(2).Value.ToString
             ComboBoxKoper.Text = Me.DataGridViewOverdracht.CurrentRow.Cells(3).Value.ToString

@@ -205,6 +205,19 @@ Public Class OnderhoudReparatiesContractenTests
     End Sub
 
     <Fact>
+    Public Sub Contract_wijzigen_na_pijltje_omlaag_wijzigt_het_geladen_contract()
+        Vve("INSERT INTO Contracten (Leverancier, Contractnummer) VALUES ('Liftservice Noord', 'LS-1'), ('Schoonmaak BV', 'SB-7')")
+        Scherm(Of FormContracten)(Function(m) m.ContractenToolStripMenuItem,
+            Sub(c)
+                ClickCell(c.DataGridViewContracten, 0)
+                PijlOmlaag(c.DataGridViewContracten)
+                c.TextBoxBijzonderheden.Text = "Onderhoud lift"
+                c.ButtonWijzigen.PerformClick()
+            End Sub)
+        Assert.Equal({"LS-1 Onderhoud lift", "SB-7 "}, Vve("SELECT Contractnummer || ' ' || ifnull(Bijzonderheden, '') FROM Contracten ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Contract_zonder_contractnummer_wordt_geweigerd()
         Vve("INSERT INTO Relaties (CompositNaam, Crediteur) VALUES ('Liftservice Noord', 'ja')")
         Scherm(Of FormContracten)(Function(m) m.ContractenToolStripMenuItem,

@@ -365,6 +365,7 @@ Public Class VvEGegevensTests
         Dim lijst As String() = Nothing
         Handler = Bij(Sub(f)
             Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
+            Assert.False(o.CheckBox1.Enabled)
             o.ComboBoxVerkoper.SelectedItem = "Jansen"
             lijst = o.ListBox1.Items.Cast(Of String).ToArray()
             o.ListBox1.SetSelected(0, True)
@@ -387,5 +388,26 @@ Public Class VvEGegevensTests
         Assert.StartsWith("De verwerking van deze overdracht is voltooid.", Messages(2))
         Assert.Equal({"A01 Pietersen 01-01-2010 01-01-2020", "A01 Jansen 01-01-2020 14-03-2025", "A02 Jansen 01-01-2015 01-06-2022", "A03 Jansen 01-01-2020 00-00-0000", "A01 De Vries 14-03-2025 00-00-0000"},
                      Kolom("SELECT substr(Appartement, 1, 3) || ' ' || Eigenaar || ' ' || Begindatum || ' ' || Einddatum FROM Eigenaarregister ORDER BY ID"))
+    End Sub
+
+    <Fact>
+    Public Sub A_transfer_changed_after_the_arrow_key_moved_the_grid_changes_the_transfer_loaded()
+        Appartementen()
+        MaakJaar("2025")
+        Vve("INSERT INTO Relaties (Categorie, Debiteur, CompositNaam) VALUES ('App. Eigenaar','ja','Jansen'), ('Overig','nee','De Vries'), ('Notaris','nee','Notaris Smit')")
+        Vve("INSERT INTO Eigenaarregister (Appartement, Eigenaar, Begindatum, Einddatum) VALUES ('A01 - Jansen - Woning','Jansen','01-01-2020','00-00-0000')")
+        Vve("INSERT INTO Eigendomsoverdracht (DatumOverdracht, Verkoper, Koper, Notaris, Status, AppIndex) VALUES " &
+            "('14-03-2025','Jansen','De Vries','Notaris Smit','Ingevoerd','A01:'), ('01-04-2025','Jansen','De Vries','Notaris Smit','Ingevoerd','A01:')")
+        Start("2025")
+        Handler = Bij(Sub(f)
+            Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
+            ClickCell(o.DataGridViewOverdracht, 0)
+            GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o.DataGridViewOverdracht, {New KeyEventArgs(Keys.Down)})
+            o.MaskedTextBoxDatum.Text = "15-03-2025"
+            o.ButtonWijzigen.PerformClick()
+            o.Close()
+        End Sub)
+        Menu(Function() Program.FormMain.EigendomsoverdrachtToolStripMenuItem)
+        Assert.Equal({"15-03-2025", "01-04-2025"}, Kolom("SELECT DatumOverdracht FROM Eigendomsoverdracht ORDER BY ID"))
     End Sub
 End Class
