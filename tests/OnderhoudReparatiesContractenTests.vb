@@ -82,6 +82,28 @@ Public Class OnderhoudReparatiesContractenTests
         Assert.Contains("           Afspraak: 15-05-2025", lijst)
     End Sub
 
+    ''' <summary>The arrow key Down on a grid: it moves the current row without a click.</summary>
+    Private Shared Sub PijlOmlaag(ByVal grid As DataGridView)
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Down)})
+    End Sub
+
+    <Fact>
+    Public Sub Onderhoud_wijzigen_schrijft_het_geladen_record_dat_ook_zonder_plandatum_laadt()
+        Vve("INSERT INTO Onderhoud (Plandatum, SoortWerk, Status, Omschrijving) VALUES ('01-03-2025', 'Dakbedekking', 'Opgevoerd', 'Dak inspecteren'), (NULL, 'Schilderwerk', 'Opgevoerd', 'Kozijnen schilderen')")
+        Dim geladen As String = Nothing
+        Scherm(Of FormOnderhoud)(Function(m) m.OnderhoudToolStripMenuItem,
+            Sub(o)
+                ClickCell(o.DataGridViewOnderhoud, 0)
+                PijlOmlaag(o.DataGridViewOnderhoud)
+                o.ComboBoxStatus.SelectedItem = "Afspraak"
+                o.ButtonWijzigen.PerformClick()
+                ClickCell(o.DataGridViewOnderhoud, 1)
+                geladen = o.TextBoxOmschrijving.Text
+            End Sub)
+        Assert.Equal("Kozijnen schilderen", geladen)
+        Assert.Equal({"1 Afspraak Dak inspecteren", "2 Opgevoerd Kozijnen schilderen"}, Vve("SELECT ID || ' ' || Status || ' ' || Omschrijving FROM Onderhoud ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Onderhoud_zonder_omschrijving_wordt_geweigerd()
         Scherm(Of FormOnderhoud)(Function(m) m.OnderhoudToolStripMenuItem,
@@ -127,6 +149,23 @@ Public Class OnderhoudReparatiesContractenTests
     End Sub
 
     <Fact>
+    Public Sub Reparatie_wijzigen_schrijft_het_geladen_record_dat_ook_zonder_meldingsdatum_laadt()
+        Vve("INSERT INTO Reparaties (DatumMelding, SoortReparatie, Status, Omschrijving) VALUES ('02-02-2025', 'Lift', 'Aangemeld', 'Lift staat stil'), (NULL, 'Lekkage', 'Aangemeld', 'Lekkage in de berging')")
+        Dim geladen As String = Nothing
+        Scherm(Of FormReparaties)(Function(m) m.ReparatiesToolStripMenuItem,
+            Sub(r)
+                ClickCell(r.DataGridViewReparaties, 0)
+                PijlOmlaag(r.DataGridViewReparaties)
+                r.ComboBoxStatus.SelectedItem = "In behandeling"
+                r.ButtonWijzigen.PerformClick()
+                ClickCell(r.DataGridViewReparaties, 1)
+                geladen = r.TextBoxKorteOmschrijving.Text
+            End Sub)
+        Assert.Equal("Lekkage in de berging", geladen)
+        Assert.Equal({"1 In behandeling Lift staat stil", "2 Aangemeld Lekkage in de berging"}, Vve("SELECT ID || ' ' || Status || ' ' || Omschrijving FROM Reparaties ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Reparatie_zonder_status_wordt_geweigerd()
         Scherm(Of FormReparaties)(Function(m) m.ReparatiesToolStripMenuItem,
             Sub(r)
@@ -163,6 +202,19 @@ Public Class OnderhoudReparatiesContractenTests
         Dim rij = Vve("SELECT * FROM Contracten").Rows.Cast(Of DataRow).Single()
         Assert.Equal({"1", "Verzekeraar Achmea", "Onderhoud lift", "LS-2025-01", "01-01-2025", "31-12-2027", "01-10-2027", "/contracten"},
                      rij.ItemArray.Select(Function(v) v.ToString).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Contract_wijzigen_na_pijltje_omlaag_wijzigt_het_geladen_contract()
+        Vve("INSERT INTO Contracten (Leverancier, Contractnummer) VALUES ('Liftservice Noord', 'LS-1'), ('Schoonmaak BV', 'SB-7')")
+        Scherm(Of FormContracten)(Function(m) m.ContractenToolStripMenuItem,
+            Sub(c)
+                ClickCell(c.DataGridViewContracten, 0)
+                PijlOmlaag(c.DataGridViewContracten)
+                c.TextBoxBijzonderheden.Text = "Onderhoud lift"
+                c.ButtonWijzigen.PerformClick()
+            End Sub)
+        Assert.Equal({"LS-1 Onderhoud lift", "SB-7 "}, Vve("SELECT Contractnummer || ' ' || ifnull(Bijzonderheden, '') FROM Contracten ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
     End Sub
 
     <Fact>
