@@ -33,7 +33,7 @@ Public Class DialogBoekjaar
             JaarCon = NumericUpDownBoekjaar.Value
             If JaarCon.ToString = "" Then
                 MsgBox("Er is geen boekjaar gekozen!")
-            ElseIf LooptijdComboBox.Text = "" Then
+            ElseIf Not IsNumeric(LooptijdComboBox.Text) Then
                 MsgBox("Selecteer een looptijd voor het boekjaar!")
             ElseIf IO.File.Exists(Application.StartupPath & "\AppData\Data\" & NumericUpDownBoekjaar.Value & ".sdf") Then
                 MsgBox("Dit boekjaar bestaat al!")
@@ -215,12 +215,13 @@ Public Class DialogBoekjaar
                     ' SoortRekening. Both totals and the balance start at 0.
                     RowCount = data.UpdateTableBoekjaar(sqlcmdtext, New Object() {dr.Item(0), dr.Item(1), 0, 0, dr.Item(2), 0})
                 Catch ex As Exception When Err.Number = 5
+                    querie_ok = False
                     Continue For
                 End Try
             Next
 
-            ' This message appears only after every schema row has been handled.
-            MsgBox("Gegevens zijn opgeslagen en bestanden voor het nieuwe boekjaar zijn aangemaakt.")
+            ' This message appears only when every schema row has been stored.
+            If querie_ok Then MsgBox("Gegevens zijn opgeslagen en bestanden voor het nieuwe boekjaar zijn aangemaakt.")
         Catch ex As Exception
             MsgBox("Fout: - " & Err.Number & " - " & calling_routine)
             MsgBox(ex.Message)

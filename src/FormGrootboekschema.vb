@@ -305,7 +305,8 @@ Public Class FormGrootboekschema
                         connBoekjaar.Close()
                         ' Columns 2 and 3 are TotaalDebet and TotaalCredit, following the insert
                         ' column order. A nonzero value in either means postings exist.
-                        If dtGBR.Rows(0)(2) <> 0 Or dtGBR.Rows(0)(3) <> 0 Then
+                        ' A year without the row has nothing posted on it.
+                        If dtGBR.Rows.Count > 0 AndAlso (dtGBR.Rows(0)(2) <> 0 Or dtGBR.Rows(0)(3) <> 0) Then
                             MsgBox("Er is reeds geboekt op deze rekening en kan daarom niet verwijderd worden!")
                             Exit Sub
                         End If
@@ -355,10 +356,17 @@ Public Class FormGrootboekschema
                     ' after a failed delete.
                     querie_ok = False
                     MsgBox("Er is een fout opgetreden! Bestanden worden hersteld en bewerking wordt afgebroken.")
-                    For b = 0 To dtBoekjaren.Rows.Count - 1
-                        actiefboekjaar = dtBoekjaren.Rows(b)(0)
-                        herstel_actiefboekjaar()
-                    Next
+                    connBoekjaar.Close()
+                    ' Per-year backups exist only for several running years; a single year has its
+                    ' backup from backup_boekjaar.
+                    If dtBoekjaren.Rows.Count > 1 Then
+                        For b = 0 To dtBoekjaren.Rows.Count - 1
+                            actiefboekjaar = dtBoekjaren.Rows(b)(0)
+                            herstel_actiefboekjaar()
+                        Next
+                    Else
+                        herstel_boekjaar()
+                    End If
                     If Not bu_ok Then
                         MsgBox("Herstel van bestanden is NIET gelukt! Meldt dit probleem bij Voorbeeld Softwarebeheer.")
                     Else
@@ -438,6 +446,7 @@ Public Class FormGrootboekschema
     End Sub
     Private Sub ButtonGBRwijzigen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGBRwijzigen.Click
         reknumS = ListBoxGBRschema.SelectedItem
+        If reknumS Is Nothing Then Exit Sub
         Dim naam As String
         ' Display format "NNNN - naam": four digits, then three separator characters. Example:
         ' "4100 - Naam" gives nummer "4100" and naam "Naam".

@@ -156,6 +156,7 @@ Public Class FormInstellingen
         If bu_ok = False Then
             MsgBox("Back-up mechanisme werkt niet! Verdere acties zijn afgebroken uit veiligheids overweging.")
             bu_ok = True
+            subfout = True
             Exit Sub
         End If
 
@@ -207,6 +208,7 @@ Public Class FormInstellingen
             MsgBox(ex.Message)
             subfout = True
 
+            connBoekjaar.Close()
             herstel_boekjaar()
 
             If bu_ok = False Then
@@ -228,6 +230,9 @@ Public Class FormInstellingen
 
         'opvragen balansrekening
         get_balansrekening()
+        ' A failed read leaves the totals of the previous account, so the reversal stops here
+        ' and get_remove_records restores the file.
+        If subfout = True Then Throw New Exception("Rekening " & gbr & " kan niet worden bijgewerkt.")
 
         'berekenen saldo
         TotDebetBalansGBR = TotDebetBalansGBR - debet
@@ -355,6 +360,11 @@ Public Class FormInstellingen
                     debet = dtBalansVboekjaar.Rows(i)(5)
                     credit = 0
 
+                    ' Any other balance account carries its Saldo with its sign, as 11, 13 and 21 do.
+                Case Else
+
+                    debet = dtBalansVboekjaar.Rows(i)(5)
+                    credit = 0
 
             End Select
 

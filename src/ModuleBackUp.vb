@@ -136,6 +136,9 @@ Module ModuleBackUp
             Next
         Catch ex As System.IO.DirectoryNotFoundException
             MsgBox("Kan de bestanden niet vinden! Controleer de verbinding naar de bron en doel map.")
+        Catch ex As System.IO.IOException
+            MsgBox("Fout: Backup/Restore" & " - " & Err.Number)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -156,6 +159,9 @@ Module ModuleBackUp
             Next
         Catch ex As System.IO.DirectoryNotFoundException
             MsgBox("Kan de bestanden niet vinden! Controleer de verbinding naar de bron en doel map.")
+        Catch ex As System.IO.IOException
+            MsgBox("Fout: Backup/Restore" & " - " & Err.Number)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -182,7 +188,7 @@ Module ModuleBackUp
             For Each MapItem In ListItem
 
                 If System.IO.Directory.Exists(MapItem) Then
-                    CopyDirectory(MapItem, Dest & System.IO.Path.GetFileName(MapItem), True)
+                    If Not CopyDirectory(MapItem, Dest & System.IO.Path.GetFileName(MapItem), True) Then Return False
                 Else
                     System.IO.File.Copy(MapItem, Dest & System.IO.Path.GetFileName(MapItem), True)
                 End If

@@ -294,4 +294,94 @@ Public Class JaarTests
         Assert.Equal({"2025"}, Rijen(Vve("SELECT Boekjaar FROM Boekjaren")))
         Assert.False(IO.File.Exists(Application.StartupPath & "/AppData/Data/2026.sdf"))
     End Sub
+
+    <Fact>
+    Public Sub A_new_year_with_a_typed_term_that_is_no_number_is_refused()
+        Doe(Sub(f)
+                      If TypeOf f Is FormInstellingen Then
+                          CType(f, FormInstellingen).ButtonBoekjaar.PerformClick()
+                      ElseIf TypeOf f Is DialogBoekjaar Then
+                          Dim d = CType(f, DialogBoekjaar)
+                          d.NumericUpDownBoekjaar.Value = 2025
+                          d.IngangsdatumDateTimePicker.Value = New Date(2025, 1, 1)
+                          d.LooptijdComboBox.Text = "een jaar"
+                          d.ButtonOpslaan.PerformClick()
+                          d.Cancel_Button.PerformClick()
+                      End If
+                  End Sub)
+        Instellingen(Nothing)
+        Assert.Equal("Selecteer een looptijd voor het boekjaar!", Messages.Last())
+        Assert.Equal(0, Vve("SELECT * FROM Boekjaren").Rows.Count)
+        Assert.False(IO.File.Exists(Application.StartupPath & "/AppData/Data/2025.sdf"))
+    End Sub
+
+    <Fact>
+    Public Sub An_account_one_running_year_lacks_leaves_the_chart_and_renaming_waits_for_a_choice()
+        Jaar("2025", "Lopend (actief)", "1120,0,0,0")
+        Jaar("2026", "Lopend (actief)", "1120,0,0,0;1100,0,0,0")
+        Vve("INSERT INTO Grootboekschema VALUES ('1100','1100 - rekening','Balans','nee')")
+        Vve("DELETE FROM Grootboektabel WHERE RekeningNummer = '1100'")
+        Doe(Sub(f)
+                      If TypeOf f Is FormInstellingen Then
+                          CType(f, FormInstellingen).ButtonGrootboekschema.PerformClick()
+                          CType(f, FormInstellingen).Button8.PerformClick()
+                      ElseIf TypeOf f Is FormGrootboekschema Then
+                          Dim g = CType(f, FormGrootboekschema)
+                          g.ButtonGBRwijzigen.PerformClick()
+                          g.ListBoxGBRschema.SelectedItem = "1100 - rekening"
+                          g.ButtonUitSchema.PerformClick()
+                          g.ButtonSluiten.PerformClick()
+                      End If
+                  End Sub)
+        Instellingen("2026")
+        Assert.Equal({"1120"}, Rijen(Year("2026", "SELECT Rekeningnummer FROM GBRekeningen")))
+        Assert.Equal({"1100 - rekening"}, Rijen(Vve("SELECT RekeningNaam FROM Grootboektabel WHERE RekeningNummer = '1100'")))
+    End Sub
+
+    <Fact>
+    Public Sub Taking_over_carries_an_account_of_another_group_with_its_own_saldo()
+        Jaar("2025", "Afgesloten", "1120,5000,0,5000;1200,700,0,700")
+        Jaar("2026", "Lopend (actief)", "1120,0,0,0;1200,0,0,0;2600,0,0,0")
+        Overnemen("2026")
+        Assert.Equal({"1120|5000|0|5000", "1200|700|0|700", "2600|0|5700|-5700"},
+                     Rijen(Year("2026", "SELECT Rekeningnummer, TotaalDebet, TotaalCredit, Saldo FROM GBRekeningen ORDER BY 1")))
+    End Sub
+
+    <Fact>
+    Public Sub Taking_over_restores_the_year_when_an_old_opening_line_has_no_account()
+        Jaar("2025", "Afgesloten", "1120,5000,0,5000")
+        Jaar("2026", "Lopend (actief)", "1120,100,0,100;2600,0,100,-100")
+        Year("2026", "INSERT INTO GBKaarten VALUES ('BB:1','01-01-2026','Beginsaldo',100,0,'1120','0101'), ('BB-1','01-01-2026','Beginsaldo Rek. 1120',0,100,'2600','0101')," &
+                     "('BB:2','01-01-2026','Beginsaldo',50,0,'1500','0101')")
+        Overnemen("2026")
+        Assert.Equal("Het verwijderen van de voorgaande beginbalans is mislukt!", Messages.Last())
+        Assert.Equal(3, Year("2026", "SELECT * FROM GBKaarten").Rows.Count)
+        Assert.Equal({"1120|100|0|100", "2600|0|100|-100"}, Rijen(Year("2026", "SELECT Rekeningnummer, TotaalDebet, TotaalCredit, Saldo FROM GBRekeningen ORDER BY 1")))
+    End Sub
+
+    <Fact>
+    Public Sub Taking_over_stops_when_the_backup_file_is_in_use()
+        Jaar("2025", "Afgesloten", "1120,5000,0,5000")
+        Jaar("2026", "Lopend (actief)", "1120,0,0,0;2600,0,0,0")
+        Using inGebruik As New IO.FileStream(Application.StartupPath & "/AppData/Data/buboekjaar.sdf", IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Overnemen("2026")
+        End Using
+        Assert.Equal("Het verwijderen van de voorgaande beginbalans is mislukt!", Messages.Last())
+    End Sub
+
+    <Fact>
+    Public Sub A_backup_onto_a_file_in_use_is_reported()
+        Dim map = IO.Path.Combine(IO.Path.GetTempPath(), "vve-backup-jaar")
+        If IO.Directory.Exists(map) Then IO.Directory.Delete(map, True)
+        IO.Directory.CreateDirectory(map)
+        Handler = Sub(f) f.DialogResult = DialogResult.OK
+        Using inGebruik As New IO.FileStream(IO.Path.Combine(map, "VVE.sdf"), IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Run(Sub()
+                    Program.FormMain.Show()
+                    Program.FormMain.FolderBrowserDialog1.SelectedPath = map
+                    Program.FormMain.BackupToolStripMenuItem.PerformClick()
+                End Sub)
+        End Using
+        Assert.Contains(Messages, Function(m) m.StartsWith("Fout: Backup/Restore"))
+    End Sub
 End Class
