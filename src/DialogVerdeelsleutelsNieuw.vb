@@ -1,6 +1,5 @@
 Imports System.Data.SqlServerCe
 Public Class DialogVerdeelsleutelsNieuw
-    Dim IndexLengte As Int16
     Dim AppIndexChanged As Boolean = False
     Dim appartement As String
     Dim Breukdelen As Integer = 0
@@ -53,16 +52,16 @@ Public Class DialogVerdeelsleutelsNieuw
         ' gives "01;02;03:". With nothing selected the list stays empty and Breukdelen stays 0.
         For i = 0 To ListBoxAppIndexSelectedItemsCount - 1
             If ListBoxAppIndexSelectedItemsCount = 1 Then
-                ' Relies on every list entry starting with its index number, exactly IndexLengte
-                ' characters long.
-                appartement = appartement & ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte) & ":"
-                appindexstring = ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte)
+                ' The list holds one entry per row of dtVvEAppartementen, in the same order, so the
+                ' position of a selected entry gives its row and Indexnummer.
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
+                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             ElseIf i = ListBoxAppIndexSelectedItemsCount - 1 Then 'Laatste waarde uit de Listbox.appindex hoeft geen punt er achter.
-                appartement = appartement & ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte) & ":"
-                appindexstring = ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte)
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
+                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             Else
-                appartement = appartement & ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte) & ";"
-                appindexstring = ListBoxAppIndex.SelectedItems(i).Substring(0, IndexLengte)
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ";"
+                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             End If
 
             For y = 0 To dtVvEAppartementen.Rows.Count - 1
@@ -100,17 +99,12 @@ Public Class DialogVerdeelsleutelsNieuw
         Else
             Me.ListBoxAppIndex.Items.Clear()
 
-            ' The list shows Registernaam. The first apartment row sets IndexLengte, so the table
-            ' must not be empty.
+            ' The list shows Registernaam, one entry for each apartment row in the table's order.
             For i = 0 To dtVvEAppartementen.Rows.Count - 1
                 Me.ListBoxAppIndex.Items.Add(dtVvEAppartementen.Rows(i).Item(2))
             Next
 
             Me.ListBoxAppIndex.SelectionMode = SelectionMode.MultiSimple
-
-            'Lengte appindex bepalen.
-            IndexLengte = dtVvEAppartementen.Rows(0).Item(0).ToString.Length
-
 
             Me.TextBoxOmschrijving.Clear()
         End If

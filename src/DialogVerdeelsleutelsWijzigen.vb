@@ -1,6 +1,5 @@
 Public Class DialogVerdeelsleutelsWijzigen
 
-    Dim IndexLengte As Short
     Dim appartement As String
     Dim AppIndexChanged As Boolean = False
     Dim Breukdelen As Integer = 0
@@ -11,9 +10,9 @@ Public Class DialogVerdeelsleutelsWijzigen
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
-        ' The full update runs only after the apartment list has been loaded. Otherwise only the
-        ' description is saved.
-        If AppIndexChanged = True Then
+        ' The full update runs only after the apartment list has been loaded and apartments are
+        ' selected in it. Otherwise only the description is saved.
+        If AppIndexChanged = True And ListBoxAppIndex.SelectedItems.Count > 0 Then
             get_appindex_string()
             update_bestand_alles()
             check_result()
@@ -22,6 +21,7 @@ Public Class DialogVerdeelsleutelsWijzigen
                 bu_ok = True
                 Breukdelen = 0
                 AppIndexChanged = False
+                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                 Me.Close()
                 Exit Sub
             End If
@@ -33,6 +33,7 @@ Public Class DialogVerdeelsleutelsWijzigen
                 bu_ok = True
                 Breukdelen = 0
                 AppIndexChanged = False
+                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                 Me.Close()
                 Exit Sub
             End If
@@ -50,20 +51,20 @@ Public Class DialogVerdeelsleutelsWijzigen
         appartement = ""
         For j As Integer = 0 To numberItemsSelected - 1
             If numberItemsSelected = 1 Then
-                ' Items show Registernaam, but only the first IndexLengte characters are kept.
-                ' Those must equal the Indexnummer both in the stored list and in the share lookup
-                ' below.
-                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ":"
-                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+                ' The list holds one entry per row of dtVvEAppartementen, in the same order, so the
+                ' position of a selected entry gives its row and the Indexnummer that is stored
+                ' and looked up below.
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0) & ":"
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0)
             ElseIf j = numberItemsSelected - 1 Then
                 ' The last index ends with ":" and earlier ones with ";". For example, A01 and A02
                 ' give "A01;A02:".
-                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ":"
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0) & ":"
 
-                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0)
             Else
-                appartement = appartement & ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte) & ";"
-                index = ListBoxAppIndex.SelectedItems(j).Substring(0, IndexLengte)
+                appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0) & ";"
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(j)).Item(0)
             End If
             ' This adds up the Breukdeel of each selected apartment. For example, shares 12 and 15
             ' give Breukdelen 27.
@@ -144,9 +145,6 @@ Public Class DialogVerdeelsleutelsWijzigen
         For i As Integer = 0 To dtVvEAppartementen.Rows.Count - 1
             ListBoxAppIndex.Items.Add(dtVvEAppartementen.Rows(i).Item(2))
         Next
-        ' IndexLengte comes from the first Indexnummer, so every index is assumed to have that
-        ' length. At least one apartment row is required.
-        IndexLengte = dtVvEAppartementen.Rows(0).Item(0).ToString.Length
         ' MultiSimple lets each click toggle an item, so several indexes can be chosen.
         ListBoxAppIndex.SelectionMode = SelectionMode.MultiSimple
         ' Set only after the list has loaded, so a failed fetch keeps the description-only save.

@@ -163,6 +163,11 @@ Public Class FormAppartementenLijst
             'bind de database aan de datagrid
             DataGridView1.DataSource = dtVvEAppartementen
             DataGridView1.AutoResizeColumns()
+            ' With the last apartment gone there is no row left to change or delete.
+            If dtVvEAppartementen.Rows.Count = 0 Then
+                ButtonWijzigen.Enabled = False
+                ButtonVerwijderen.Enabled = False
+            End If
         End If
     End Sub
 

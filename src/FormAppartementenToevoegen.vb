@@ -44,7 +44,8 @@ Public Class FormAppartementenToevoegen
 
         End If
 
-        If Not IsNumeric(TextBoxBreukdeel.Text) Or Not IsNumeric(TextBoxStemmen.Text) Then
+        ' Both are stored as whole numbers, so a fraction or a value beyond Integer is refused.
+        If Not Integer.TryParse(TextBoxBreukdeel.Text, Nothing) Or Not Integer.TryParse(TextBoxStemmen.Text, Nothing) Then
             MsgBox("Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!")
             invoer = False
             Exit Sub

@@ -29,9 +29,8 @@ Public Class FormAppartementenWijzigen
             MsgBox("Niet alle gegevens zijn ingevoerd!")
             Exit Sub
         Else
-            ' IsNumeric also accepts decimals and values beyond Integer range; CInt then rounds
-            ' half to even (3.5 becomes 4) or throws on overflow.
-            waarde = Not IsNumeric(TextBoxBreukdeel.Text) Or Not IsNumeric(TextBoxStemmen.Text)
+            ' Both are stored as whole numbers, so a fraction or a value beyond Integer is refused.
+            waarde = Not Integer.TryParse(TextBoxBreukdeel.Text, Nothing) Or Not Integer.TryParse(TextBoxStemmen.Text, Nothing)
             If waarde Then
                 MsgBox("Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!")
                 Exit Sub

@@ -107,19 +107,23 @@ Public Class FormBankrekeningen
     ''' </summary>
     Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
 
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         TextBoxNaam.Text = DataGridViewBank.CurrentRow.Cells(0).Value.ToString
         TextBoxTNV.Text = DataGridViewBank.CurrentRow.Cells(1).Value.ToString
         TextBoxPlaats.Text = DataGridViewBank.CurrentRow.Cells(2).Value.ToString
         ' A value shorter than 26 characters is shown as a plain IBAN with no BIC. Otherwise the
-        ' first 8 characters are taken as the BIC and the rest as the IBAN, because saving stores
-        ' BIC and IBAN joined in one Rekeningnummer column. For example, a 26-character value
-        ' splits into an 8-character BIC and an 18-character IBAN.
+        ' BIC (8 or 11 characters) is split from the IBAN, because saving stores BIC and IBAN
+        ' joined in one Rekeningnummer column. The IBAN starts with two letters and two check
+        ' digits, so a digit as twelfth character means an 8-character BIC. For example, a
+        ' 26-character value with an 8-character BIC leaves an 18-character IBAN.
         If DataGridViewBank.CurrentRow.Cells(3).Value.ToString.Length < 26 Then
             TextBoxRekNummer.Text = DataGridViewBank.CurrentRow.Cells(3).Value.ToString
             TextBoxBIC.Text = ""
         Else
-            TextBoxBIC.Text = DataGridViewBank.CurrentRow.Cells(3).Value.ToString.Substring(0, 8)
-            TextBoxRekNummer.Text = DataGridViewBank.CurrentRow.Cells(3).Value.ToString.Substring(8)
+            Dim lengteBIC As Integer = If(Char.IsDigit(DataGridViewBank.CurrentRow.Cells(3).Value.ToString, 11), 8, 11)
+            TextBoxBIC.Text = DataGridViewBank.CurrentRow.Cells(3).Value.ToString.Substring(0, lengteBIC)
+            TextBoxRekNummer.Text = DataGridViewBank.CurrentRow.Cells(3).Value.ToString.Substring(lengteBIC)
         End If
 
         ComboBoxRekSoort.Text = DataGridViewBank.CurrentRow.Cells(4).Value.ToString
@@ -573,7 +577,7 @@ Public Class FormBankrekeningen
         Tnv = TextBoxTNV.Text
         Plaats = TextBoxPlaats.Text
         ' BIC and IBAN are stored joined, with the BIC first. The row click handler splits them
-        ' again on the first 8 characters.
+        ' again after the 8 or 11 characters of the BIC.
         Rekeningnr = TextBoxBIC.Text & TextBoxRekNummer.Text
         SoortRekening = ComboBoxRekSoort.Text
         gbrB = RekeningNummer

@@ -107,6 +107,8 @@ Public Class FormVerdeelsleutels
 
     Private Sub DataGridViewVs_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewVs.RowHeaderMouseClick, DataGridViewVs.CellMouseClick
 
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         ' Cells 0 to 2 are Code, Omschrijving and Breukdelen, in query order.
         TextBoxCode.Text = DataGridViewVs.CurrentRow.Cells(0).Value.ToString()
         TextBoxOmschrijving.Text = DataGridViewVs.CurrentRow.Cells(1).Value.ToString()

@@ -184,6 +184,38 @@ Public Class VvEGegevensTests
         Assert.Equal({"Jansen", "Bakker", "Garage"}, Kolom("SELECT Naam FROM VvEAppartementen ORDER BY Indexnummer"))
     End Sub
 
+    <Fact>
+    Public Sub An_apartment_takes_whole_numbers_only_and_the_last_one_deleted_leaves_nothing_to_delete_again()
+        Vve("INSERT INTO VvEAppartementen VALUES ('A01','Jansen','Woning',1,25,'A01 - Jansen - Woning')")
+        Start()
+        Handler = Bij(Sub(f)
+            If TypeOf f Is WindowsApplication1.FormAppartementenLijst Then
+                Dim l = CType(f, WindowsApplication1.FormAppartementenLijst)
+                l.ButtonToevoegen.PerformClick()
+                ClickCell(l.DataGridView1, 0)
+                l.ButtonWijzigen.PerformClick()
+                l.ButtonVerwijderen.PerformClick()
+                Assert.False(l.ButtonVerwijderen.Enabled)
+                l.Close()
+            ElseIf TypeOf f Is WindowsApplication1.FormAppartementenToevoegen Then
+                Dim t = CType(f, WindowsApplication1.FormAppartementenToevoegen)
+                t.TextBoxIndex.Text = "A02" : t.TextBoxNaam.Text = "Bakker" : t.TextBoxBestemming.Text = "Woning"
+                t.TextBoxStemmen.Text = "1" : t.TextBoxBreukdeel.Text = "2,5"
+                t.ButtonToevoegen.PerformClick()
+                t.Close()
+            Else
+                Dim w = CType(f, WindowsApplication1.FormAppartementenWijzigen)
+                w.TextBoxBreukdeel.Text = "99999999999"
+                w.ButtonWijzigen.PerformClick()
+                w.Close()
+            End If
+        End Sub)
+        Menu(Function() Program.FormMain.AppartementenToolStripMenuItem)
+        Assert.Equal({"Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!", "Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!",
+                      "U staat op het punt dit indexnummer uit het bestand te verwijderen. Doorgaan?", "Appartement index is verwijderd"}, Messages.ToArray())
+        Assert.Empty(Kolom("SELECT * FROM VvEAppartementen"))
+    End Sub
+
     Private Const Sleutels = "SELECT Code || ' ' || Omschrijving || ' ' || Breukdelen || ' ' || AppIndex FROM VvEVerdeelsleutels"
 
     <Fact>
@@ -252,6 +284,37 @@ Public Class VvEGegevensTests
         Assert.Equal("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.", Messages.Last())
         Assert.DoesNotContain(Messages, Function(m) m.Contains("opgeslagen"))
         Assert.Equal({"A Lift 25 A01:"}, Kolom(Sleutels))
+    End Sub
+
+    <Fact>
+    Public Sub An_allocation_key_stores_the_index_of_each_chosen_apartment_and_keeps_them_when_none_is_chosen()
+        Vve("INSERT INTO VvEAppartementen VALUES ('10','Jansen','Woning',1,25,'10 - Jansen - Woning'), ('9','Bakker','Woning',1,35,'9 - Bakker - Woning')")
+        Start()
+        Handler = Bij(Sub(f)
+            If TypeOf f Is WindowsApplication1.FormVerdeelsleutels Then
+                Dim l = CType(f, WindowsApplication1.FormVerdeelsleutels)
+                l.ButtonNieuw.PerformClick()
+                For Each keer In {1, 2}
+                    ClickCell(l.DataGridViewVs, 0)
+                    l.ButtonWijzigen.PerformClick()
+                    Vve("DELETE FROM VvEAppartementen")
+                Next
+                f.Close()
+            ElseIf TypeOf f Is WindowsApplication1.DialogVerdeelsleutelsNieuw Then
+                Dim n = CType(f, WindowsApplication1.DialogVerdeelsleutelsNieuw)
+                n.TextBoxOmschrijving.Text = "Lift"
+                n.ListBoxAppIndex.SetSelected(1, True)
+                n.OK_Button.PerformClick()
+            Else
+                Dim w = CType(f, WindowsApplication1.DialogVerdeelsleutelsWijzigen)
+                w.TextBoxOmschrijving.Text = "Lift en trap"
+                w.ButtonAppIndex.PerformClick()
+                w.OK_Button.PerformClick()
+            End If
+        End Sub)
+        Menu(Function() Program.FormMain.VerdeelsleutelsToolStripMenuItem)
+        Assert.Equal({"De nieuwe verdeelsleutel is opgeslagen.", "De wijzigingen zijn opgeslagen.", "De wijzigingen zijn opgeslagen."}, Messages.ToArray())
+        Assert.Equal({"A Lift en trap 35 9:"}, Kolom(Sleutels))
     End Sub
 
     Private Shared Sub VulRekening(ByVal b As WindowsApplication1.FormBankrekeningen, ByVal soort As String, ByVal naam As String, ByVal iban As String)
