@@ -58,8 +58,7 @@ Public Class DialogSelectBankrekening
                 SelRek = dtVvEBankrekeningen.Rows(I).Item(4)
             End If
         Next I
-        ' A ledger account not listed here leaves bkstprefix unchanged, which is empty or the
-        ' prefix from an earlier selection.
+        ' A ledger account not listed here gets an empty bkstprefix, as at the start of Load.
         Select Case boekGBR
             Case "1120"
                 bkstprefix = "BK1"
@@ -107,6 +106,8 @@ Public Class DialogSelectBankrekening
                 bkstprefix = "SP12"
             Case "1160"
                 bkstprefix = "SP13"
+            Case Else
+                bkstprefix = ""
         End Select
     End Sub
 End Class

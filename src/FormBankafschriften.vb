@@ -144,13 +144,16 @@ Public Class FormBankafschriften
         TextBoxStatus.Clear()
     End Sub
     ''' <summary>
-    ''' Stores the running saldo in VvEBankrekeningen for this bank account. After a failed load the
-    ''' saldo was never read from the ledger, so loaderror skips the write. loaderror is then
-    ''' cleared for the next opening of the form.
+    ''' Stores the running saldo in VvEBankrekeningen for this bank account. After a failed load,
+    ''' and in a closed book year, the saldo was never read from the ledger, so loaderror or
+    ''' boekjaarafgesloten skips the write. loaderror is then cleared for the next opening of the form.
     ''' </summary>
     Private Sub FormBankafschriften_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If loaderror = True Then
             loaderror = False
+            Exit Sub
+        End If
+        If FormMain.boekjaarafgesloten = True Then
             Exit Sub
         End If
         calling_routine = "FormBankafschriften-FormClosed"
@@ -354,8 +357,8 @@ Public Class FormBankafschriften
     ''' <summary>
     ''' Looks for an open invoice ('Geboekt' or 'In betaling') whose number (column 2) occurs in the
     ''' description and whose amount (column 6) compares equal to the Af text. The first match sets
-    ''' factuurgevonden and sets Referentie to "IF: " plus the invoice key (column 0).
-    ''' factuurgevonden is not reset here; callers clear it after a successful save or booking. An
+    ''' factuurgevonden and sets Referentie to "IF: " plus the invoice key (column 0). Both are
+    ''' cleared first, so a match of an earlier search does not count for this one. An
     ''' invoice with an empty number matches on amount alone, because every string contains the
     ''' empty string. It returns False when the user stops after no invoice was found.
     ''' </summary>
@@ -365,6 +368,7 @@ Public Class FormBankafschriften
 
         zoek_factuur = True
         Referentie = ""
+        factuurgevonden = False
 
         If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
             sqlcmdtext = "SELECT * FROM Inkoopfacturen WHERE Status = 'Geboekt' OR Status = 'In betaling'"
@@ -572,10 +576,9 @@ Public Class FormBankafschriften
         If DataGridViewAfschr.CurrentRow.Cells(8).Value.ToString = "" Then
             Referentie = ""
             If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
-                zoek_factuur()
-                ' Leaving here does not set wijzigenfout, so ButtonBoeken goes on. Its Crediteuren
+                ' Stopping here does not set wijzigenfout, so ButtonBoeken goes on. Its Crediteuren
                 ' branch then stops because no reference is present.
-                If factuurgevonden = False Then
+                If zoek_factuur() = False Then
                     Exit Sub
                 End If
             End If
@@ -2132,6 +2135,7 @@ Public Class FormBankafschriften
             ' keeps the key under which ButtonBoeken will store the chosen account. iniOK True
             ' means a counter account already exists, so no key is stored.
             If TextBoxTegenrekening.Text = "" Then
+                iniOK = False
                 If TextBoxOmschrijving.Text.Contains("IBAN") Then
                     iban = InStr(1, TextBoxOmschrijving.Text, "IBAN")
                     ' InStr is 1-based while Substring is 0-based, so iban + 4 points one
@@ -2185,6 +2189,7 @@ Public Class FormBankafschriften
         Dim result As Boolean = False
         Dim strFolder As String
         Dim IBAN As Integer
+        Dim str As IO.FileStream = Nothing
 
         Try
             ' Clearing SelectedPath first makes a cancelled dialog show up as an empty path.
@@ -2216,7 +2221,7 @@ Public Class FormBankafschriften
                 Dim xmlNodeIBAN As XmlNodeList
                 Dim xmlNodeNTRY As XmlNodeList
                 Dim xmlNodeBAL As XmlNodeList
-                Dim str As New IO.FileStream(aFolder(b), IO.FileMode.Open, IO.FileAccess.Read)
+                str = New IO.FileStream(aFolder(b), IO.FileMode.Open, IO.FileAccess.Read)
                 ' With no resolver, the document cannot load external DTDs or entities while it is
                 ' parsed.
                 xmlDoc.XmlResolver = Nothing
@@ -2252,13 +2257,14 @@ Public Class FormBankafschriften
                     eindsaldo = Decimal.Parse(x)
                 End If
 
-                ' The first file's opening balance must equal vorigsaldo as held by the form. Each
-                ' later file must open with the previous file's closing balance; if file 1 closes
-                ' at 850,00, file 2 must open at 850,00. A break stops the import, and entries of
-                ' earlier files are already stored by then.
+                ' The first file's opening balance must equal the saldo as held by the form, which
+                ' each booking in this session moves (nieuwsaldo). Each later file must open with
+                ' the previous file's closing balance; if file 1 closes at 850,00, file 2 must open
+                ' at 850,00. A break stops the import, and entries of earlier files are already
+                ' stored by then.
                 If b = 0 Then
-                    If vorigsaldo <> beginsaldo Then
-                        MsgBox("Vorig saldo (€ " & vorigsaldo & ")in het systeem komt niet overeen met (€ " & beginsaldo & ") gegevens van de bank! Controleer uw boekingen!")
+                    If nieuwsaldo <> beginsaldo Then
+                        MsgBox("Vorig saldo (€ " & nieuwsaldo & ")in het systeem komt niet overeen met (€ " & beginsaldo & ") gegevens van de bank! Controleer uw boekingen!")
                         vorigEindsaldo = eindsaldo
                         Exit Sub
                     Else
@@ -2451,13 +2457,15 @@ Public Class FormBankafschriften
             MessageBox.Show("Er is een fout opgetreden bij het inlezen van de bankafschriften!" & vbNewLine & "De nieuwe bankafschriften zijn NIET opgeslagen.")
             MsgBox(ex.Message)
         Finally
-            ' Finally also runs after every Exit Sub inside this Try. All files in the chosen
-            ' folder are therefore deleted whatever happened: after a full import, after an IBAN
-            ' or balance mismatch, and after an exception. Rows already inserted for earlier
-            ' entries stay in Bankafschriften. A cancelled folder choice leaves through the first
-            ' Try and never reaches this point. Errors while deleting are swallowed.
+            ' Finally also runs after every Exit Sub inside this Try. The file being read is
+            ' closed, and only the b files read in full before it are deleted: all of them after a
+            ' full import, none after an IBAN or balance mismatch or an exception in the first
+            ' file. Rows already inserted for entries of the stopped file stay in Bankafschriften
+            ' and its file stays. A cancelled folder choice leaves through the first Try and never
+            ' reaches this point. Errors while deleting are swallowed.
+            If str IsNot Nothing Then str.Close()
             Try
-                For Each strFolder In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
+                For Each strFolder In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
                     System.IO.File.Delete(strFolder)
                 Next
             Catch ex As Exception

@@ -122,9 +122,10 @@ Public Class BoekingenTests
     End Sub
 
     ''' <summary>
-    ''' Imports one statement file from a folder of its own; returns the folder.
+    ''' Imports one statement file from a folder of its own, after Eerst's work on the screen;
+    ''' returns the folder.
     ''' </summary>
-    Private Function Import(ByVal rekening As String) As String
+    Private Function Import(ByVal rekening As String, Optional ByVal eerst As Action(Of FormBankafschriften) = Nothing) As String
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "camt-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
         IO.File.WriteAllText(IO.Path.Combine(folder, "afschrift.xml"),
@@ -140,7 +141,10 @@ Public Class BoekingenTests
             "<Ntry><Amt Ccy=""EUR"">12.34</Amt><CdtDbtInd>DBIT</CdtDbtInd><BookgDt><Dt>2025-01-25</Dt></BookgDt>" &
             "<AddtlNtryInf>/TRTP/SEPA OVERBOEKING/IBAN/NL55INGB0000000001/BIC/INGBNL2A/NAME/Energie BV/REMI/Termijn januari/EREF/NOTPROVIDED</AddtlNtryInf></Ntry>" &
             "</Stmt></BkToCstmrStmt></Document>")
-        Bank(Sub(b) b.ButtonInlezen.PerformClick(),
+        Bank(Sub(b)
+                 If eerst IsNot Nothing Then eerst(b)
+                 b.ButtonInlezen.PerformClick()
+             End Sub,
              Sub(f)
                  Program.FormBankafschriften.FolderBrowserDialog1.SelectedPath = folder
                  f.DialogResult = DialogResult.OK
@@ -165,7 +169,8 @@ Public Class BoekingenTests
 
     <Fact>
     Public Sub A_statement_file_of_another_account_is_refused()
-        Import("NL20INGB0001234567")
+        Dim folder = Import("NL20INGB0001234567")
+        Assert.Single(IO.Directory.GetFiles(folder))
         Assert.Equal({"IBAN keuze komt niet overeen met IBAN gegevens van het in te lezen bestand! Bewerking wordt afgebroken."}, Messages.ToArray())
         Assert.Equal(0, Year("2025", "SELECT * FROM Bankafschriften").Rows.Count)
     End Sub
@@ -257,5 +262,51 @@ Public Class BoekingenTests
                   End Sub)
         Assert.Contains("Er is geen bank-, betaal-, of spaarrekening gekozen!", Messages)
         Assert.Equal({"Financieel - Boekingen", "Financieel - Selectie -  Bankrekening", "Financieel  - Boekingen - Memoriaal", "Financieel - Boekingen - Prolongatie Servicekosten", "Financieel - Selectie - Eenmalige bijdrage", "Selecteer Facturen."}, opened.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub A_closed_year_keeps_the_saldo_of_the_account()
+        Vve("UPDATE Boekjaren SET Status = 'Afgesloten'; UPDATE VvEBankrekeningen SET Saldo = 1000")
+        Run(Sub() Program.FormMain.get_boekjaren())
+        Bank(Sub(b) Assert.False(b.ButtonBoeken.Visible))
+        Assert.Equal(1000D, CDec(Vve("SELECT Saldo FROM VvEBankrekeningen").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub A_statement_file_is_imported_after_a_line_was_posted()
+        Year("2025", "UPDATE GBRekeningen SET TotaalDebet = 700, Saldo = 700 WHERE Rekeningnummer = '1120'")
+        Import(Iban, Sub(b)
+                         b.MaskedTextBoxDatum.Text = "10-01-2025"
+                         b.TextBoxOmschrijving.Text = "Bijdrage"
+                         b.ComboBoxVerwerking.SelectedItem = "Ontvangen of gestorneerde bijdrage"
+                         b.TextBoxBij.Text = "300"
+                         b.ButtonOpslaan.PerformClick()
+                         ClickCell(b.DataGridViewAfschr, 0)
+                         b.ButtonBoeken.PerformClick()
+                     End Sub)
+        Assert.Equal("De nieuwe bankafschriften zijn ingelezen", Messages.Last())
+        Assert.Equal(4, Year("2025", "SELECT * FROM Bankafschriften").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub A_creditor_line_without_invoice_is_asked_about_saved_when_edited_and_not_booked()
+        Year("2025", "INSERT INTO Inkoopfacturen (Leverancier, Factuurnummer, Bedrag, Status) VALUES ('Schilder B.V.', 'F1', 100, 'Geboekt')")
+        Bank(Sub(b)
+                 For Each regel In {"Factuur F1 100", "Factuur 99 99"}
+                     b.MaskedTextBoxDatum.Text = "15-01-2025"
+                     b.TextBoxOmschrijving.Text = regel.Substring(0, regel.LastIndexOf(" "))
+                     b.ComboBoxVerwerking.SelectedItem = "Betaling inkoopfactuur"
+                     b.TextBoxAf.Text = regel.Substring(regel.LastIndexOf(" ") + 1)
+                     b.ButtonOpslaan.PerformClick()
+                 Next
+                 ClickCell(b.DataGridViewAfschr, 1)
+                 b.ButtonBoeken.PerformClick()
+                 b.TextBoxAf.Text = "98"
+                 b.ButtonWijzigen.PerformClick()
+             End Sub)
+        Assert.Equal({"Het nieuwe bankafschrift is opgeslagen", "?", "Het nieuwe bankafschrift is opgeslagen", "?", "Er is geen referentie naar een factuur gevonden voor deze boeking. De bewerking wordt afgebroken.", "?", "De wijzigingen zijn opgeslagen."},
+                     Messages.Select(Function(m) If(m.StartsWith("Voor deze betaling is GEEN"), "?", m)).ToArray())
+        Assert.Equal({"IF: 1 100 Opgeslagen", " 98 Opgeslagen"}, Year("2025", "SELECT Referentie, Af, Status FROM Bankafschriften ORDER BY Boekstuk").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r(0), CDec(r(1)), r(2))).ToArray())
+        Assert.Equal(0, Year("2025", "SELECT * FROM GBKaarten").Rows.Count)
     End Sub
 End Class
