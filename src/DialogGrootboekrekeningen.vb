@@ -66,8 +66,10 @@ Public Class DialogGrootboekrekeningen
         select_boekjaar_record()
     End Sub
 
-    Private Sub getGBKaarten(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrootboekrekeningenDataGridView.RowHeaderMouseClick, GrootboekrekeningenDataGridView.CellMouseClick
+    Private Sub getGBKaarten(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles GrootboekrekeningenDataGridView.RowHeaderMouseClick, GrootboekrekeningenDataGridView.CellMouseClick
 
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         calling_routine = "DialogGrootboekrekeningen-get_GBKaarten"
         Dim R As Integer
         Dim R_nummer As String = GrootboekrekeningenDataGridView.CurrentRow.Cells(0).Value 'DataGridViewrij

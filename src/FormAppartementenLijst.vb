@@ -172,6 +172,8 @@ Public Class FormAppartementenLijst
     End Sub
 
     Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.RowHeaderMouseClick, DataGridView1.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         Dim Rowcount As Integer
 
         Rowcount = dtVvEAppartementen.Rows.Count

@@ -2117,6 +2117,8 @@ Public Class FormBankafschriften
     ''' cell indexes follow the column order set up in the Load handler.
     ''' </summary>
     Private Sub DataGridViewAfschr_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewAfschr.RowHeaderMouseClick, DataGridViewAfschr.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         If FormMain.boekjaarafgesloten = True Then
             Exit Sub
         Else

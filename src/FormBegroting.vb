@@ -157,6 +157,8 @@ Public Class FormBegroting
     End Sub
 
     Private Sub DataGridViewBegroting_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBegroting.RowHeaderMouseClick, DataGridViewBegroting.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         If DataGridViewBegroting.Rows.Count = 0 Then Exit Sub
         Dim regel As DataGridViewRow = DataGridViewBegroting.Rows(e.RowIndex)
         ID = regel.Cells("ID").Value

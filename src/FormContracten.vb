@@ -304,6 +304,8 @@ Public Class FormContracten
     End Sub
 
     Private Sub DataGridViewContracten_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewContracten.RowHeaderMouseClick, DataGridViewContracten.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         'Schermelementen initialiseren
         ButtonWijzigen.Enabled = True
         ButtonNieuw.Enabled = True

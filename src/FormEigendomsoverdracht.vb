@@ -890,6 +890,8 @@ Public Class FormEigendomsoverdracht
     End Sub
 
     Private Sub DataGridViewOverdracht_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOverdracht.RowHeaderMouseClick, DataGridViewOverdracht.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         Dim txt As String
         Dim teller As Integer
         Dim pos As Short

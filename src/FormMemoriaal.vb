@@ -163,6 +163,8 @@ Public Class FormMemoriaal
 
     Private Sub DataGridViewMemoriaal_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewMemoriaal.RowHeaderMouseClick, DataGridViewMemoriaal.CellMouseClick
 
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         If FormMain.boekjaarafgesloten = True Then
             ButtonAnnuleren.Enabled = False
             ButtonBoeken.Enabled = False

@@ -311,6 +311,8 @@ Public Class FormOnderhoud
 
     Private Sub DataGridViewOnderhoud_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewOnderhoud.RowHeaderMouseClick, DataGridViewOnderhoud.CellMouseClick
 
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         'Gegevens uiterst links weergeven in invoervelden.
         ButtonWijzigen.Enabled = True
         ' Disabling Opslaan keeps a loaded record from being inserted again as a copy. Nieuw

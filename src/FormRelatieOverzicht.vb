@@ -170,6 +170,8 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub RelatiesDataGridView_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles RelatiesDataGridView.RowHeaderMouseClick, RelatiesDataGridView.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         'na een muisklik laat de knopen juist staan
         Dim result = dtRelaties.Rows.Count()
 

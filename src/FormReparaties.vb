@@ -271,6 +271,8 @@ Public Class FormReparaties
     ''' inserted again as a new row. Nieuw returns the form to insert mode.
     ''' </summary>
     Private Sub DataGridViewReparaties_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewReparaties.RowHeaderMouseClick, DataGridViewReparaties.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         ButtonWijzigen.Enabled = True
         ButtonNieuw.Enabled = True
         ButtonOpslaan.Enabled = False

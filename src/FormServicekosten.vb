@@ -666,6 +666,8 @@ Public Class FormServicekosten
     End Sub
 
     Private Sub DataGridViewProlongatie_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewProlongatie.RowHeaderMouseClick, DataGridViewProlongatie.CellMouseClick
+        ' A click on a column header (RowIndex -1) chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         ' The run button is enabled only after a row is clicked and is disabled again after
         ' each run, so each month has to be picked explicitly.
         ButtonProlongatie.Enabled = True
