@@ -209,12 +209,15 @@ Public Class DialogGrootboekrekeningen
 #Region "rapport"
     Private Sub ButtonAfdrukken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAfdrukken.Click
 
+        ' Only one report can run at a time: a click while the worker is busy does nothing.
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Reset before the timer starts, or a flag left True by a previous report would stop the
         ' message at once.
         BGready = False
         Timer1.Start()
 
-        ' Only one report can run at a time; RunWorkerAsync throws while the worker is still busy.
+        ' The report reads dtGBKaarten, which a click on another account would reload meanwhile.
+        GrootboekrekeningenDataGridView.Enabled = False
         BackgroundWorker1.RunWorkerAsync()
 
     End Sub
@@ -230,6 +233,7 @@ Public Class DialogGrootboekrekeningen
         ' Set whether the work ended normally, with an error or cancelled, so the message always
         ' stops.
         BGready = True
+        GrootboekrekeningenDataGridView.Enabled = True
     End Sub
 
     ''' <summary>

@@ -71,6 +71,7 @@ Public Class FormOverzichten
     End Sub
 
     Private Sub ButtonJaarrekening_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonJaarrekening.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' De jaarrekening wordt in MS Word aangemaakt.
         '*************************************************
         ' Ophalen van de overzichten uit de database:
@@ -94,8 +95,8 @@ Public Class FormOverzichten
         BGready = False
         BGselect = "Jaarrekening"
         Timer1.Start()
-        ' RunWorkerAsync throws if the worker is still busy, so a report must finish before
-        ' another button starts one.
+        ' A report must finish before another button starts one: each report button does nothing
+        ' while the worker is busy.
         BackgroundWorker1.RunWorkerAsync()
     End Sub
 
@@ -234,6 +235,7 @@ Public Class FormOverzichten
     ''' bank journal report.
     ''' </summary>
     Private Sub ButtonBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBank.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Print Bank/girorekening c.q. Betaalrekening of Spaarrekening.
         calling_routine = "FormOverzichten-ButtonBank"
         'Open selectie bankrekening (scherm).
@@ -266,12 +268,17 @@ Public Class FormOverzichten
             Catch ex As Exception
                 MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
                 MsgBox(ex.Message)
+                Exit Sub
             Finally
                 connBoekjaar.Close()
             End Try
             ' ophalen info over VvE:
             ' VvE naam (headerinfo)
             get_vveinfo()
+            If querie_ok = False Then
+                querie_ok = True
+                Exit Sub
+            End If
             ' Dagboek overzicht aanmaken en printen.
             BGready = False
             BGselect = "Bank/Giro"
@@ -286,6 +293,7 @@ Public Class FormOverzichten
     ''' dialog ends without a message.
     ''' </summary>
     Private Sub ButtonKas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonKas.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Print kasboekrekening .
         calling_routine = "FormOverzichten-ButtonKas"
         Dim gbr As String = ""
@@ -320,12 +328,17 @@ Public Class FormOverzichten
         Catch ex As Exception
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             connBoekjaar.Close()
         End Try
         ' ophalen info over VvE:
         ' VvE naam (headerinfo)
         get_vveinfo()
+        If querie_ok = False Then
+            querie_ok = True
+            Exit Sub
+        End If
         ' Dagboek overzicht aanmaken en printen.
         BGready = False
         BGselect = "Kasboek"
@@ -334,6 +347,7 @@ Public Class FormOverzichten
     End Sub
 
     Private Sub ButtonInkoopfacturen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonInkoopfacturen.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Print Inkoopfacturen.
         calling_routine = "FormOverzichten-ButtonInkoopfacturen"
         'Ophalen van de informatie over de boekstukken. 
@@ -349,12 +363,17 @@ Public Class FormOverzichten
         Catch ex As Exception
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             connBoekjaar.Close()
         End Try
         ' ophalen info over VvE:
         ' VvE naam (headerinfo)
         get_vveinfo()
+        If querie_ok = False Then
+            querie_ok = True
+            Exit Sub
+        End If
         ' Dagboek overzicht aanmaken en printen.
         BGready = False
         BGselect = "Inkoopfacturen"
@@ -363,6 +382,7 @@ Public Class FormOverzichten
     End Sub
 
     Private Sub ButtonMemoriaal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMemoriaal.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Print Memoriaal.
         calling_routine = "FormOverzichten-ButtonMemoriaal"
         'Ophalen van de informatie over de boekstukken. 
@@ -377,12 +397,17 @@ Public Class FormOverzichten
         Catch ex As Exception
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             connBoekjaar.Close()
         End Try
         ' ophalen info over VvE:
         ' VvE naam (headerinfo)
         get_vveinfo()
+        If querie_ok = False Then
+            querie_ok = True
+            Exit Sub
+        End If
         ' Dagboek overzicht aanmaken en printen.
         BGready = False
         BGselect = "Memoriaal"
@@ -391,6 +416,7 @@ Public Class FormOverzichten
     End Sub
 
     Private Sub ButtonServicekosten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonServicekosten.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Print Verkoopfacturen (servicekosten).
         calling_routine = "FormOverzichten-ButtonServicekosten"
         'Ophalen van de informatie over de boekstukken. 
@@ -405,12 +431,17 @@ Public Class FormOverzichten
         Catch ex As Exception
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. " & calling_routine)
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             connBoekjaar.Close()
         End Try
         ' ophalen info over VvE:
         ' VvE naam (headerinfo)
         get_vveinfo()
+        If querie_ok = False Then
+            querie_ok = True
+            Exit Sub
+        End If
         ' Dagboek overzicht aanmaken en printen.
         BGready = False
         BGselect = "Verkoopfacturen"

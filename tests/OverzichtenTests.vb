@@ -186,4 +186,55 @@ Public Class OverzichtenTests
         Assert.Contains("Er is geen kasboek gekozen!", Messages)
         Assert.Equal("", tekst)
     End Sub
+
+    <Fact>
+    Public Sub A_report_button_pressed_while_a_report_is_made_starts_nothing()
+        Dim tekst = Rapport(Sub(f)
+                                f.ButtonMemoriaal.PerformClick()
+                                f.ButtonServicekosten.PerformClick()
+                            End Sub)
+        Assert.StartsWith("VvE De Linde" & vbCrLf & "Memoriaal - 2025", tekst)
+        Assert.Single(WordTexts())
+        Assert.Empty(Messages.Skip(1))
+    End Sub
+
+    <Fact>
+    Public Sub Ledger_card_print_pressed_again_while_it_is_made_starts_nothing()
+        Rapport(Sub(f) f.Button3.PerformClick(),
+                Sub(d)
+                    Dim dialoog = CType(d, DialogGrootboekrekeningen)
+                    ClickCell(dialoog.GrootboekrekeningenDataGridView, 0)
+                    dialoog.ButtonAfdrukken.PerformClick()
+                    dialoog.ButtonAfdrukken.PerformClick()
+                    Wacht()
+                    dialoog.Close()
+                End Sub)
+        Assert.Single(WordTexts())
+        Assert.Empty(Messages.Skip(1))
+    End Sub
+
+    <Fact>
+    Public Sub A_journal_whose_query_fails_is_not_made_from_the_rows_loaded_before()
+        Rapport(Sub(f)
+                    Dim alle = Sub()
+                                   For Each knop In {f.ButtonBank, f.ButtonKas, f.ButtonInkoopfacturen, f.ButtonMemoriaal, f.ButtonServicekosten}
+                                       knop.PerformClick()
+                                       Do While f.BackgroundWorker1.IsBusy
+                                           Application.DoEvents()
+                                       Loop
+                                   Next
+                               End Sub
+                    alle()
+                    For Each tabel In {"Bankafschriften", "Kasboek", "Inkoopfacturen", "Memoriaal", "Verkoopfacturen"}
+                        Year("2025", "DROP TABLE " & tabel)
+                    Next
+                    alle()
+                End Sub,
+                Sub(d)
+                    If TypeOf d Is DialogSelectKasboek Then CType(d, DialogSelectKasboek).ListBoxKasboeken.SelectedIndex = 0 Else CType(d, DialogSelectBankrekening).ListBoxRekeningen.SelectedIndex = 0
+                    d.AcceptButton.PerformClick()
+                End Sub, False)
+        Assert.Equal(5, WordTexts().Length)
+        Assert.Equal(5, Messages.Where(Function(m) m.StartsWith("Er is een fout opgetreden bij het ophalen")).Count())
+    End Sub
 End Class
