@@ -155,6 +155,7 @@ Partial Class FormAppartementenWijzigen
         '
         Me.TextBoxIndex.Location = New System.Drawing.Point(148, 19)
         Me.TextBoxIndex.Name = "TextBoxIndex"
+        Me.TextBoxIndex.ReadOnly = True
         Me.TextBoxIndex.Size = New System.Drawing.Size(100, 20)
         Me.TextBoxIndex.TabIndex = 14
         '

@@ -529,6 +529,7 @@ Public Class FormBankafschriften
         End If
 
         calling_routine = "FormBankafschriften-Wijzigen"
+        wijzigenfout = False
         If MaskedTextBoxDatum.Text.Length <> 10 Or MaskedTextBoxDatum.Text.Substring(0, 1) = " " Then
             MsgBox("Ingevoerde datum is niet correct!")
             wijzigenfout = True
@@ -656,7 +657,9 @@ Public Class FormBankafschriften
         End If
 
         ' wijzigen runs first so the edited fields are stored and Referentie is set before
-        ' posting. Its validation failures end the booking here.
+        ' posting. Its validation failures end the booking here. A Wijzigen press that failed
+        ' before leaves no button path behind.
+        wijzigengedrukt = False
         wijzigen()
         If wijzigenfout = True Then
             wijzigenfout = False

@@ -83,11 +83,13 @@ Public Class BoekingenTests
                  b.TextBoxBij.Text = "300"
                  b.ButtonOpslaan.PerformClick()
                  ClickCell(b.DataGridViewAfschr, 0)
+                 b.TextBoxBij.Text = "abc"
+                 b.ButtonWijzigen.PerformClick()
                  b.TextBoxBij.Text = "325.50"
                  b.ButtonBoeken.PerformClick()
                  Assert.Equal("1325,50", b.TextBoxNieuwSaldo.Text)
              End Sub)
-        Assert.Equal({"Het nieuwe bankafschrift is opgeslagen", "Het bankafschrift is geboekt en in de administratie verwerkt"}, Messages.ToArray())
+        Assert.Equal({"Het nieuwe bankafschrift is opgeslagen", "Er is geen correct bedrag ingevuld!", "Het bankafschrift is geboekt en in de administratie verwerkt"}, Messages.ToArray())
         Dim afschrift = Year("2025", "SELECT Datum, Tegenrekening, Bij, Status FROM Bankafschriften").Rows(0)
         Assert.Equal("15-01-2025|1300 - Debiteuren|325,5|Verwerkt", String.Join("|", afschrift(0), afschrift(1), CDec(afschrift(2)), afschrift(3)))
         Assert.Equal("0/325,5/-325,5", Rekening("1300"))
