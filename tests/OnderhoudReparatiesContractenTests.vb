@@ -82,11 +82,6 @@ Public Class OnderhoudReparatiesContractenTests
         Assert.Contains("           Afspraak: 15-05-2025", lijst)
     End Sub
 
-    ''' <summary>The arrow key Down on a grid: it moves the current row without a click.</summary>
-    Private Shared Sub PijlOmlaag(ByVal grid As DataGridView)
-        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Down)})
-    End Sub
-
     <Fact>
     Public Sub Onderhoud_wijzigen_schrijft_het_geladen_record_dat_ook_zonder_plandatum_laadt()
         Vve("INSERT INTO Onderhoud (Plandatum, SoortWerk, Status, Omschrijving) VALUES ('01-03-2025', 'Dakbedekking', 'Opgevoerd', 'Dak inspecteren'), (NULL, 'Schilderwerk', 'Opgevoerd', 'Kozijnen schilderen')")
@@ -94,7 +89,7 @@ Public Class OnderhoudReparatiesContractenTests
         Scherm(Of FormOnderhoud)(Function(m) m.OnderhoudToolStripMenuItem,
             Sub(o)
                 ClickCell(o.DataGridViewOnderhoud, 0)
-                PijlOmlaag(o.DataGridViewOnderhoud)
+                ArrowDown(o.DataGridViewOnderhoud)
                 o.ComboBoxStatus.SelectedItem = "Afspraak"
                 o.ButtonWijzigen.PerformClick()
                 ClickCell(o.DataGridViewOnderhoud, 1)
@@ -155,7 +150,7 @@ Public Class OnderhoudReparatiesContractenTests
         Scherm(Of FormReparaties)(Function(m) m.ReparatiesToolStripMenuItem,
             Sub(r)
                 ClickCell(r.DataGridViewReparaties, 0)
-                PijlOmlaag(r.DataGridViewReparaties)
+                ArrowDown(r.DataGridViewReparaties)
                 r.ComboBoxStatus.SelectedItem = "In behandeling"
                 r.ButtonWijzigen.PerformClick()
                 ClickCell(r.DataGridViewReparaties, 1)
@@ -210,7 +205,7 @@ Public Class OnderhoudReparatiesContractenTests
         Scherm(Of FormContracten)(Function(m) m.ContractenToolStripMenuItem,
             Sub(c)
                 ClickCell(c.DataGridViewContracten, 0)
-                PijlOmlaag(c.DataGridViewContracten)
+                ArrowDown(c.DataGridViewContracten)
                 c.TextBoxBijzonderheden.Text = "Onderhoud lift"
                 c.ButtonWijzigen.PerformClick()
             End Sub)

@@ -143,6 +143,11 @@ Public Module Ui
         Next
     End Sub
 
+    ''' <summary>The arrow key Down on a grid, through its own key handling: it moves the current row without a click.</summary>
+    Public Sub ArrowDown(ByVal grid As DataGridView)
+        GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Down)})
+    End Sub
+
     ''' <summary>
     ''' The program's default instances, on the thread that asks (the one Run uses).
     ''' </summary>

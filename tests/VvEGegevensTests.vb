@@ -465,7 +465,7 @@ Public Class VvEGegevensTests
         Handler = Bij(Sub(f)
             Dim o = CType(f, WindowsApplication1.FormEigendomsoverdracht)
             ClickCell(o.DataGridViewOverdracht, 0)
-            GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o.DataGridViewOverdracht, {New KeyEventArgs(Keys.Down)})
+            ArrowDown(o.DataGridViewOverdracht)
             o.MaskedTextBoxDatum.Text = "15-03-2025"
             o.ButtonWijzigen.PerformClick()
             o.Close()
