@@ -369,59 +369,58 @@ Public Class FormEenmaligebijdrage
         ' verkoopfacturen boeken
         boek_verkoopfacturen()
         ' When a step fails, the remaining steps are skipped and check_result puts back the
-        ' backups above, taken before any write; the connection is closed first so they can be
-        ' copied over the year's file.
+        ' backups above, taken before any write.
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
 
         get_verkoopfacturen()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         ' Debiteuren (balansrekeningen) boeken
         boek_balans_1300()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
 
         ' exploitatie boeken
         boek_exploitatie_8020()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
 
         boek_GBR()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
 
         update_status()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
 

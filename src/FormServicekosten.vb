@@ -186,80 +186,79 @@ Public Class FormServicekosten
             Exit Sub
         End If
         GetConnectionBoekjaar()
-        ' A failing step stops the run; check_result then puts back the files backed up above,
-        ' which it can only copy over the year's file once the connection is closed.
+        ' A failing step stops the run; check_result then puts back the files backed up above.
         boek_verkoopfacturen()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         voorschotten()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         ' Reads the invoices back after inserting them, because the ledger lines need their
         ' Boekstuk and the insert does not return it. The filter is on the month name only.
         get_verkoopfacturen()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         get_GBR()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         boek_balans_1300()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         boek_exploitatie_8010()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         boek_voorschotten()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         boek_GBR()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         update_prolongatie()
+        check_result()
         If querie_ok = False Then
-            connBoekjaar.Close()
-            check_result()
             querie_ok = True
             bu_ok = True
+            connBoekjaar.Close()
             Exit Sub
         End If
         connBoekjaar.Close()

@@ -54,6 +54,9 @@ Module ModuleQueries
 
         If querie_ok = False Then
             MsgBox("Er is een fout opgetreden! Bestanden worden hersteld en bewerking wordt afgebroken.")
+            ' A caller's open connection to the year's file would keep the backup from being
+            ' copied over it.
+            connBoekjaar.Close()
             herstel_boekjaar()
             herstel_vve()
 
