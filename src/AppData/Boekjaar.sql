@@ -113,7 +113,7 @@ CREATE TABLE Prolongatie (
 );
 
 -- Periodic contribution per apartment. Item/row(0),(1),(2) by index
--- (FormServicekosten.vb:351-352; FormCorrespondentie.3.vb:263-267; FormCorrespondentie.4.vb:89-92).
+-- (FormServicekosten.vb:351-352; FormCorrespondentie.BetalingsregelingNotaris.vb:263-267; FormCorrespondentie.WelkomReservefonds.vb:89-92).
 CREATE TABLE Servicekosten (
     Appartement TEXT COLLATE NOCASE,                -- 0 starts with the Indexnummer (LIKE 'A01%': FormEigendomsoverdracht.vb:716)
     Eigenaar    TEXT COLLATE NOCASE,                -- 1 Relaties.CompositNaam
