@@ -11,19 +11,17 @@ Partial Public Class FormCorrespondentie
     Private dtNotaris As DataTable
     Private dtEigendomsoverdracht As DataTable
 
-    ' Class wordvars
-
-    ' Class vars tbv brief 1
+    ' Class vars tbv brief 8 en 10
     Private Reserve As String
     Private AandeelReserve As String
 
-    ' Class vars tbv brief 2
+    ' Class vars tbv brief 8 en 9
     Private Koper As String
     Private Verkoper As String
     Private DatumOverdracht As String
     Private StatusOverdracht As String
 
-    ' Class vars tbv brief 5
+    ' Class vars tbv brief 7, 8 en 9
     Private DatumStart As String
     Private DatumRegeling As String
     Private Aflossing As String
