@@ -49,12 +49,12 @@ Public Class FormInstellingen
     Dim subfout As Boolean = False
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoekjaar.Click
+    Private Sub ButtonBoekjaar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoekjaar.Click
         DialogBoekjaar.ShowDialog()
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGrootboekschema.Click
+    Private Sub ButtonGrootboekschema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGrootboekschema.Click
         boekjaar = FormMain.boekjaar
         ' FormMain.boekjaar holds this value when no year is selected, as the message shows.
         If boekjaar = ".. S" Then
@@ -575,7 +575,7 @@ Public Class FormInstellingen
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExplResultaat.Click
+    Private Sub ButtonExplResultaat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExplResultaat.Click
         calling_routine = "FormInstellingen-ButtonExplResultaat"
 
         Dim explB As Decimal
