@@ -55,7 +55,7 @@ Public Class DialogBoekjaar
         calling_routine = "DialogBoekjaar-insert_boekjaar"
         sqlcmdtext = "INSERT INTO Boekjaren (Boekjaar, Ingangsdatum, Looptijd, Status) VALUES (@0, @1, @2, @3)"
         Boekjaar = NumericUpDownBoekjaar.Value.ToString
-        Ingangsdatum = IngangsdatumDateTimePicker.Text.ToString
+        Ingangsdatum = IngangsdatumDateTimePicker.Text
         Looptijd = LooptijdComboBox.Text
         Status = "Lopend (actief)"
         insert_update_boekjaren(Boekjaar, Ingangsdatum, Looptijd, Status)
@@ -133,7 +133,7 @@ Public Class DialogBoekjaar
         calling_routine = "DialogBoekjaar-ProlongatieTabel"
         GetConnectionNieuwBoekjaar()
         'Sla de Ingangsdatum Van het nieuwe boekjaar op in een string variabele
-        Dim Ingangsdatum As String = IngangsdatumDateTimePicker.Text.ToString
+        Dim Ingangsdatum As String = IngangsdatumDateTimePicker.Text
         'De looptijd van de gekozen periode wordt opgehaald uit het aanmaken nieuw boekjaarformulier
         Dim Looptijd As Integer = LooptijdComboBox.Text
         Dim MaandText As String = ""

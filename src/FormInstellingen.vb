@@ -846,7 +846,7 @@ Public Class FormInstellingen
             Dim argumentenlijst(5) As Object
             ' The memo date is today's date as dd-MM-yyyy text, not the end of the year being
             ' closed.
-            argumentenlijst(0) = Format(Today, "dd-MM-yyyy").ToString
+            argumentenlijst(0) = Format(Today, "dd-MM-yyyy")
             argumentenlijst(1) = "Exploitatieresultaat " & boekjaar
             argumentenlijst(2) = explR
             argumentenlijst(3) = "Geboekt"
@@ -913,14 +913,14 @@ Public Class FormInstellingen
             sqlcmdtext = "INSERT INTO GBKaarten (RefBoekstuk, Datum, Omschrijving, Debet, Credit, Rekeningnummer, Sorteer) VALUES (@0, @1, @2, @3, @4, @5, @6)"
             Dim argumentenlijst(6) As Object
             argumentenlijst(0) = refBkst
-            argumentenlijst(1) = Format(Today, "dd-MM-yyyy").ToString
+            argumentenlijst(1) = Format(Today, "dd-MM-yyyy")
             argumentenlijst(2) = "Exploitatieresultaat " & boekjaar
             argumentenlijst(3) = debet
             argumentenlijst(4) = credit
             argumentenlijst(5) = GBRid
             ' Sorteer is today's MMdd, so these lines sort after the "0101" opening lines of the
             ' same year.
-            argumentenlijst(6) = Format(Today, "MMdd").ToString
+            argumentenlijst(6) = Format(Today, "MMdd")
 
             result = data.UpdateTableBoekjaar(sqlcmdtext, argumentenlijst)
 
