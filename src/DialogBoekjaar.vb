@@ -68,8 +68,6 @@ Public Class DialogBoekjaar
         Else
             'Begroting invoeren
             sqlcmdtext = "INSERT INTO Begrotingen (Boekjaar, Status) VALUES (@0, @1)"
-            Dim Boekjaar As String
-            Boekjaar = NumericUpDownBoekjaar.Value.ToString
             Status = "Voorlopig"
             insert_update_begrotingen(Boekjaar, Status, Datum)
             If querie_ok = False Then
@@ -138,7 +136,6 @@ Public Class DialogBoekjaar
         Dim Looptijd As Integer = LooptijdComboBox.Text
         Dim MaandText As String = ""
         Dim MaandInt As Integer
-        Dim RowCount As Integer
         'Vastleggen ingangsdatum (maand) in een variabele van het getal type
         MaandInt = CInt(Ingangsdatum.Substring(3, 2))
         'Ingangsdatum wordt voor alle perioden van het boekjaar -die in de prolongatiedatabase behoren te staan- beschreven
@@ -173,7 +170,7 @@ Public Class DialogBoekjaar
                     MaandText = "december"
             End Select
             Try
-                RowCount = data.UpdateTableBoekjaar("INSERT INTO Prolongatie (Maand, Status) VALUES (@0, @1)", New Object() {MaandText, "Open"})
+                data.UpdateTableBoekjaar("INSERT INTO Prolongatie (Maand, Status) VALUES (@0, @1)", New Object() {MaandText, "Open"})
             Catch ex As Exception
                 MsgBox("Fout: " & Err.Number & " - " & calling_routine)
                 MsgBox(ex.Message)
@@ -205,7 +202,6 @@ Public Class DialogBoekjaar
         calling_routine = "DialogBoekjaar-add_GBrekeningen"
         GetConnectionNieuwBoekjaar()
         'Grootboekrekeningen van het grootboekschema in het nieuwe boekjaar invoeren
-        Dim RowCount As Integer 'Number of row updated
         Try
             Dim dr As DataRow
             For Each dr In dtGrootboekschema.Rows
@@ -213,7 +209,7 @@ Public Class DialogBoekjaar
                 Try
                     ' Schema columns 0, 1 and 2 map to Rekeningnummer, Omschrijving and
                     ' SoortRekening. Both totals and the balance start at 0.
-                    RowCount = data.UpdateTableBoekjaar(sqlcmdtext, New Object() {dr.Item(0), dr.Item(1), 0, 0, dr.Item(2), 0})
+                    data.UpdateTableBoekjaar(sqlcmdtext, New Object() {dr.Item(0), dr.Item(1), 0, 0, dr.Item(2), 0})
                 Catch ex As Exception When Err.Number = 5
                     querie_ok = False
                     Continue For
