@@ -22,14 +22,12 @@ Public Class FormGrootboekschema
     Dim Typerek As String
     Dim TotaalDebet As Decimal 'wordt berekend
     Dim TotaalCredit As Decimal 'wordt berekend
-    Dim SoortRekening As String
     Dim Saldo As Decimal 'wordt berekend
 
     Dim indxL As Integer
     Dim MaxRowsL As Integer
     Dim indxS As Integer
     Dim MaxRowsS As Integer
-    Dim nBeschikbaar As Integer 'nog toe te voegen rekeningen
     Dim reknumL As String
     Dim reknumS As String
     Dim MaxRowsG As Integer

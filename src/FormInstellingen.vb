@@ -11,9 +11,7 @@ Public Class FormInstellingen
     Dim dtBalans As New DataTable
     Dim data As New Class_Sql
     Dim boekstuk As Integer
-    Dim dt2600 As New DataTable
     Dim dtTegenrekening As New DataTable
-    Dim nBalans As Integer
     Dim gbr As String
     Dim debet As Decimal
     Dim credit As Decimal
