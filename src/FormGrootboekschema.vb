@@ -209,7 +209,7 @@ Public Class FormGrootboekschema
                         Exit Sub
                     End If
                 Else
-                    'verwerking toevoegen aan grootboekdagtotalen
+                    'verwerking toevoegen aan GBRekeningen
                     insert_update_gbrekeningen(RekeningNummer, RekeningNaam, TotaalDebet, TotaalCredit, Typerek, Saldo)
                 End If
                 check_result()

@@ -300,7 +300,7 @@ Public Class FormInstellingen
         ' minus credit). The first two characters choose which side the amount is posted on.
         For i As Integer = 0 To nBalans - 1
 
-            'Gbr ophalen uit dtBalans
+            'Gbr ophalen uit dtBalansVboekjaar
             gbr = dtBalansVboekjaar.Rows(i)(0)
 
             'De eerstvolgende twee teken ophalen uit gbr

@@ -39,8 +39,8 @@ Module ModuleQueries
     Public dtVerkoopfacturen As New DataTable
     Public dtVoorschot As New DataTable
     ''' <summary>
-    ''' Starts True and is only set to False in this module. It records that some query failed, and
-    ''' check_result reads it later.
+    ''' Starts True and is set to False by a failed query, here or in a form. It records that
+    ''' some query failed, and check_result reads it later.
     ''' </summary>
     Public querie_ok As Boolean = True
     Public calling_routine As String
