@@ -11,9 +11,7 @@ Public Class FormInstellingen
     Dim dtBalans As New DataTable
     Dim data As New Class_Sql
     Dim boekstuk As Integer
-    Dim dt2600 As New DataTable
     Dim dtTegenrekening As New DataTable
-    Dim nBalans As Integer
     Dim gbr As String
     Dim debet As Decimal
     Dim credit As Decimal
@@ -49,12 +47,12 @@ Public Class FormInstellingen
     Dim subfout As Boolean = False
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoekjaar.Click
+    Private Sub ButtonBoekjaar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoekjaar.Click
         DialogBoekjaar.ShowDialog()
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGrootboekschema.Click
+    Private Sub ButtonGrootboekschema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGrootboekschema.Click
         boekjaar = FormMain.boekjaar
         ' FormMain.boekjaar holds this value when no year is selected, as the message shows.
         If boekjaar = ".. S" Then
@@ -302,7 +300,7 @@ Public Class FormInstellingen
         ' minus credit). The first two characters choose which side the amount is posted on.
         For i As Integer = 0 To nBalans - 1
 
-            'Gbr ophalen uit dtBalans
+            'Gbr ophalen uit dtBalansVboekjaar
             gbr = dtBalansVboekjaar.Rows(i)(0)
 
             'De eerstvolgende twee teken ophalen uit gbr
@@ -575,7 +573,7 @@ Public Class FormInstellingen
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExplResultaat.Click
+    Private Sub ButtonExplResultaat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExplResultaat.Click
         calling_routine = "FormInstellingen-ButtonExplResultaat"
 
         Dim explB As Decimal
@@ -846,7 +844,7 @@ Public Class FormInstellingen
             Dim argumentenlijst(5) As Object
             ' The memo date is today's date as dd-MM-yyyy text, not the end of the year being
             ' closed.
-            argumentenlijst(0) = Format(Today, "dd-MM-yyyy").ToString
+            argumentenlijst(0) = Format(Today, "dd-MM-yyyy")
             argumentenlijst(1) = "Exploitatieresultaat " & boekjaar
             argumentenlijst(2) = explR
             argumentenlijst(3) = "Geboekt"
@@ -913,14 +911,14 @@ Public Class FormInstellingen
             sqlcmdtext = "INSERT INTO GBKaarten (RefBoekstuk, Datum, Omschrijving, Debet, Credit, Rekeningnummer, Sorteer) VALUES (@0, @1, @2, @3, @4, @5, @6)"
             Dim argumentenlijst(6) As Object
             argumentenlijst(0) = refBkst
-            argumentenlijst(1) = Format(Today, "dd-MM-yyyy").ToString
+            argumentenlijst(1) = Format(Today, "dd-MM-yyyy")
             argumentenlijst(2) = "Exploitatieresultaat " & boekjaar
             argumentenlijst(3) = debet
             argumentenlijst(4) = credit
             argumentenlijst(5) = GBRid
             ' Sorteer is today's MMdd, so these lines sort after the "0101" opening lines of the
             ' same year.
-            argumentenlijst(6) = Format(Today, "MMdd").ToString
+            argumentenlijst(6) = Format(Today, "MMdd")
 
             result = data.UpdateTableBoekjaar(sqlcmdtext, argumentenlijst)
 
