@@ -35,7 +35,7 @@ Module ModuleQueries
     Public dtMemoriaal As New DataTable
     Public dtProlongatie As New DataTable
     Public dtServicekosten As New DataTable
-    Public dtSpaarafschriften1 As New DataTable
+    Public dtSpaarafschriften As New DataTable
     Public dtVerkoopfacturen As New DataTable
     Public dtVoorschot As New DataTable
     ''' <summary>
@@ -190,10 +190,8 @@ Module ModuleQueries
                     dtServicekosten.Clear()
                     dtServicekosten = data.GetTableBoekjaar(sqlcmdtext)
                 Case "Spaarafschriften"
-                    ' The "Spaarafschriften" key fills dtSpaarafschriften1. This is the only table
-                    ' whose variable name differs from its key.
-                    dtSpaarafschriften1.Clear()
-                    dtSpaarafschriften1 = data.GetTableBoekjaar(sqlcmdtext)
+                    dtSpaarafschriften.Clear()
+                    dtSpaarafschriften = data.GetTableBoekjaar(sqlcmdtext)
                 Case "Verkoopfacturen"
                     dtVerkoopfacturen.Clear()
                     dtVerkoopfacturen = data.GetTableBoekjaar(sqlcmdtext)
@@ -327,7 +325,7 @@ Module ModuleQueries
                     dtServicekosten.AcceptChanges()
                 Case "Spaarafschriften"
                     recordcount = data.UpdateTableBoekjaar(sqlcmdtext)
-                    dtSpaarafschriften1.AcceptChanges()
+                    dtSpaarafschriften.AcceptChanges()
                 Case "Verkoopfacturen"
                     recordcount = data.UpdateTableBoekjaar(sqlcmdtext)
                     dtVerkoopfacturen.AcceptChanges()
