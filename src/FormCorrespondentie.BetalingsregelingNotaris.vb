@@ -45,7 +45,7 @@ Partial Public Class FormCorrespondentie
             ' salutation, 5 the address, and 6 and 7 the postcode and place.
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
-                If row.Item(52).ToString = ComboBox1.Text.ToString Then
+                If row.Item(52).ToString = ComboBox1.Text Then
                     NaamAan1 = row.Item(53)
                     NaamAan2 = row.Item(54)
                     Aanhef = row.Item(55)

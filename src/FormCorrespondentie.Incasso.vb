@@ -40,7 +40,7 @@ Partial Public Class FormCorrespondentie
 
                 ' If several rows match, the last one wins. If none match, the name and address
                 ' fields stay empty: they are class fields, cleared above.
-                If rij.Item(52).ToString = ComboBox1.Text.ToString Then
+                If rij.Item(52).ToString = ComboBox1.Text Then
                     ' CStr throws on a database null. A null in any of these columns ends in the
                     ' catch.
                     NaamAan1 = CStr(rij.Item(53))
@@ -181,7 +181,7 @@ Partial Public Class FormCorrespondentie
 
             NaamDeb = "" : AdresDeb = "" : PCWDeb = ""
             For Each rij As DataRow In dtEigenaren.Rows
-                If rij.Item(52).ToString = ComboBox1.Text.ToString Then
+                If rij.Item(52).ToString = ComboBox1.Text Then
                     NaamDeb = CStr(rij.Item(53))
                     AdresDeb = rij.Item(5)
                     PCWDeb = rij.Item(6) & " " & rij.Item(7)
@@ -197,7 +197,7 @@ Partial Public Class FormCorrespondentie
             For Each rij As DataRow In dtIncasso.Rows
                 ' dtIncasso is read with the same column positions as dtEigenaren (52, 53, 55, 5,
                 ' 6, 7), so both tables must share that layout.
-                If rij.Item(52).ToString = ComboBox2.Text.ToString Then
+                If rij.Item(52).ToString = ComboBox2.Text Then
                     NaamAan1 = rij.Item(53)
                     Aanhef = rij.Item(55)
                     AdresAan = rij.Item(5)
@@ -269,7 +269,7 @@ Partial Public Class FormCorrespondentie
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each rij As DataRow In dtEigenaren.Rows
 
-                If rij.Item(52).ToString = ComboBox1.Text.ToString Then
+                If rij.Item(52).ToString = ComboBox1.Text Then
 
                     NaamAan1 = CStr(rij.Item(53))
                     NaamAan2 = CStr(rij.Item(54))

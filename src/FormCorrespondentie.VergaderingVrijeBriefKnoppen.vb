@@ -37,7 +37,7 @@ Partial Public Class FormCorrespondentie
             ' match wins. With no match, AdresLocatie and PCWLocatie stay empty.
             AdresLocatie = "" : PCWLocatie = ""
             For Each row As DataRow In dtRelaties.Rows
-                If row(52).ToString = ComboBox1.Text.ToString Then
+                If row(52).ToString = ComboBox1.Text Then
                     AdresLocatie = row(5)
                     PCWLocatie = row(6) & row(7)
                 End If
@@ -49,7 +49,7 @@ Partial Public Class FormCorrespondentie
             DatumCv = FormatDateTime(MaskedTextBox1.Text, DateFormat.GeneralDate)
             ' Gives the full weekday name, a two-digit day, the full month name and a four-digit
             ' year, written in the language of the current culture.
-            DatumVergadering = Format(CDate(DatumCv), "dddd dd MMMM yyyy").ToString
+            DatumVergadering = Format(DatumCv, "dddd dd MMMM yyyy")
             TelEigenaren = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
 
@@ -163,7 +163,7 @@ Partial Public Class FormCorrespondentie
 
             '13. Begeleidend schrijven bij notulen.
             DatumCv = FormatDateTime(MaskedTextBox1.Text, DateFormat.GeneralDate)
-            DatumVergadering = Format(CDate(DatumCv), "dddd dd MMMM yyyy").ToString
+            DatumVergadering = Format(DatumCv, "dddd dd MMMM yyyy")
             TelEigenaren = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
 
@@ -247,7 +247,7 @@ Partial Public Class FormCorrespondentie
             ' empty.
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtRelaties.Rows
-                If row(52).ToString = ComboBox1.Text.ToString Then
+                If row(52).ToString = ComboBox1.Text Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
                     Aanhef = row(55)

@@ -46,7 +46,7 @@ Partial Public Class FormCorrespondentie
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
                 Dim cell As Object = row(52)
-                If (cell.ToString = ComboBox1.Text.ToString) Then
+                If (cell.ToString = ComboBox1.Text) Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
                     Aanhef = row(55)

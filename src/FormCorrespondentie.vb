@@ -333,7 +333,7 @@ Partial Public Class FormCorrespondentie
                 ' The text in ComboBox1 is compared as text with column 52. The loop does not stop
                 ' at a match, so with duplicate keys the last row wins. With no match, the address
                 ' fields stay empty.
-                If row(52).ToString = ComboBox1.Text.ToString Then
+                If row(52).ToString = ComboBox1.Text Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
                     Aanhef = row(55)
