@@ -113,7 +113,6 @@ Partial Public Class FormCorrespondentie
             ApplicationWord = CreateObject("Word.Application")
 
             wrdDoc = ApplicationWord.Documents.Add()
-            Dim ExitApps As Object = System.Reflection.Missing.Value
             wrdDoc.Activate()
             ApplicationWord.Selection.Font.Name = "Verdana"
             ApplicationWord.Selection.Font.Size = 9
@@ -213,7 +212,6 @@ Partial Public Class FormCorrespondentie
             ApplicationWord = CreateObject("Word.Application")
             wrdDoc = ApplicationWord.Documents.Add()
 
-            Dim ExitApps As Object = System.Reflection.Missing.Value
             wrdDoc.Activate()
             ApplicationWord.Selection.Font.Name = "Verdana"
             ApplicationWord.Selection.Font.Size = 9
@@ -287,7 +285,6 @@ Partial Public Class FormCorrespondentie
 
             ApplicationWord = CreateObject("Word.Application")
             wrdDoc = ApplicationWord.Documents.Add()
-            Dim ExitApps As Object = System.Reflection.Missing.Value
             wrdDoc.Activate()
             ApplicationWord.Selection.Font.Name = "Verdana"
             ApplicationWord.Selection.Font.Size = 9

@@ -27,7 +27,6 @@ Partial Public Class FormCorrespondentie
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
 
             '11. Uitnodiging vergadering + Volmacht.
             DatumVragen = MaskedTextBox3.Text
@@ -56,7 +55,6 @@ Partial Public Class FormCorrespondentie
             'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"
@@ -159,7 +157,6 @@ Partial Public Class FormCorrespondentie
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
 
             '13. Begeleidend schrijven bij notulen.
             DatumCv = FormatDateTime(MaskedTextBox1.Text, DateFormat.GeneralDate)
@@ -170,7 +167,6 @@ Partial Public Class FormCorrespondentie
             'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"
@@ -226,7 +222,6 @@ Partial Public Class FormCorrespondentie
         Dim appWord As Microsoft.Office.Interop.Word.Application = Nothing
         Try
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
             ' GroepsNaam is cleared on every call so a group from an earlier call cannot enable
             ' the two-name address block.
             Dim GroepsNaam As String
@@ -234,7 +229,6 @@ Partial Public Class FormCorrespondentie
             '14. Standaard formele brief.
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"

@@ -59,7 +59,6 @@ Partial Public Class FormCorrespondentie
             ' and is then left open for the user.
             oWApp = CreateObject("Word.Application")
             Dim oWDoc As Word.Document = oWApp.Documents.Add
-            Dim oMissingObj As Object = Reflection.Missing.Value
             oWDoc.Activate()
             oWApp.Selection.Font.Name = "Verdana"
             oWApp.Selection.Font.Size = 9
@@ -137,7 +136,6 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
             oWApp = CreateObject("Word.Application")
             Dim oWDoc As Word.Document = oWApp.Documents.Add
-            Dim oMissingObj As Object = Reflection.Missing.Value
             oWDoc.Activate()
             oWApp.Selection.Font.Name = "Verdana"
             oWApp.Selection.Font.Size = 9

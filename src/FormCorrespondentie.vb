@@ -79,12 +79,10 @@ Partial Public Class FormCorrespondentie
             Afsluiting = TextBoxAfsluiting.Text
             Dim row As DataRow
             Dim oDoc As Word.Document
-            Dim oRange As Object 'Word.Range
             Dim totPerEigenaar As Decimal
             ' Word starts hidden and is only made visible after every letter has been typed.
             oWord = CType(CreateObject("Word.Application"), Word.Application)
             oDoc = oWord.Documents.Add()
-            oRange = System.Reflection.Missing.Value
 
             oDoc.Activate()
             'Schrijf document
@@ -223,12 +221,10 @@ Partial Public Class FormCorrespondentie
 
             Dim row As DataRow
             Dim oDoc As Word.Document
-            Dim oRange As Object 'Word.Range
             Dim totPerEigenaar As Decimal
 
             oWord = CType(CreateObject("Word.Application"), Word.Application)
             oDoc = oWord.Documents.Add()
-            oRange = System.Reflection.Missing.Value
 
             oDoc.Activate()
             'Schrijf document
@@ -347,13 +343,11 @@ Partial Public Class FormCorrespondentie
 
 
             Dim oDoc As Word.Document
-            Dim oRange As Object 'Word.Range
 
 
             ' Only one letter is written here, so no page break is needed.
             oWord = CType(CreateObject("Word.Application"), Word.Application)
             oDoc = oWord.Documents.Add()
-            oRange = System.Reflection.Missing.Value
 
             oDoc.Activate()
             'Schrijf document
