@@ -45,8 +45,7 @@ Partial Public Class FormCorrespondentie
             ' the last one wins. If none match, the address fields stay empty.
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
-                Dim cell As Object = row(52)
-                If (cell.ToString = ComboBox1.Text) Then
+                If (row(52).ToString = ComboBox1.Text) Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
                     Aanhef = row(55)
@@ -183,8 +182,7 @@ Partial Public Class FormCorrespondentie
                 ' A page break goes between letters but not after the last one, so every owner
                 ' gets one page and no empty page follows.
                 If i <> teller - 1 Then
-                    Dim varBreak As Object = Word.WdBreakType.wdPageBreak
-                    oWApp.Selection.InsertBreak(varBreak)
+                    oWApp.Selection.InsertBreak(Word.WdBreakType.wdPageBreak)
                 End If
             Next
             oWApp.Visible = True
