@@ -115,14 +115,13 @@ Public Class FormOverzichten
         Try
             ' Ophalen data (grootboekrekeningen) van de balans en de exploitatierekening:
             GetConnectionBoekjaar()
-            ' Passiva:
+            ' Balans, debet: 13, 21 en 11; credit: 0 en 14.
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '13%'"
             dtGroep2 = data.GetTableBoekjaar(sqlcmdtext)
             DebetRowsB = DebetRowsB + dtGroep2.Rows.Count
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '21%'"
             dtGroep3 = data.GetTableBoekjaar(sqlcmdtext)
             DebetRowsB = DebetRowsB + dtGroep3.Rows.Count
-            ' Activa:
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '11%'"
             dtGroep4 = data.GetTableBoekjaar(sqlcmdtext)
             DebetRowsB = DebetRowsB + dtGroep4.Rows.Count
@@ -142,12 +141,7 @@ Public Class FormOverzichten
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '14%'"
             dtGroep7 = data.GetTableBoekjaar(sqlcmdtext)
             CreditRowsB = CreditRowsB + dtGroep7.Rows.Count
-            '4) Sluitpost
-            '5) Bedrifsopbrengsten
-            '6) Bedrijfslasten
-            '7) Financiële baten en lasten
-            '8) Sluitpost Exploitatierekening
-            ' Activa:
+            ' Exploitatierekening, debet (kosten): 44, 41, 40, 43, 42, 45 en 9010.
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '44%'"
             dtGroep9 = data.GetTableBoekjaar(sqlcmdtext)
             DebetRowsE = DebetRowsE + dtGroep9.Rows.Count
@@ -174,7 +168,7 @@ Public Class FormOverzichten
             DebetRowsE = DebetRowsE + dtGroep15.Rows.Count
             ' Opzoeken van rekening 9010 saldo (saldo nog toe te voegen/te onttrekken aan balans).
             saldo9010 = CDec(dtGroep15.Rows(0).Item(1))
-            ' Passiva:
+            ' Exploitatierekening, credit (opbrengsten): 80.
             sqlcmdtext = "SELECT Rekeningnummer, Saldo, Omschrijving FROM GBRekeningen WHERE Rekeningnummer LIKE '80%'"
             dtGroep16 = data.GetTableBoekjaar(sqlcmdtext)
             CreditRowsE = CreditRowsE + dtGroep16.Rows.Count
