@@ -62,8 +62,7 @@ Partial Public Class FormCorrespondentie
             'Voordat u wat kunt invoegen, moet een Document actief zijn
             docAanschrijvingen.Activate()
 
-            'Dit kan gebruikt worden om de lijn en lettertype slechts voor een tekst te veranderen. 
-            'De rest van het document zal de gestandaardiseerede eigenschappen krijgen
+            'Lettertype en uitlijning gelden voor alle tekst die hierna wordt getypt.
             With appWord.Selection.Font
                 'Verdana;Arial;Times New Roman;Calibri;Wingdings
                 .Name = "Verdana"
@@ -222,8 +221,7 @@ Partial Public Class FormCorrespondentie
             'Voordat u wat kunt invoegen, moet een Document actief zijn
             docAanschrijvingen.Activate()
 
-            'Dit kan gebruikt worden om de lijn en lettertype slechts voor een tekst te veranderen. 
-            'De rest van het document zal de gestandaardiseerede eigenschappen krijgen
+            'Lettertype en uitlijning gelden voor alle tekst die hierna wordt getypt.
             With appWord.Selection.Font
                 'Verdana;Arial;Times New Roman;Calibri;Wingdings
                 .Name = "Verdana"
