@@ -45,7 +45,7 @@ Partial Public Class FormCorrespondentie
             ' salutation, 5 the address, and 6 and 7 the postcode and place.
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtEigenaren.Rows
-                If row.Item(52).ToString = ComboBox1.Text.ToString Then
+                If row.Item(52).ToString = ComboBox1.Text Then
                     NaamAan1 = row.Item(53)
                     NaamAan2 = row.Item(54)
                     Aanhef = row.Item(55)
@@ -62,8 +62,7 @@ Partial Public Class FormCorrespondentie
             'Voordat u wat kunt invoegen, moet een Document actief zijn
             docAanschrijvingen.Activate()
 
-            'Dit kan gebruikt worden om de lijn en lettertype slechts voor een tekst te veranderen. 
-            'De rest van het document zal de gestandaardiseerede eigenschappen krijgen
+            'Lettertype en uitlijning gelden voor alle tekst die hierna wordt getypt.
             With appWord.Selection.Font
                 'Verdana;Arial;Times New Roman;Calibri;Wingdings
                 .Name = "Verdana"
@@ -222,8 +221,7 @@ Partial Public Class FormCorrespondentie
             'Voordat u wat kunt invoegen, moet een Document actief zijn
             docAanschrijvingen.Activate()
 
-            'Dit kan gebruikt worden om de lijn en lettertype slechts voor een tekst te veranderen. 
-            'De rest van het document zal de gestandaardiseerede eigenschappen krijgen
+            'Lettertype en uitlijning gelden voor alle tekst die hierna wordt getypt.
             With appWord.Selection.Font
                 'Verdana;Arial;Times New Roman;Calibri;Wingdings
                 .Name = "Verdana"

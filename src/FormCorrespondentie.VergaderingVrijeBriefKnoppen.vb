@@ -27,7 +27,6 @@ Partial Public Class FormCorrespondentie
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
 
             '11. Uitnodiging vergadering + Volmacht.
             DatumVragen = MaskedTextBox3.Text
@@ -37,7 +36,7 @@ Partial Public Class FormCorrespondentie
             ' match wins. With no match, AdresLocatie and PCWLocatie stay empty.
             AdresLocatie = "" : PCWLocatie = ""
             For Each row As DataRow In dtRelaties.Rows
-                If row(52).ToString = ComboBox1.Text.ToString Then
+                If row(52).ToString = ComboBox1.Text Then
                     AdresLocatie = row(5)
                     PCWLocatie = row(6) & row(7)
                 End If
@@ -49,14 +48,13 @@ Partial Public Class FormCorrespondentie
             DatumCv = FormatDateTime(MaskedTextBox1.Text, DateFormat.GeneralDate)
             ' Gives the full weekday name, a two-digit day, the full month name and a four-digit
             ' year, written in the language of the current culture.
-            DatumVergadering = Format(CDate(DatumCv), "dddd dd MMMM yyyy").ToString
+            DatumVergadering = Format(DatumCv, "dddd dd MMMM yyyy")
             TelEigenaren = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
 
             'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"
@@ -159,18 +157,16 @@ Partial Public Class FormCorrespondentie
             Dim DatumCv As Date
             Dim TelEigenaren As Integer
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
 
             '13. Begeleidend schrijven bij notulen.
             DatumCv = FormatDateTime(MaskedTextBox1.Text, DateFormat.GeneralDate)
-            DatumVergadering = Format(CDate(DatumCv), "dddd dd MMMM yyyy").ToString
+            DatumVergadering = Format(DatumCv, "dddd dd MMMM yyyy")
             TelEigenaren = dtEigenaren.Rows.Count
             Afsluiting = TextBoxAfsluiting.Text
 
             'maak verbinding met WORD, voeg een document toe aan WORD en geef het document alle focus
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"
@@ -226,7 +222,6 @@ Partial Public Class FormCorrespondentie
         Dim appWord As Microsoft.Office.Interop.Word.Application = Nothing
         Try
             Dim docWord As Microsoft.Office.Interop.Word.Document
-            Dim tmp As Object
             ' GroepsNaam is cleared on every call so a group from an earlier call cannot enable
             ' the two-name address block.
             Dim GroepsNaam As String
@@ -234,7 +229,6 @@ Partial Public Class FormCorrespondentie
             '14. Standaard formele brief.
             appWord = CreateObject("Word.Application")
             docWord = appWord.Documents.Add
-            tmp = System.Reflection.Missing.Value
             docWord.Activate()
             'STANDAARD FONT INSTELLEN en uitlijning links.
             appWord.Selection.Font.Name = "Verdana"
@@ -247,7 +241,7 @@ Partial Public Class FormCorrespondentie
             ' empty.
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each row As DataRow In dtRelaties.Rows
-                If row(52).ToString = ComboBox1.Text.ToString Then
+                If row(52).ToString = ComboBox1.Text Then
                     NaamAan1 = row(53)
                     NaamAan2 = row(54)
                     Aanhef = row(55)
