@@ -709,7 +709,7 @@ Public Class FormBankafschriften
                 ' bkstprefix + ":" + boekstuk and the bank account line gets bkstprefix + "-" +
                 ' boekstuk; with boekstuk 42 these are prefix:42 and prefix-42. ButtonAnnuleren
                 ' deletes by exactly these two keys, so both formats must stay in step.
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -725,7 +725,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -773,7 +773,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -789,7 +789,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -1349,7 +1349,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1381,7 +1381,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1452,7 +1452,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1484,7 +1484,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1552,7 +1552,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1584,7 +1584,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1651,7 +1651,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1683,7 +1683,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1750,7 +1750,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1782,7 +1782,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1849,7 +1849,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1881,7 +1881,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1950,7 +1950,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1982,7 +1982,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -2252,13 +2252,13 @@ Public Class FormBankafschriften
                 ' for Decimal.Parse, so "1234.56" becomes "1234,56".
                 If xmlNodeBAL.Item(0).ChildNodes.Item(1).Name = "Amt" Then
                     vAmt = xmlNodeBAL.Item(0).ChildNodes.Item(1).InnerText.Trim
-                    vAmt = vAmt.ToString.Replace(".", ",")
+                    vAmt = vAmt.Replace(".", ",")
                     beginsaldo = Decimal.Parse(vAmt)
                 End If
 
                 If xmlNodeBAL.Item(1).ChildNodes.Item(1).Name = "Amt" Then
                     x = xmlNodeBAL.Item(1).ChildNodes.Item(1).InnerText.Trim
-                    x = x.ToString.Replace(".", ",")
+                    x = x.Replace(".", ",")
                     eindsaldo = Decimal.Parse(x)
                 End If
 
@@ -2291,7 +2291,7 @@ Public Class FormBankafschriften
                     For n = 0 To xmlNodeNTRY(i).ChildNodes.Count - 1
                         If xmlNodeNTRY(i).ChildNodes.Item(n).Name = "Amt" Then
                             cNode = xmlNodeNTRY(i).ChildNodes.Item(n).InnerText.Trim
-                            cNode = cNode.ToString.Replace(".", ",")
+                            cNode = cNode.Replace(".", ",")
                             BedragNtry = Decimal.Parse(cNode)
                         End If
 
