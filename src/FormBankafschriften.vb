@@ -2425,9 +2425,9 @@ Public Class FormBankafschriften
                     Afschriftnummer = ""
                     If CdtDbtInd = "Af" Then
                         Af = BedragNtry
-                        Bij = Decimal.Parse(0)
+                        Bij = 0
                     Else
-                        Af = Decimal.Parse(0)
+                        Af = 0
                         Bij = BedragNtry
                     End If
                     Status = "Ingelezen"
