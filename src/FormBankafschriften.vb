@@ -27,7 +27,6 @@ Public Class FormBankafschriften
     ''' reversing.
     ''' </summary>
     Dim annuleren As Boolean = False
-    Dim rowsGBK As Integer
     Dim Referentie As String
     ''' <summary>
     ''' Also re-read from DialogSelectBankrekening on every get_bankafschriften.
@@ -80,7 +79,6 @@ Public Class FormBankafschriften
     Dim factuurgevonden As Boolean = False
     Dim tegenrekeningIBAN As String
     Dim tegenrekeningGBR As String
-    Dim nIBAN As Integer
     ''' <summary>
     ''' Maps a counterparty IBAN, or a whole description without IBAN, to a counter account text in
     ''' section "Tegenrekening". It is read during import and written by ButtonBoeken.
@@ -364,7 +362,6 @@ Public Class FormBankafschriften
     ''' </summary>
     Private Function zoek_factuur() As Boolean
         Dim n As Integer
-        Dim rowsGBK As Integer
 
         zoek_factuur = True
         Referentie = ""
@@ -399,7 +396,6 @@ Public Class FormBankafschriften
 
     Private Sub opslaan()
         calling_routine = "FormBankafschriften-Opslaan"
-        Dim updatestatus As Boolean = False
         backup_boekjaar()
         backup_vve()
         If bu_ok = False Then
@@ -457,7 +453,6 @@ Public Class FormBankafschriften
         Referentie = ""
         If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
             If zoek_factuur() = False Then Exit Sub
-            updatestatus = False
         End If
         ' Boekstuk is not among the inserted columns.
         sqlcmdtext = "INSERT INTO Bankafschriften (Datum, Afschriftnummer, Tegenrekening, Omschrijving, Af, Bij, Status, Referentie, GBR) VALUES (@1, @2, @3, @4, @5, @6, @7, @8, @9)"
@@ -642,7 +637,6 @@ Public Class FormBankafschriften
 
     Private Sub ButtonBoeken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoeken.Click
         calling_routine = "FormBankafschriften-Boeken"
-        Dim n As Integer
         ' When the loaded row had no counter account, RowHeaderMouseClick left iniOK False and
         ' kept the counterparty IBAN, or the whole description, in tegenrekeningIBAN. The account
         ' chosen now is stored under that key, so the next import fills it in. iniOK is reset for
@@ -2178,14 +2172,11 @@ Public Class FormBankafschriften
         Dim AddtlNtryInf As String = ""
         Dim cNode As String = ""
         Dim vAmt As String
-        Dim vCdtDbtInd As String
         Dim x As String
-        Dim y As String
         Dim xNode As String
         Dim vorigEindsaldo As Decimal
         Dim eindsaldo As Decimal
         Dim beginsaldo As Decimal
-        Dim aantalNTRY As Integer
         Dim jstring As String
         Dim aantalTrans As Integer
         Dim b As Integer
