@@ -41,7 +41,7 @@ Public Class DialogSelectKasboek
         get_kasboeken()
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxKasboeken.SelectedIndexChanged
+    Private Sub ListBoxKasboeken_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxKasboeken.SelectedIndexChanged
         ' Items must start with a four-character account number and two separator characters, with
         ' the title from the seventh character on; e.g. "1100" + 2 chars + "Kas" gives GBRkas
         ' "1100", KasTitel "Kas".
