@@ -2119,7 +2119,7 @@ Public Class FormBankafschriften
         If FormMain.boekjaarafgesloten = True Then
             Exit Sub
         Else
-            Dim iban As Integer
+            Dim ibanpositie As Integer
             TextBoxBoekstuk.Text = DataGridViewAfschr.CurrentRow.Cells(0).Value.ToString
             MaskedTextBoxDatum.Text = DataGridViewAfschr.CurrentRow.Cells(1).Value.ToString
             TextBoxAfschriftnummer.Text = DataGridViewAfschr.CurrentRow.Cells(2).Value.ToString
@@ -2136,14 +2136,14 @@ Public Class FormBankafschriften
             If TextBoxTegenrekening.Text = "" Then
                 iniOK = False
                 If TextBoxOmschrijving.Text.Contains("IBAN") Then
-                    iban = InStr(1, TextBoxOmschrijving.Text, "IBAN")
-                    ' InStr is 1-based while Substring is 0-based, so iban + 4 points one
+                    ibanpositie = InStr(1, TextBoxOmschrijving.Text, "IBAN")
+                    ' InStr is 1-based while Substring is 0-based, so ibanpositie + 4 points one
                     ' character past "IBAN" and skips the separator after it. If "IBAN" starts at
                     ' index 10, InStr returns 11 and the 18 characters, the length of a Dutch
                     ' IBAN, start at index 15. Stored imported text has "IBAN:" where the import
                     ' read "IBAN/", so both use the same offset. If fewer than 18 characters
                     ' follow, Substring throws.
-                    tegenrekeningIBAN = TextBoxOmschrijving.Text.Substring(iban + 4, 18)
+                    tegenrekeningIBAN = TextBoxOmschrijving.Text.Substring(ibanpositie + 4, 18)
                 Else
                     tegenrekeningIBAN = TextBoxOmschrijving.Text
                 End If
@@ -2184,7 +2184,7 @@ Public Class FormBankafschriften
         Dim n As Integer
         Dim result As Boolean = False
         Dim strFolder As String
-        Dim IBAN As Integer
+        Dim ibanpositie As Integer
         Dim str As IO.FileStream = Nothing
 
         Try
@@ -2356,8 +2356,8 @@ Public Class FormBankafschriften
                                 Next
                                 If result = False Then
                                     If AddtlNtryInf.Contains("IBAN") Then
-                                        IBAN = InStr(1, AddtlNtryInf, "IBAN")
-                                        tegenrekeningIBAN = AddtlNtryInf.Substring(IBAN + 4, 18)
+                                        ibanpositie = InStr(1, AddtlNtryInf, "IBAN")
+                                        tegenrekeningIBAN = AddtlNtryInf.Substring(ibanpositie + 4, 18)
                                         tegenrekeningGBR = ini.ReadValue("Tegenrekening", tegenrekeningIBAN)
                                         ' An unknown key is written with a single space as value,
                                         ' and the row stays without counter account. ButtonBoeken
