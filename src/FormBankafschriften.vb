@@ -2177,15 +2177,15 @@ Public Class FormBankafschriften
         Dim vorigEindsaldo As Decimal
         Dim eindsaldo As Decimal
         Dim beginsaldo As Decimal
-        Dim jstring As String
-        Dim aantalTrans As Integer
+        Dim bestandIBAN As String
+        Dim aantalBestanden As Integer
         Dim b As Integer
         Dim i As Integer
         Dim n As Integer
         Dim result As Boolean = False
-        Dim strFolder As String
+        Dim bestandspad As String
         Dim ibanpositie As Integer
-        Dim str As IO.FileStream = Nothing
+        Dim bestand As IO.FileStream = Nothing
 
         Try
             ' Clearing SelectedPath first makes a cancelled dialog show up as an empty path.
@@ -2204,24 +2204,24 @@ Public Class FormBankafschriften
             ' GetFiles order is used as returned, without sorting. The balance chain below only
             ' holds when that order matches the order of the statements. Every file in the folder
             ' is loaded as XML.
-            Dim aFolder = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
-            aantalTrans = aFolder.Count
-            If aantalTrans = 0 Then
+            Dim bestanden = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
+            aantalBestanden = bestanden.Count
+            If aantalBestanden = 0 Then
                 MsgBox("Er staan geen gegevens in de opgegeven map! De bewerking wordt afgebroken.")
                 Exit Sub
             End If
             b = 0
-            Do While b <= aantalTrans - 1
+            Do While b <= aantalBestanden - 1
                 Dim xmlDoc As New XmlDataDocument
                 Dim xmlNode As XmlNodeList
                 Dim xmlNodeIBAN As XmlNodeList
                 Dim xmlNodeNTRY As XmlNodeList
                 Dim xmlNodeBAL As XmlNodeList
-                str = New IO.FileStream(aFolder(b), IO.FileMode.Open, IO.FileAccess.Read)
+                bestand = New IO.FileStream(bestanden(b), IO.FileMode.Open, IO.FileAccess.Read)
                 ' With no resolver, the document cannot load external DTDs or entities while it is
                 ' parsed.
                 xmlDoc.XmlResolver = Nothing
-                xmlDoc.Load(str)
+                xmlDoc.Load(bestand)
                 xmlNodeIBAN = xmlDoc.GetElementsByTagName("IBAN")
                 xmlNodeNTRY = xmlDoc.GetElementsByTagName("Ntry")
                 xmlNodeBAL = xmlDoc.GetElementsByTagName("Bal")
@@ -2229,10 +2229,10 @@ Public Class FormBankafschriften
                 ' The first IBAN element in the file must equal the account chosen for this
                 ' screen.
                 If xmlNodeIBAN.Item(0).Name = "IBAN" Then
-                    jstring = xmlNodeIBAN.Item(0).InnerText.Trim
-                    If jstring <> Rekeningnr Then
+                    bestandIBAN = xmlNodeIBAN.Item(0).InnerText.Trim
+                    If bestandIBAN <> Rekeningnr Then
                         MsgBox("IBAN keuze komt niet overeen met IBAN gegevens van het in te lezen bestand! Bewerking wordt afgebroken.")
-                        str.Close()
+                        bestand.Close()
                         Exit Sub
                     End If
                 End If
@@ -2432,7 +2432,7 @@ Public Class FormBankafschriften
                         Exit Sub
                     End If
                 Next
-                str.Close()
+                bestand.Close()
                 b = b + 1
             Loop
             MsgBox("De nieuwe bankafschriften zijn ingelezen")
@@ -2459,10 +2459,10 @@ Public Class FormBankafschriften
             ' file. Rows already inserted for entries of the stopped file stay in Bankafschriften
             ' and its file stays. A cancelled folder choice leaves through the first Try and never
             ' reaches this point. Errors while deleting are swallowed.
-            If str IsNot Nothing Then str.Close()
+            If bestand IsNot Nothing Then bestand.Close()
             Try
-                For Each strFolder In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
-                    System.IO.File.Delete(strFolder)
+                For Each bestandspad In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
+                    System.IO.File.Delete(bestandspad)
                 Next
             Catch ex As Exception
             End Try
