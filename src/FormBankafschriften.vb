@@ -27,7 +27,6 @@ Public Class FormBankafschriften
     ''' reversing.
     ''' </summary>
     Dim annuleren As Boolean = False
-    Dim rowsGBK As Integer
     Dim Referentie As String
     ''' <summary>
     ''' Also re-read from DialogSelectBankrekening on every get_bankafschriften.
@@ -80,7 +79,6 @@ Public Class FormBankafschriften
     Dim factuurgevonden As Boolean = False
     Dim tegenrekeningIBAN As String
     Dim tegenrekeningGBR As String
-    Dim nIBAN As Integer
     ''' <summary>
     ''' Maps a counterparty IBAN, or a whole description without IBAN, to a counter account text in
     ''' section "Tegenrekening". It is read during import and written by ButtonBoeken.
@@ -364,7 +362,6 @@ Public Class FormBankafschriften
     ''' </summary>
     Private Function zoek_factuur() As Boolean
         Dim n As Integer
-        Dim rowsGBK As Integer
 
         zoek_factuur = True
         Referentie = ""
@@ -399,7 +396,6 @@ Public Class FormBankafschriften
 
     Private Sub opslaan()
         calling_routine = "FormBankafschriften-Opslaan"
-        Dim updatestatus As Boolean = False
         backup_boekjaar()
         backup_vve()
         If bu_ok = False Then
@@ -457,7 +453,6 @@ Public Class FormBankafschriften
         Referentie = ""
         If TextBoxTegenrekening.Text = "1400 - Crediteuren" Then
             If zoek_factuur() = False Then Exit Sub
-            updatestatus = False
         End If
         ' Boekstuk is not among the inserted columns.
         sqlcmdtext = "INSERT INTO Bankafschriften (Datum, Afschriftnummer, Tegenrekening, Omschrijving, Af, Bij, Status, Referentie, GBR) VALUES (@1, @2, @3, @4, @5, @6, @7, @8, @9)"
@@ -642,7 +637,6 @@ Public Class FormBankafschriften
 
     Private Sub ButtonBoeken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBoeken.Click
         calling_routine = "FormBankafschriften-Boeken"
-        Dim n As Integer
         ' When the loaded row had no counter account, RowHeaderMouseClick left iniOK False and
         ' kept the counterparty IBAN, or the whole description, in tegenrekeningIBAN. The account
         ' chosen now is stored under that key, so the next import fills it in. iniOK is reset for
@@ -709,7 +703,7 @@ Public Class FormBankafschriften
                 ' bkstprefix + ":" + boekstuk and the bank account line gets bkstprefix + "-" +
                 ' boekstuk; with boekstuk 42 these are prefix:42 and prefix-42. ButtonAnnuleren
                 ' deletes by exactly these two keys, so both formats must stay in step.
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -725,7 +719,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -773,7 +767,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -789,7 +783,7 @@ Public Class FormBankafschriften
                     bu_ok = True
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 update_GBK()
                 check_result()
                 If querie_ok = False Then
@@ -1349,7 +1343,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1381,7 +1375,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1452,7 +1446,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1484,7 +1478,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1552,7 +1546,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1584,7 +1578,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1651,7 +1645,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1683,7 +1677,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1750,7 +1744,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1782,7 +1776,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1849,7 +1843,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1881,7 +1875,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1950,7 +1944,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + ":" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -1982,7 +1976,7 @@ Public Class FormBankafschriften
 
                     Exit Sub
                 End If
-                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text.ToString
+                RefBoekstuk = bkstprefix + "-" + TextBoxBoekstuk.Text
                 delete_GBKrecord()
                 check_result()
                 If querie_ok = False Then
@@ -2125,7 +2119,7 @@ Public Class FormBankafschriften
         If FormMain.boekjaarafgesloten = True Then
             Exit Sub
         Else
-            Dim iban As Integer
+            Dim ibanpositie As Integer
             TextBoxBoekstuk.Text = DataGridViewAfschr.CurrentRow.Cells(0).Value.ToString
             MaskedTextBoxDatum.Text = DataGridViewAfschr.CurrentRow.Cells(1).Value.ToString
             TextBoxAfschriftnummer.Text = DataGridViewAfschr.CurrentRow.Cells(2).Value.ToString
@@ -2142,14 +2136,14 @@ Public Class FormBankafschriften
             If TextBoxTegenrekening.Text = "" Then
                 iniOK = False
                 If TextBoxOmschrijving.Text.Contains("IBAN") Then
-                    iban = InStr(1, TextBoxOmschrijving.Text, "IBAN")
-                    ' InStr is 1-based while Substring is 0-based, so iban + 4 points one
+                    ibanpositie = InStr(1, TextBoxOmschrijving.Text, "IBAN")
+                    ' InStr is 1-based while Substring is 0-based, so ibanpositie + 4 points one
                     ' character past "IBAN" and skips the separator after it. If "IBAN" starts at
                     ' index 10, InStr returns 11 and the 18 characters, the length of a Dutch
                     ' IBAN, start at index 15. Stored imported text has "IBAN:" where the import
                     ' read "IBAN/", so both use the same offset. If fewer than 18 characters
                     ' follow, Substring throws.
-                    tegenrekeningIBAN = TextBoxOmschrijving.Text.Substring(iban + 4, 18)
+                    tegenrekeningIBAN = TextBoxOmschrijving.Text.Substring(ibanpositie + 4, 18)
                 Else
                     tegenrekeningIBAN = TextBoxOmschrijving.Text
                 End If
@@ -2178,23 +2172,20 @@ Public Class FormBankafschriften
         Dim AddtlNtryInf As String = ""
         Dim cNode As String = ""
         Dim vAmt As String
-        Dim vCdtDbtInd As String
         Dim x As String
-        Dim y As String
         Dim xNode As String
         Dim vorigEindsaldo As Decimal
         Dim eindsaldo As Decimal
         Dim beginsaldo As Decimal
-        Dim aantalNTRY As Integer
-        Dim jstring As String
-        Dim aantalTrans As Integer
+        Dim bestandIBAN As String
+        Dim aantalBestanden As Integer
         Dim b As Integer
         Dim i As Integer
         Dim n As Integer
         Dim result As Boolean = False
-        Dim strFolder As String
-        Dim IBAN As Integer
-        Dim str As IO.FileStream = Nothing
+        Dim bestandspad As String
+        Dim ibanpositie As Integer
+        Dim bestand As IO.FileStream = Nothing
 
         Try
             ' Clearing SelectedPath first makes a cancelled dialog show up as an empty path.
@@ -2213,24 +2204,24 @@ Public Class FormBankafschriften
             ' GetFiles order is used as returned, without sorting. The balance chain below only
             ' holds when that order matches the order of the statements. Every file in the folder
             ' is loaded as XML.
-            Dim aFolder = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
-            aantalTrans = aFolder.Count
-            If aantalTrans = 0 Then
+            Dim bestanden = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
+            aantalBestanden = bestanden.Count
+            If aantalBestanden = 0 Then
                 MsgBox("Er staan geen gegevens in de opgegeven map! De bewerking wordt afgebroken.")
                 Exit Sub
             End If
             b = 0
-            Do While b <= aantalTrans - 1
+            Do While b <= aantalBestanden - 1
                 Dim xmlDoc As New XmlDataDocument
                 Dim xmlNode As XmlNodeList
                 Dim xmlNodeIBAN As XmlNodeList
                 Dim xmlNodeNTRY As XmlNodeList
                 Dim xmlNodeBAL As XmlNodeList
-                str = New IO.FileStream(aFolder(b), IO.FileMode.Open, IO.FileAccess.Read)
+                bestand = New IO.FileStream(bestanden(b), IO.FileMode.Open, IO.FileAccess.Read)
                 ' With no resolver, the document cannot load external DTDs or entities while it is
                 ' parsed.
                 xmlDoc.XmlResolver = Nothing
-                xmlDoc.Load(str)
+                xmlDoc.Load(bestand)
                 xmlNodeIBAN = xmlDoc.GetElementsByTagName("IBAN")
                 xmlNodeNTRY = xmlDoc.GetElementsByTagName("Ntry")
                 xmlNodeBAL = xmlDoc.GetElementsByTagName("Bal")
@@ -2238,10 +2229,10 @@ Public Class FormBankafschriften
                 ' The first IBAN element in the file must equal the account chosen for this
                 ' screen.
                 If xmlNodeIBAN.Item(0).Name = "IBAN" Then
-                    jstring = xmlNodeIBAN.Item(0).InnerText.Trim
-                    If jstring <> Rekeningnr Then
+                    bestandIBAN = xmlNodeIBAN.Item(0).InnerText.Trim
+                    If bestandIBAN <> Rekeningnr Then
                         MsgBox("IBAN keuze komt niet overeen met IBAN gegevens van het in te lezen bestand! Bewerking wordt afgebroken.")
-                        str.Close()
+                        bestand.Close()
                         Exit Sub
                     End If
                 End If
@@ -2252,13 +2243,13 @@ Public Class FormBankafschriften
                 ' for Decimal.Parse, so "1234.56" becomes "1234,56".
                 If xmlNodeBAL.Item(0).ChildNodes.Item(1).Name = "Amt" Then
                     vAmt = xmlNodeBAL.Item(0).ChildNodes.Item(1).InnerText.Trim
-                    vAmt = vAmt.ToString.Replace(".", ",")
+                    vAmt = vAmt.Replace(".", ",")
                     beginsaldo = Decimal.Parse(vAmt)
                 End If
 
                 If xmlNodeBAL.Item(1).ChildNodes.Item(1).Name = "Amt" Then
                     x = xmlNodeBAL.Item(1).ChildNodes.Item(1).InnerText.Trim
-                    x = x.ToString.Replace(".", ",")
+                    x = x.Replace(".", ",")
                     eindsaldo = Decimal.Parse(x)
                 End If
 
@@ -2291,7 +2282,7 @@ Public Class FormBankafschriften
                     For n = 0 To xmlNodeNTRY(i).ChildNodes.Count - 1
                         If xmlNodeNTRY(i).ChildNodes.Item(n).Name = "Amt" Then
                             cNode = xmlNodeNTRY(i).ChildNodes.Item(n).InnerText.Trim
-                            cNode = cNode.ToString.Replace(".", ",")
+                            cNode = cNode.Replace(".", ",")
                             BedragNtry = Decimal.Parse(cNode)
                         End If
 
@@ -2365,8 +2356,8 @@ Public Class FormBankafschriften
                                 Next
                                 If result = False Then
                                     If AddtlNtryInf.Contains("IBAN") Then
-                                        IBAN = InStr(1, AddtlNtryInf, "IBAN")
-                                        tegenrekeningIBAN = AddtlNtryInf.Substring(IBAN + 4, 18)
+                                        ibanpositie = InStr(1, AddtlNtryInf, "IBAN")
+                                        tegenrekeningIBAN = AddtlNtryInf.Substring(ibanpositie + 4, 18)
                                         tegenrekeningGBR = ini.ReadValue("Tegenrekening", tegenrekeningIBAN)
                                         ' An unknown key is written with a single space as value,
                                         ' and the row stays without counter account. ButtonBoeken
@@ -2425,9 +2416,9 @@ Public Class FormBankafschriften
                     Afschriftnummer = ""
                     If CdtDbtInd = "Af" Then
                         Af = BedragNtry
-                        Bij = Decimal.Parse(0)
+                        Bij = 0
                     Else
-                        Af = Decimal.Parse(0)
+                        Af = 0
                         Bij = BedragNtry
                     End If
                     Status = "Ingelezen"
@@ -2441,7 +2432,7 @@ Public Class FormBankafschriften
                         Exit Sub
                     End If
                 Next
-                str.Close()
+                bestand.Close()
                 b = b + 1
             Loop
             MsgBox("De nieuwe bankafschriften zijn ingelezen")
@@ -2468,10 +2459,10 @@ Public Class FormBankafschriften
             ' file. Rows already inserted for entries of the stopped file stay in Bankafschriften
             ' and its file stays. A cancelled folder choice leaves through the first Try and never
             ' reaches this point. Errors while deleting are swallowed.
-            If str IsNot Nothing Then str.Close()
+            If bestand IsNot Nothing Then bestand.Close()
             Try
-                For Each strFolder In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
-                    System.IO.File.Delete(strFolder)
+                For Each bestandspad In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
+                    System.IO.File.Delete(bestandspad)
                 Next
             Catch ex As Exception
             End Try
