@@ -64,7 +64,7 @@ Public Class DialogVVEAlgemeen
 
     End Sub
 
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Opslaan_Button.Click
+    Private Sub Opslaan_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Opslaan_Button.Click
 
         If KVK_nummerTextBox.Text = "" Or _
             Totaal_breukdeelTextBox.Text = "" Or _
@@ -134,7 +134,7 @@ Public Class DialogVVEAlgemeen
 
         backup_boekjaar()
         backup_vve()
-        ' If the backup fails, nothing is written; bu_ok stays False for OK_Button_Click, which
+        ' If the backup fails, nothing is written; bu_ok stays False for Opslaan_Button_Click, which
         ' resets it so the next attempt starts clean.
         If Not bu_ok Then
             MsgBox("Er kan geen backup van de bestanden gemaakt worden! Bewerking wordt afgebroken.")
@@ -199,7 +199,7 @@ Public Class DialogVVEAlgemeen
                                   Telefoonummer, Email)
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sluiten_Button.Click
+    Private Sub Sluiten_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sluiten_Button.Click
         Me.Close()
     End Sub
 

@@ -105,7 +105,7 @@ Public Class FormBankrekeningen
     ''' <summary>
     ''' A click on a row's header or on one of its cells loads that row into the fields.
     ''' </summary>
-    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
+    Private Sub DataGridViewBank_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
 
         ' A click on a column header (RowIndex -1) chooses no row.
         If e.RowIndex < 0 Then Exit Sub

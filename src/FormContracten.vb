@@ -99,7 +99,7 @@ Public Class FormContracten
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonInzien.Click
+    Private Sub ButtonInzien_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonInzien.Click
         calling_routine = "FormContracten-ButtonInzien"
         Try
             ' Builds the PDF path from the folder and the contract number. For example, folder

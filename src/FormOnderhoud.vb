@@ -101,7 +101,7 @@ Public Class FormOnderhoud
     ''' Writes every row of dtOnderhoud as last loaded, not the grid's current sort order. The file
     ''' is overwritten on each click, and WordPad is not started if writing fails.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
+    Private Sub ButtonPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
 
         'Functie output geven naar wordpad.
         calling_routine = "FormOnderhoud-ButtonPrint"

@@ -77,7 +77,7 @@ Public Class FormReparaties
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
+    Private Sub ButtonPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
         calling_routine = "FormReparaties-ButtonPrint"
         Dim sb As New StringBuilder
         Dim bestand As String
