@@ -1,6 +1,5 @@
 Imports System.Data.SqlServerCe
 Public Class DialogVerdeelsleutelsNieuw
-    Dim AppIndexChanged As Boolean = False
     Dim appartement As String
     Dim Breukdelen As Integer = 0
     Dim Code, Omschrijving, AppIndex As String

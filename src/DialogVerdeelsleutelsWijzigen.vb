@@ -116,7 +116,6 @@ Public Class DialogVerdeelsleutelsWijzigen
             Exit Sub
         End If
         sqlcmdtext = "UPDATE VvEVerdeelsleutels SET Omschrijving = @1, Breukdelen = @2, AppIndex = @3 WHERE Code = @0"
-        Dim waarde(0 To 3) As Object
         Omschrijving = TextBoxOmschrijving.Text
         AppIndex = appartement
         Code = FormVerdeelsleutels.TextBoxCode.Text

@@ -20,7 +20,6 @@ Public Class FormAppartementenWijzigen
         Dim registernaam As String
         Dim stemmen As Integer
         Dim waarde As Boolean
-        Dim cod() As String
         ' The register name is not checked because it is rebuilt from index, name and purpose
         ' below.
         waarde = TextBoxIndex.Text = "" Or TextBoxNaam.Text = "" Or TextBoxBestemming.Text = "" Or TextBoxStemmen.Text = "" _

@@ -1,5 +1,4 @@
 Public Class FormBankrekeningen
-    Dim nGBRekeningen As Integer
     Dim nBetaalrekening As Integer = 0
     Dim nBankrekening As Integer = 0
     Dim nSpaarrekening As Integer = 0
@@ -261,7 +260,6 @@ Public Class FormBankrekeningen
                 Exit Sub
             End If
 
-            Dim RekeningNaamHistorie As String = RekeningNaam
             Dim RekeningSoortHistorie As String = "Balans"
             Dim Debet As Decimal
             Dim Credit As Decimal
@@ -323,7 +321,6 @@ Public Class FormBankrekeningen
                             Exit Sub
                         End If
 
-                        Dim RekeningNaamHistorie As String = RekeningNaam
                         Dim RekeningSoortHistorie As String = "Balans"
                         Dim Debet As Decimal
                         Dim Credit As Decimal
@@ -455,7 +452,6 @@ Public Class FormBankrekeningen
                             Exit Sub
                         End If
 
-                        Dim RekeningNaamHistorie As String = RekeningNaam
                         Dim RekeningSoortHistorie As String = "Balans"
                         Dim Debet As Decimal
                         Dim Credit As Decimal
