@@ -174,13 +174,9 @@ Public Class FormAppartementenLijst
     Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.RowHeaderMouseClick, DataGridView1.CellMouseClick
         ' A click on a column header (RowIndex -1) chooses no row.
         If e.RowIndex < 0 Then Exit Sub
-        Dim Rowcount As Integer
-
-        Rowcount = dtVvEAppartementen.Rows.Count
-
         ' Als er minimaal 1 record is, dan knoppen wijzigen en verwijderen enablen
 
-        If Rowcount <> 0 Then
+        If dtVvEAppartementen.Rows.Count <> 0 Then
             ButtonWijzigen.Enabled = True
             ButtonVerwijderen.Enabled = True
         End If

@@ -43,8 +43,7 @@ Public Class FormContracten
             sqlcmdtext = "SELECT CompositNaam FROM Relaties WHERE Crediteur = 'ja'"
             GetConnectionVVE()
             dv = data.GetTableVVE(sqlcmdtext)
-            Dim count As Integer = dv.Rows.Count()
-            For i As Integer = 0 To count - 1
+            For i As Integer = 0 To dv.Rows.Count - 1
                 ComboBoxLeverancier.Items.Add(dv.Rows(i)(0))
             Next
             ' Setting Sorted after filling sorts the items already added.

@@ -173,10 +173,9 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
         ' A click on a column header (RowIndex -1) chooses no row.
         If e.RowIndex < 0 Then Exit Sub
         'na een muisklik laat de knopen juist staan
-        Dim result = dtRelaties.Rows.Count()
 
         ' With an empty table there is no row to act on, so the buttons stay disabled.
-        If result <> 0 Then
+        If dtRelaties.Rows.Count <> 0 Then
             ButtonWijzigen.Enabled = True
             ButtonVerwijderen.Enabled = True
             ButtonDetails.Enabled = True
