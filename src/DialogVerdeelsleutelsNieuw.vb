@@ -55,7 +55,7 @@ Public Class DialogVerdeelsleutelsNieuw
                 ' position of a selected entry gives its row and Indexnummer.
                 appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
                 appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
-            ElseIf i = ListBoxAppIndexSelectedItemsCount - 1 Then 'Laatste waarde uit de Listbox.appindex hoeft geen punt er achter.
+            ElseIf i = ListBoxAppIndexSelectedItemsCount - 1 Then 'Laatste waarde uit de Listbox.appindex krijgt een dubbele punt in plaats van een puntkomma.
                 appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
                 appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             Else

@@ -549,8 +549,8 @@ Public Class FormBankrekeningen
                     End If
             End Select
 
-            ' laad_view sets querie_ok back to True on failure itself, so this check follows its
-            ' outcome.
+            ' laad_view sets querie_ok back to True on failure itself, so the check below never finds
+            ' it False.
             MsgBox("Nieuwe " & ComboBoxRekSoort.Text & " gegevens zijn opgeslagen en verwerkt.")
             laad_view()
 

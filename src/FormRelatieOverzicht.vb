@@ -50,7 +50,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
             GetConnectionVVE()
             dtRelaties = data.GetTableVVE(sqlcmdtext, Nothing)
 
-            'sorteren op relatie nummer
+            'sorteren op naam
             dtRelaties.DefaultView.Sort = dtRelaties.Columns(1).ToString()
             RelatiesDataGridView.DataSource = dtRelaties
 
@@ -118,7 +118,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
 
 
                 GetConnectionVVE()
-                'bepaal hoeveel records er verwijderd zijn, zodat zeker is dat er geen andere record is mee verwijderd
+                'bepaal hoeveel records er verwijderd zijn (dit aantal wordt niet gecontroleerd)
                 recordcount = data.UpdateTableVVE(sqlcmdtext, params)
 
                 ' The list is read anew by getRelaties below. Removing the row from the bound
