@@ -44,7 +44,7 @@ Public Class DialogVerdeelsleutelsNieuw
     ''' </summary>
     Private Sub get_appindex_string()
         Dim ListBoxAppIndexSelectedItemsCount As Integer = ListBoxAppIndex.SelectedItems.Count
-        Dim appindexstring As String = ""
+        Dim index As String = ""
 
         appartement = ""
         ' Entries are joined with ";" and the list ends with ":", e.g. selecting 01, 02 and 03
@@ -54,17 +54,17 @@ Public Class DialogVerdeelsleutelsNieuw
                 ' The list holds one entry per row of dtVvEAppartementen, in the same order, so the
                 ' position of a selected entry gives its row and Indexnummer.
                 appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
-                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             ElseIf i = ListBoxAppIndexSelectedItemsCount - 1 Then 'Laatste waarde uit de Listbox.appindex krijgt een dubbele punt in plaats van een puntkomma.
                 appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ":"
-                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             Else
                 appartement = appartement & dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0) & ";"
-                appindexstring = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
+                index = dtVvEAppartementen.Rows(ListBoxAppIndex.SelectedIndices(i)).Item(0)
             End If
 
             For y = 0 To dtVvEAppartementen.Rows.Count - 1
-                If dtVvEAppartementen.Rows(y).Item(0) = appindexstring Then
+                If dtVvEAppartementen.Rows(y).Item(0) = index Then
                     ' Example: shares of 25 and 40 give Breukdelen 65.
                     Breukdelen = Breukdelen + dtVvEAppartementen.Rows(y).Item(1)
                 End If

@@ -19,18 +19,18 @@ Public Class FormAppartementenWijzigen
         Dim index As String
         Dim registernaam As String
         Dim stemmen As Integer
-        Dim waarde As Boolean
+        Dim ongeldig As Boolean
         ' The register name is not checked because it is rebuilt from index, name and purpose
         ' below.
-        waarde = TextBoxIndex.Text = "" Or TextBoxNaam.Text = "" Or TextBoxBestemming.Text = "" Or TextBoxStemmen.Text = "" _
+        ongeldig = TextBoxIndex.Text = "" Or TextBoxNaam.Text = "" Or TextBoxBestemming.Text = "" Or TextBoxStemmen.Text = "" _
         Or TextBoxBreukdeel.Text = ""
-        If waarde Then
+        If ongeldig Then
             MsgBox("Niet alle gegevens zijn ingevoerd!")
             Exit Sub
         Else
             ' Both are stored as whole numbers, so a fraction or a value beyond Integer is refused.
-            waarde = Not Integer.TryParse(TextBoxBreukdeel.Text, Nothing) Or Not Integer.TryParse(TextBoxStemmen.Text, Nothing)
-            If waarde Then
+            ongeldig = Not Integer.TryParse(TextBoxBreukdeel.Text, Nothing) Or Not Integer.TryParse(TextBoxStemmen.Text, Nothing)
+            If ongeldig Then
                 MsgBox("Breukdeel en stemmen kunnen alleen een numerieke waarde hebben!")
                 Exit Sub
             Else
