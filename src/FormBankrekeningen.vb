@@ -1,5 +1,4 @@
 Public Class FormBankrekeningen
-    Dim nGBRekeningen As Integer
     Dim nBetaalrekening As Integer = 0
     Dim nBankrekening As Integer = 0
     Dim nSpaarrekening As Integer = 0
@@ -105,7 +104,7 @@ Public Class FormBankrekeningen
     ''' <summary>
     ''' A click on a row's header or on one of its cells loads that row into the fields.
     ''' </summary>
-    Private Sub DataGridView1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
+    Private Sub DataGridViewBank_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewBank.RowHeaderMouseClick, DataGridViewBank.CellMouseClick
 
         ' A click on a column header (RowIndex -1) chooses no row.
         If e.RowIndex < 0 Then Exit Sub
@@ -261,7 +260,6 @@ Public Class FormBankrekeningen
                 Exit Sub
             End If
 
-            Dim RekeningNaamHistorie As String = RekeningNaam
             Dim RekeningSoortHistorie As String = "Balans"
             Dim Debet As Decimal
             Dim Credit As Decimal
@@ -323,7 +321,6 @@ Public Class FormBankrekeningen
                             Exit Sub
                         End If
 
-                        Dim RekeningNaamHistorie As String = RekeningNaam
                         Dim RekeningSoortHistorie As String = "Balans"
                         Dim Debet As Decimal
                         Dim Credit As Decimal
@@ -455,7 +452,6 @@ Public Class FormBankrekeningen
                             Exit Sub
                         End If
 
-                        Dim RekeningNaamHistorie As String = RekeningNaam
                         Dim RekeningSoortHistorie As String = "Balans"
                         Dim Debet As Decimal
                         Dim Credit As Decimal
@@ -553,8 +549,8 @@ Public Class FormBankrekeningen
                     End If
             End Select
 
-            ' laad_view sets querie_ok back to True on failure itself, so this check follows its
-            ' outcome.
+            ' laad_view sets querie_ok back to True on failure itself, so the check below never finds
+            ' it False.
             MsgBox("Nieuwe " & ComboBoxRekSoort.Text & " gegevens zijn opgeslagen en verwerkt.")
             laad_view()
 

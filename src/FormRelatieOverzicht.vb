@@ -50,7 +50,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
             GetConnectionVVE()
             dtRelaties = data.GetTableVVE(sqlcmdtext, Nothing)
 
-            'sorteren op relatie nummer
+            'sorteren op naam
             dtRelaties.DefaultView.Sort = dtRelaties.Columns(1).ToString()
             RelatiesDataGridView.DataSource = dtRelaties
 
@@ -118,7 +118,7 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
 
 
                 GetConnectionVVE()
-                'bepaal hoeveel records er verwijderd zijn, zodat zeker is dat er geen andere record is mee verwijderd
+                'bepaal hoeveel records er verwijderd zijn (dit aantal wordt niet gecontroleerd)
                 recordcount = data.UpdateTableVVE(sqlcmdtext, params)
 
                 ' The list is read anew by getRelaties below. Removing the row from the bound
@@ -173,10 +173,9 @@ Public Class FormRelatieOverzicht : Inherits System.Windows.Forms.Form
         ' A click on a column header (RowIndex -1) chooses no row.
         If e.RowIndex < 0 Then Exit Sub
         'na een muisklik laat de knopen juist staan
-        Dim result = dtRelaties.Rows.Count()
 
         ' With an empty table there is no row to act on, so the buttons stay disabled.
-        If result <> 0 Then
+        If dtRelaties.Rows.Count <> 0 Then
             ButtonWijzigen.Enabled = True
             ButtonVerwijderen.Enabled = True
             ButtonDetails.Enabled = True
