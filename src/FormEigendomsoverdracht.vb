@@ -23,7 +23,6 @@ Public Class FormEigendomsoverdracht
         Dim ColVerkoper As DataGridViewColumn
         Dim ColKoper As DataGridViewColumn
         Dim ColNotaris As DataGridViewColumn
-        Dim i As Integer
         Dim j As Integer
         Dim k As Integer
         Dim l As Integer
@@ -171,7 +170,6 @@ Public Class FormEigendomsoverdracht
 
         Dim regels As Integer
         Dim i As Integer
-        Dim j As Integer
 
         calling_routine = "FormEigendomsoverdracht-laad_listbox"
         ' Single quotes in the name are doubled so the SQL literal stays closed.
@@ -284,7 +282,6 @@ Public Class FormEigendomsoverdracht
         Dim i As Integer
         Dim id_overdracht As Integer
         Dim datum_overdracht As String
-        Dim appartement_overdracht As String
         Dim koper_overdracht As String
         Dim verkoper_overdracht As String
         Dim notaris_overdracht As String
@@ -397,7 +394,6 @@ Public Class FormEigendomsoverdracht
         Dim i As Integer
         Dim id_overdracht As Integer
         Dim datum_overdracht As String
-        Dim appartement_overdracht As String
         Dim koper_overdracht As String
         Dim verkoper_overdracht As String
         Dim notaris_overdracht As String
@@ -894,7 +890,6 @@ Public Class FormEigendomsoverdracht
         If e.RowIndex < 0 Then Exit Sub
         Dim txt As String
         Dim teller As Integer
-        Dim pos As Short
         Dim pos_eind As Short
         Dim pos_start As Short
         Dim i As Integer
