@@ -18,7 +18,7 @@ Public Class FormEigendomsoverdracht
 
     Private Sub FormEigendomsoverdracht_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim CoLeegt As DataGridViewColumn
+        Dim ColID As DataGridViewColumn
         Dim ColDatum As DataGridViewColumn
         Dim ColVerkoper As DataGridViewColumn
         Dim ColKoper As DataGridViewColumn
@@ -71,13 +71,13 @@ Public Class FormEigendomsoverdracht
 
         ' Grid columns are addressed by position throughout this form: 0 ID, 1 date, 2 seller, 3
         ' buyer, 4 notary, 5 status, 6 AppIndex.
-        CoLeegt = DataGridViewOverdracht.Columns(0)
+        ColID = DataGridViewOverdracht.Columns(0)
         ColDatum = DataGridViewOverdracht.Columns(1)
         ColVerkoper = DataGridViewOverdracht.Columns(2)
         ColKoper = DataGridViewOverdracht.Columns(3)
         ColNotaris = DataGridViewOverdracht.Columns(4)
 
-        With CoLeegt
+        With ColID
             .Width = 25
         End With
 
@@ -646,7 +646,7 @@ Public Class FormEigendomsoverdracht
 
     Private Sub update_relaties()
 
-        Dim c_ok As Boolean = True
+        Dim verkoper_geen_eigenaar As Boolean = True
         Dim sqlpar As Object()
         Dim aantal As Integer
 
@@ -657,7 +657,7 @@ Public Class FormEigendomsoverdracht
         ' always set to App. Eigenaar and debtor.
         For c As Integer = 0 To dtEigenaarregister.Rows.Count - 1
             If dtEigenaarregister.Rows(c).Item(2).ToString = ComboBoxVerkoper.Text Then
-                c_ok = False
+                verkoper_geen_eigenaar = False
             End If
         Next
 
@@ -665,7 +665,7 @@ Public Class FormEigendomsoverdracht
             sqlcmdtext = "UPDATE Relaties SET Categorie = @0, Debiteur = @1 WHERE CompositNaam = @2"
             ReDim sqlpar(2)
             GetConnectionVVE()
-            If c_ok = True Then
+            If verkoper_geen_eigenaar = True Then
                 sqlpar(0) = "Overig"
                 sqlpar(1) = "nee"
                 sqlpar(2) = ComboBoxVerkoper.Text
@@ -691,7 +691,7 @@ Public Class FormEigendomsoverdracht
 
     Private Sub update_servicekosten()
 
-        Dim sqlparVVE As Object()
+        Dim sqlparNieuwbj As Object()
         Dim sqlparBoekjaar As Object()
         Dim aantal As Integer
 
@@ -705,7 +705,7 @@ Public Class FormEigendomsoverdracht
             Try
                 connBoekjaar.ConnectionString = "Data Source=" & Application.StartupPath & "\AppData\Data\" & nieuwboekjaar & ".sdf"
                 connBoekjaar.Open()
-                ReDim sqlparVVE(0)
+                ReDim sqlparNieuwbj(0)
                 ' update_voorschotten reads this flag to decide whether to update the next-year
                 ' file as well, and then resets it, so update_voorschotten must run after this
                 ' method.
@@ -714,8 +714,8 @@ Public Class FormEigendomsoverdracht
                     ' Matches every Servicekosten row whose Appartement starts with the index
                     ' number cut from the list entry. The new owner is the buyer in grid column 3.
                     sqlcmdtext = "UPDATE Servicekosten SET Eigenaar = @0 WHERE Appartement LIKE '" & Replace(ListBox1.Items(c).ToString.Substring(0, IndexLengte), "'", "''") & "%'"
-                    sqlparVVE(0) = DataGridViewOverdracht.CurrentRow.Cells(3).Value.ToString
-                    aantal = data.UpdateTableBoekjaar(sqlcmdtext, sqlparVVE)
+                    sqlparNieuwbj(0) = DataGridViewOverdracht.CurrentRow.Cells(3).Value.ToString
+                    aantal = data.UpdateTableBoekjaar(sqlcmdtext, sqlparNieuwbj)
                 Next
 
 
@@ -754,7 +754,7 @@ Public Class FormEigendomsoverdracht
 
         calling_routine = "FormEigendomsoverdracht-update_voorschotten"
 
-        Dim sqlparVVE As Object()
+        Dim sqlparNieuwbj As Object()
         Dim sqlparBoekjaar As Object()
         Dim aantal As Integer
         Dim KoperOverdracht As String = DataGridViewOverdracht.CurrentRow.Cells(3).Value.ToString
@@ -766,11 +766,11 @@ Public Class FormEigendomsoverdracht
             Try
                 connBoekjaar.ConnectionString = "Data Source=" & Application.StartupPath & "\AppData\Data\" & nieuwboekjaar & ".sdf"
                 connBoekjaar.Open()
-                ReDim sqlparVVE(1)
+                ReDim sqlparNieuwbj(1)
                 sqlcmdtext = "UPDATE Voorschot SET Relatie = @0 WHERE Relatie = @1"
-                sqlparVVE(0) = KoperOverdracht
-                sqlparVVE(1) = VerkoperOverdracht
-                aantal = data.UpdateTableBoekjaar(sqlcmdtext, sqlparVVE)
+                sqlparNieuwbj(0) = KoperOverdracht
+                sqlparNieuwbj(1) = VerkoperOverdracht
+                aantal = data.UpdateTableBoekjaar(sqlcmdtext, sqlparNieuwbj)
 
             Catch ex As Exception
                 MsgBox("Fout: Bijwerken voorschotten tabel in nieuw boekjaar bestand - Error nr.: " & Err.Number & vbNewLine & "Routine: " & calling_routine)
@@ -891,7 +891,7 @@ Public Class FormEigendomsoverdracht
         Dim txt As String
         Dim teller As Integer
         Dim pos_eind As Short
-        Dim pos_start As Short
+        Dim lengte_index As Short
         Dim i As Integer
 
         Try
@@ -943,11 +943,11 @@ Public Class FormEigendomsoverdracht
             ' between entries and ":" after the last. Length minus separators, divided by their
             ' count, gives the index length. For example, "A01;A02:" has length 8 and 2
             ' separators, so (8 - 2) / 2 = 3.
-            pos_start = CShort(((pos_eind - teller) / teller))
+            lengte_index = CShort(((pos_eind - teller) / teller))
             ' Each step covers one index plus its separator. For length 8 and index length 3 the
             ' bound is 5, so i takes 0 and 4 and reads "A01" and "A02".
-            For i = 0 To CShort(pos_eind - pos_start) Step pos_start + 1
-                appartement = txt.Substring(i, pos_start)
+            For i = 0 To CShort(pos_eind - lengte_index) Step lengte_index + 1
+                appartement = txt.Substring(i, lengte_index)
                 get_appartementen()
             Next
 
