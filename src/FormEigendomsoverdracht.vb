@@ -543,9 +543,9 @@ Public Class FormEigendomsoverdracht
         End If
 
 
-        ' The steps run in this order and each one stops the rest on failure. Changes already
-        ' written by earlier steps stay in place; the backups above are taken before the first
-        ' write.
+        ' The steps run in this order and each one stops the rest on failure. check_result then
+        ' puts back the backups above, taken before the first write, which undoes the earlier
+        ' steps too; the next year's file written by the two update_ steps has no backup.
         oude_eigenaar()
         check_result()
         If querie_ok = False Then
