@@ -259,15 +259,15 @@ Public Class FormMemoriaal
 
             'DataAdapter aanmaken voor het wegschrijven van gegevens in de database
             sqlcmdtext = "INSERT INTO Memoriaal (Datum, Omschrijving, Bedrag, Status, GBRvan, GBRnaar) VALUES (@0, @1, @2, @3, @4, @5)"
-            Dim test(5) As Object
+            Dim para_memoriaal(5) As Object
             ' The date is stored as dd-MM-yyyy text. boek_GBK builds Sorteer from this layout.
-            test(0) = Format(Today, "dd-MM-yyyy").ToString
-            test(1) = TextBoxOmschrijving.Text
-            test(2) = bedrag
-            test(3) = "Opgeslagen"
-            test(4) = ComboBoxVan.Text
-            test(5) = ComboBoxNaar.Text
-            Dim records = data.UpdateTableBoekjaar(sqlcmdtext, test)
+            para_memoriaal(0) = Format(Today, "dd-MM-yyyy").ToString
+            para_memoriaal(1) = TextBoxOmschrijving.Text
+            para_memoriaal(2) = bedrag
+            para_memoriaal(3) = "Opgeslagen"
+            para_memoriaal(4) = ComboBoxVan.Text
+            para_memoriaal(5) = ComboBoxNaar.Text
+            Dim records = data.UpdateTableBoekjaar(sqlcmdtext, para_memoriaal)
             MsgBox("De gegevens zijn opgeslagen")
 
         Catch ex As Exception
