@@ -261,7 +261,7 @@ Public Class FormMemoriaal
             sqlcmdtext = "INSERT INTO Memoriaal (Datum, Omschrijving, Bedrag, Status, GBRvan, GBRnaar) VALUES (@0, @1, @2, @3, @4, @5)"
             Dim para_memoriaal(5) As Object
             ' The date is stored as dd-MM-yyyy text. boek_GBK builds Sorteer from this layout.
-            para_memoriaal(0) = Format(Today, "dd-MM-yyyy").ToString
+            para_memoriaal(0) = Format(Today, "dd-MM-yyyy")
             para_memoriaal(1) = TextBoxOmschrijving.Text
             para_memoriaal(2) = bedrag
             para_memoriaal(3) = "Opgeslagen"
