@@ -104,14 +104,14 @@ Public Class FormEenmaligebijdrage
         End Try
     End Sub
     Private Sub boek_verkoopfacturen()
-        Dim row As Object(,)   ' Declareer de rij 0 2-dimensionale array.
+        Dim faktarray As Object(,)   ' Declareer de rij 0 2-dimensionale array.
         Dim myArayBoek As Object()   ' Declareer een 1-dimensionale array.
 
         calling_routine = "FormEenmaligebijdrage-boek_verkoopfacturen"
 
         Try
             ' Redim wordt gebruikt om de dimensies van de array te wijzigen.
-            ReDim row(aantalE, 6)
+            ReDim faktarray(aantalE, 6)
 
             For i = 0 To (aantalE - 1)
 
@@ -121,13 +121,13 @@ Public Class FormEenmaligebijdrage
                     ' Amounts add up with +=, so two lines of 150 and 50 for one owner give a
                     ' single invoice of 200.
                     If dtRelaties.Rows(i).Item(0) = dtEenmaligebijdrage.Rows(j).Item(1) Then
-                        row(i, 0) = dtRelaties.Rows(i).Item(0)
-                        row(i, 1) = ComboBoxBegroting.Text
-                        row(i, 2) = "Eenmalige bijdrage " & ComboBoxBegroting.Text
-                        row(i, 3) += dtEenmaligebijdrage.Rows(j).Item(2)
-                        row(i, 4) = dtRelaties.Rows(i).Item(1)
-                        row(i, 5) = dtRelaties.Rows(i).Item(3)
-                        row(i, 6) = dtRelaties.Rows(i).Item(2)
+                        faktarray(i, 0) = dtRelaties.Rows(i).Item(0)
+                        faktarray(i, 1) = ComboBoxBegroting.Text
+                        faktarray(i, 2) = "Eenmalige bijdrage " & ComboBoxBegroting.Text
+                        faktarray(i, 3) += dtEenmaligebijdrage.Rows(j).Item(2)
+                        faktarray(i, 4) = dtRelaties.Rows(i).Item(1)
+                        faktarray(i, 5) = dtRelaties.Rows(i).Item(3)
+                        faktarray(i, 6) = dtRelaties.Rows(i).Item(2)
                     End If
                 Next
  
@@ -144,14 +144,14 @@ Public Class FormEenmaligebijdrage
             For i = 0 To (aantalE - 1)
                 ' Owners without a matching line still hold Nothing in column 3, which compares as
                 ' 0, so they get no invoice. Totals of zero or less are skipped as well.
-                If row(i, 3) > 0 Then
-                    myArayBoek(0) = row(i, 0)
-                    myArayBoek(1) = row(i, 1)
-                    myArayBoek(2) = row(i, 2)
-                    myArayBoek(3) = row(i, 3)
-                    myArayBoek(4) = row(i, 4)
-                    myArayBoek(5) = row(i, 5)
-                    myArayBoek(6) = row(i, 6)
+                If faktarray(i, 3) > 0 Then
+                    myArayBoek(0) = faktarray(i, 0)
+                    myArayBoek(1) = faktarray(i, 1)
+                    myArayBoek(2) = faktarray(i, 2)
+                    myArayBoek(3) = faktarray(i, 3)
+                    myArayBoek(4) = faktarray(i, 4)
+                    myArayBoek(5) = faktarray(i, 5)
+                    myArayBoek(6) = faktarray(i, 6)
                     recordcount = data.UpdateTableBoekjaar(sqlcmdtext, myArayBoek)
                     ' tabel verkoopfacturen wordt bijgewerkt
                 End If
