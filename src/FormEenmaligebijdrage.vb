@@ -321,9 +321,9 @@ Public Class FormEenmaligebijdrage
         End Try
     End Sub
     Private Sub ButtonVerwerken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonVerwerken.Click
-        ' Maak een backup van de mdf files ....\Boekjaar.vb
+        ' Maak een backup van het bestand van het boekjaar (AppData\Data\<boekjaar>.sdf)
         ModuleBackUp.backup_boekjaar()
-        ' Maak een backup van de  mdf files ....\Verenigingen\VVE.sdf
+        ' Maak een backup van AppData\Data\VVE.sdf
         ModuleBackUp.backup_vve()
         ' Both backups are made before any write. bu_ok is reset so that a later attempt starts
         ' with a clean flag.
