@@ -104,7 +104,7 @@ Public Class FormEenmaligebijdrage
         End Try
     End Sub
     Private Sub boek_verkoopfacturen()
-        Dim faktarray As Object(,)   ' Declareer de rij 0 2-dimensionale array.
+        Dim faktarray As Object(,)   ' Declareer een 2-dimensionale array.
         Dim myArayBoek As Object()   ' Declareer een 1-dimensionale array.
 
         calling_routine = "FormEenmaligebijdrage-boek_verkoopfacturen"
