@@ -33,7 +33,7 @@ Partial Public Class FormCorrespondentie
             ' Parses with the current culture. Empty or non-numeric text throws before Word is
             ' started, and the catch reports it, so no letter is made.
             Dim Bedrag As Decimal = Decimal.Parse(Achterstand)
-            Dim Klant, BTW As Decimal
+            Dim KostenExclBTW, BTW As Decimal
             Periode = TextBox5.Text
             NaamAan1 = "" : NaamAan2 = "" : Aanhef = "" : AdresAan = "" : PCWAan = ""
             For Each rij As DataRow In dtEigenaren.Rows
@@ -55,54 +55,54 @@ Partial Public Class FormCorrespondentie
 
 
             Afsluiting = TextBoxAfsluiting.Text
-            Dim CAB As String
-            CAB = ""
+            Dim Staffel As String
+            Staffel = ""
             ' The tiers rely on And binding tighter than Or, so each test reads (above lower And
             ' below upper) Or equal to upper. Upper bounds fall in the lower tier: exactly 2500 is
             ' tier 1. Zero and negative amounts also land in tier 1.
-            If Bedrag < 2500 Or Bedrag = 2500 Then CAB = "1"
-            If Bedrag > 2500 And Bedrag < 5000 Or Bedrag = 5000 Then CAB = "2"
-            If Bedrag > 5000 And Bedrag < 10000 Or Bedrag = 10000 Then CAB = "3"
-            If Bedrag > 10000 And Bedrag < 200000 Or Bedrag = 200000 Then CAB = "4"
-            If Bedrag > 200000 Then CAB = "5"
+            If Bedrag < 2500 Or Bedrag = 2500 Then Staffel = "1"
+            If Bedrag > 2500 And Bedrag < 5000 Or Bedrag = 5000 Then Staffel = "2"
+            If Bedrag > 5000 And Bedrag < 10000 Or Bedrag = 10000 Then Staffel = "3"
+            If Bedrag > 10000 And Bedrag < 200000 Or Bedrag = 200000 Then Staffel = "4"
+            If Bedrag > 200000 Then Staffel = "5"
 
             ' The tiers join up at 2500, 5000 and 10000. For example, 2500 gives 375 in both tier
             ' 1 and tier 2, and 5000 gives 625 in both tier 2 and tier 3.
-            Select Case CAB
+            Select Case Staffel
                 Case "1"
                     ' 15% of the amount, with a floor of 40. For example, 200 gives 30, which is
                     ' raised to 40, and 1000 gives 150.
-                    Klant = 0.15 * Bedrag
-                    If Klant < 40 Then Klant = 40
+                    KostenExclBTW = 0.15 * Bedrag
+                    If KostenExclBTW < 40 Then KostenExclBTW = 40
                 Case "2"
                     ' 375 plus 10% of the part above 2500. For example, 3000 gives 50 + 375 = 425.
-                    Klant = (Bedrag - 2500) / 100 * 10 + 375
+                    KostenExclBTW = (Bedrag - 2500) / 100 * 10 + 375
                 Case "3"
                     ' 625 plus 5% of the part above 5000. For example, 7000 gives 100 + 625 = 725.
-                    Klant = (Bedrag - 5000) / 100 * 5 + 375 + 250
+                    KostenExclBTW = (Bedrag - 5000) / 100 * 5 + 375 + 250
                 Case "4"
                     ' 875 plus 1% of the part above 10000. For example, 190000 gives 1800 + 875 =
                     ' 2675.
-                    Klant = (Bedrag - 10000) / 100 * 1 + 375 + 250 + 250
+                    KostenExclBTW = (Bedrag - 10000) / 100 * 1 + 375 + 250 + 250
                 Case "5"
                     ' 0.5% of the part above 200000, plus a fixed 2775. For example, 400000 gives
                     ' 1000 + 2775 = 3775.
-                    Klant = ((Bedrag - 200000) / 100 * 0.5)
+                    KostenExclBTW = ((Bedrag - 200000) / 100 * 0.5)
                     ' Caps the total at 9550 (6775 + 2775). The cap applies once the amount passes
                     ' 1555000.
-                    If Klant > 6775 Then
-                        Klant = 9550
+                    If KostenExclBTW > 6775 Then
+                        KostenExclBTW = 9550
 
                     Else
-                        Klant = Klant + 375 + 250 + 250 + 1900
+                        KostenExclBTW = KostenExclBTW + 375 + 250 + 250 + 1900
                     End If
             End Select
 
             ' 21% VAT is added on top of the collection costs. For example, costs of 425 give
             ' 89.25 VAT, and the letter shows 514.25, with the decimal separator of the current
             ' culture.
-            BTW = Klant / 100 * 21
-            Incassokosten = Format((Klant + BTW), "0.00")
+            BTW = KostenExclBTW / 100 * 21
+            Incassokosten = Format((KostenExclBTW + BTW), "0.00")
 
 
             'word
