@@ -2186,6 +2186,7 @@ Public Class FormBankafschriften
         Dim bestandspad As String
         Dim ibanpositie As Integer
         Dim bestand As IO.FileStream = Nothing
+        Dim bestanden As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = Nothing
 
         Try
             ' Clearing SelectedPath first makes a cancelled dialog show up as an empty path.
@@ -2204,7 +2205,7 @@ Public Class FormBankafschriften
             ' GetFiles order is used as returned, without sorting. The balance chain below only
             ' holds when that order matches the order of the statements. Every file in the folder
             ' is loaded as XML.
-            Dim bestanden = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
+            bestanden = My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString)
             aantalBestanden = bestanden.Count
             If aantalBestanden = 0 Then
                 MsgBox("Er staan geen gegevens in de opgegeven map! De bewerking wordt afgebroken.")
@@ -2461,7 +2462,7 @@ Public Class FormBankafschriften
             ' reaches this point. Errors while deleting are swallowed.
             If bestand IsNot Nothing Then bestand.Close()
             Try
-                For Each bestandspad In My.Computer.FileSystem.GetFiles(FolderBrowserDialog1.SelectedPath.ToString).Take(b)
+                For Each bestandspad In bestanden.Take(b)
                     System.IO.File.Delete(bestandspad)
                 Next
             Catch ex As Exception
