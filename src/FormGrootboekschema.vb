@@ -96,9 +96,6 @@ Public Class FormGrootboekschema
             MsgBox("Er is een fout opgetreden bij het ophalen van de gegevens. (FormGrootboekschema-FormLoad)")
             Me.Close()
         End If
-        ' The single-year branch of ButtonUitSchema_Click reads GBRekeningen again before it
-        ' removes an account.
-        MaxRowsG = dtGBRekeningen.Rows.Count
         ' Rename controls stay hidden until ButtonGBRwijzigen_Click shows them for a selected
         ' schema entry.
         Label11.Visible = False
